@@ -1,0 +1,3 @@
+Public Class ClassBackUp
+
+End Class

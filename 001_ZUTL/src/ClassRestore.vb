@@ -1,0 +1,3 @@
+Public Class ClassRestore
+
+End Class

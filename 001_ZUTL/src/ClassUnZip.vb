@@ -1,0 +1,101 @@
+Imports Ionic.Zip
+Imports System.IO
+Imports System.Text
+
+Public Class ClassUnZip
+
+    Private UnZipFolder As String = ""
+
+    Private ZipFileName As String = ""
+
+
+    Public Sub New(ByVal _zipFileName As String, ByVal _UnZipFolder As String)
+        Me.ZipFileName = _zipFileName
+        Me.UnZipFolder = _UnZipFolder
+    End Sub
+
+
+    '解凍実行
+    Public Function ExecuteUnZip(ByRef FileList As System.Collections.ArrayList) As Boolean
+
+        Dim flag As Boolean = False
+
+        Dim zipReadOptions As ReadOptions = New ReadOptions()
+        zipReadOptions.Encoding = Encoding.GetEncoding("Shift_JIS")
+
+        '解凍対象 Zipエントリ情報を読み込む.
+        Using zipObject As ZipFile = ZipFile.Read(Me.ZipFileName, zipReadOptions)
+            zipObject.ExtractExistingFile = Ionic.Zip.ExtractExistingFileAction.OverwriteSilently
+            zipObject.FlattenFoldersOnExtract = True
+
+            If zipObject.Count > 0 Then
+                For Each entryObject In zipObject
+                    If System.IO.File.Exists(Me.UnZipFolder & entryObject.FileName) Then
+                        System.IO.File.Delete(Me.UnZipFolder & entryObject.FileName)
+                    End If
+                    entryObject.Extract(Me.UnZipFolder, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
+                    FileList.Add(entryObject.FileName)
+                Next
+
+                flag = True
+            End If
+        End Using
+
+        Return flag
+    End Function
+
+
+    Public Function UnZipFile(ByRef FileList As System.Collections.ArrayList) As Boolean
+        Dim Flag As Boolean = False
+
+        Dim zip As ICSharpCode.SharpZipLib.Zip.ZipEntry
+        Try
+            ' ZIPファイル名を絶対パスで指定する.
+            Dim zipFileStreamer As New ICSharpCode.SharpZipLib.Zip.ZipFile(Me.ZipFileName)
+
+            For Each zip In zipFileStreamer
+                If Not zip Is Nothing Then
+                    If zip.IsFile Then
+
+                        ' 解凍するファイルは相対パスとされているので.
+                        ' 解凍処理側で相対パスを絶対パスに変換して解凍終了後に設定する.
+                        Dim fileName As String = Path.GetFileName(zip.Name)
+
+                        ' フォルダを作成する.
+                        Dim directoryName As String = Path.Combine(Me.UnZipFolder, Path.GetDirectoryName(zip.Name))
+                        Directory.CreateDirectory(directoryName)
+
+                        ' 保存実体がとしてのファイル名を絶対パスとする.
+                        Dim absoluteFilePath As String = Path.Combine(directoryName, fileName)
+
+                        ' ストリームを使用してデータを解凍する.
+                        Dim inputStream As Stream = zipFileStreamer.GetInputStream(zip)
+                        Dim outputStream As New FileStream(absoluteFilePath, FileMode.Create, FileAccess.Write)
+
+                        ' 入力ストリームから出力ストリームに新しいデータブロックをコピーする.
+                        Dim data(2047) As Byte
+                        Dim size As Integer
+                        While True
+                            size = inputStream.Read(data, 0, data.Length)
+                            If size = 0 Then Exit While
+                            outputStream.Write(data, 0, size)
+                        End While
+
+                        ' ストリームを閉じる.
+                        outputStream.Close()
+                        inputStream.Close()
+                    End If
+                End If
+            Next
+            zipFileStreamer.Close()
+
+            Flag = True
+
+        Catch ex As Exception
+
+        End Try
+
+        Return Flag
+    End Function
+
+End Class

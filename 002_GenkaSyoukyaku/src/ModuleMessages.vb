@@ -1,0 +1,91 @@
+Module ModuleMessages
+
+    Private Declare Function SendMessage Lib "user32" Alias _
+                    "SendMessageA" (ByVal hWnd As IntPtr, _
+                                    ByVal wMsg As Integer, _
+                                    ByVal wParam As Integer, _
+                                    <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.AsAny)> _
+                                    ByVal lParam As Object) As Integer
+
+    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hWnd As IntPtr, _
+                                                                    ByRef lpdwProcessId As Integer) As Integer
+
+    Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" _
+      (ByVal uiAction As Long, ByVal uiParam As Long, _
+        ByRef pvParam As Long, ByVal fWinIni As Long) As Long
+
+    Private Const SPI_GETFOREGROUNDLOCKTIMEOUT As Long = &H2000
+    Private Const SPI_SETFOREGROUNDLOCKTIMEOUT As Long = &H2001
+
+    Private Declare Function AttachThreadInput Lib "user32" (ByVal idAttach As Long, _
+                                                             ByVal idAttachTo As Long, _
+                                                             ByVal fAttach As Long) As Long
+
+    Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
+
+    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As Long) As Long
+
+    ''' <summary>
+    ''' A value of 0 stops the window from repainting, and a nonzero value lets it repaint again.
+    ''' Calls are expected in pairs.
+    ''' </summary>
+    Sub SetRedraw(ByVal hwnd As IntPtr, ByVal value As Integer)
+        Const WM_SETREDRAW As Integer = &HB
+        SendMessage(hwnd, WM_SETREDRAW, value, 0)
+
+    End Sub
+
+    ''' <summary>
+    ''' Brings hWnd to the front even when another process owns the foreground. It attaches input to
+    ''' the foreground thread and sets the foreground lock timeout to 0 for the SetForegroundWindow
+    ''' call, then restores both.
+    ''' </summary>
+    Public Sub SetForceForegroundWindow(ByVal hWnd As Long)
+
+        Dim hWndForeground        As IntPtr
+        Dim idForeProcess         As Long
+        Dim idThisProcess         As Long
+        Dim pid                   As Integer
+        Dim PreviousTimeout       As Long
+
+        hWndForeground = GetForegroundWindow()
+
+        pid = 0
+        ' The return value is the thread id. pid receives the process id, which is not used.
+        idForeProcess = GetWindowThreadProcessId(hWndForeground, pid)
+        idThisProcess = System.Threading.Thread.CurrentThread.ManagedThreadId
+
+        '別プロセスのスレッドをアタッチ (to continue...)
+        If idForeProcess <> idThisProcess Then
+            AttachThreadInput(idThisProcess, idForeProcess, 1)
+        End If
+
+        '特殊な SetForegroundWindow の後処理用に値を記録しておく
+        SystemParametersInfo(SPI_GETFOREGROUNDLOCKTIMEOUT, _
+                             0, _
+                             PreviousTimeout, 0)
+
+        '特殊な SetForegroundWindow を行う
+        SystemParametersInfo(SPI_SETFOREGROUNDLOCKTIMEOUT, _
+                             0, _
+                             0, _
+                             0)
+        '外部プロセスに対するウィンドウのアクティブ化
+        SetForegroundWindow(hWnd)
+
+        '特殊な SetForegroundWindow の後処理
+        SystemParametersInfo(SPI_SETFOREGROUNDLOCKTIMEOUT, _
+                             0, _
+                             PreviousTimeout, 0)
+
+        '既にアタッチされている場合、デタッチする
+        If idForeProcess <> idThisProcess Then
+            ' Detaching uses the same condition as attaching, so every attach is undone.
+            AttachThreadInput(idThisProcess, _
+                              idForeProcess, _
+                              0)
+        End If
+
+    End Sub
+
+End Module

@@ -1,0 +1,52 @@
+Partial Class frmInp_Input
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents PanelBottom As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents LabelSyoukyakuStatus As System.Windows.Forms.Label
+    Friend WithEvents LabelJobaiDate As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents chk5Kintou As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbRestRate As System.Windows.Forms.ComboBox
+    Friend WithEvents _optWay_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents _optWay_0 As System.Windows.Forms.RadioButton
+    Friend WithEvents ViewInputSupport As System.Windows.Forms.Button
+    Friend WithEvents txtLife As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRate As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Frame3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtMemo As System.Windows.Forms.TextBox
+    Friend WithEvents cmbKamokuCode As System.Windows.Forms.ComboBox
+    Friend WithEvents txtDay As System.Windows.Forms.TextBox
+    Friend WithEvents txtMonth As System.Windows.Forms.TextBox
+    Friend WithEvents txtYear As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents lblInputMsg As System.Windows.Forms.Label
+    Friend WithEvents Frame1 As System.Windows.Forms.Panel
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents cmbType As System.Windows.Forms.ComboBox
+    Friend WithEvents txtKamokuCode As System.Windows.Forms.TextBox
+    Friend WithEvents cmbKeirikubun As System.Windows.Forms.ComboBox
+    Friend WithEvents txtNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lblShisanType As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Frame4 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtHojyoKisyuZan As System.Windows.Forms.TextBox
+    Friend WithEvents txtSupport As System.Windows.Forms.TextBox
+End Class
