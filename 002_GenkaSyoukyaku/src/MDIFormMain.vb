@@ -74,7 +74,7 @@ Partial Class MDIFormMain
         ' The upper bound 5 must match the highest comMenu index; all buttons are reset before the
         ' chosen one is highlighted.
         For lngLoopCnt As Integer = 0 To 5
-            comMenu(lngLoopCnt).BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            comMenu(lngLoopCnt).BackColor = System.Drawing.SystemColors.Control
         Next
 
         comMenu(intIndex).BackColor = System.Drawing.ColorTranslator.FromOle(&HFFD9D9)
@@ -143,6 +143,14 @@ Partial Class MDIFormMain
 
         ViewSisetuName()
 
+    End Sub
+
+    ''' <summary>
+    ''' MDI子に一旦スクロール情報を戻す: the client area is laid out again so that its scroll
+    ''' bars follow the child's grid.
+    ''' </summary>
+    Public Sub ScrollInfoSetControl(ByVal target As ScrollNames)
+        GetMdiClient(Me).PerformLayout()
     End Sub
 
     Public Sub ViewSisetuName()

@@ -91,6 +91,38 @@ Module ModuleApplication
         GetPriceHojokin = 12
 
     End Enum
+    '****************************************************
+    '科目グリッド(STD_Disp_Grid)のカラム定義
+    '****************************************************
+    Public Enum myColumn
+        KamokuCode = enumShisanGrid.KamokuCode
+        ShisanName = enumShisanGrid.ShisanName
+        ShisanTypeName = enumShisanGrid.ShisanName
+        Category = enumShisanGrid.Mode
+        Pset1Colum = enumShisanGrid.Mode
+        ShisanCode = enumShisanGrid.ShisanCode
+        SyoukyaSyurui = 4
+    End Enum
+    '科目の区分（M_科目.区分 2:補助科目）
+    Public Enum myKubun
+        KeiriKubun = 2
+    End Enum
+    'サブメニューのモード（StdMaster, PrintOut, Mainte）
+    Public Enum enumSubMenuMode
+        NONE = 0
+        MasterWork = StdMaster
+        Report = PrintOut
+        Maintenance = Mainte
+    End Enum
+    '年表示（M_基本情報.年表示）
+    Public Enum enumYearInputMode
+        Seireki = 0
+        Gengou = 1
+    End Enum
+    'スクロール情報を戻すグリッド
+    Public Enum ScrollNames
+        Page1Name
+    End Enum
     '*******************************************************************
     ' 財務固定コード構造体
     '*******************************************************************
@@ -209,6 +241,7 @@ Module ModuleApplication
         If Not System.IO.File.Exists(SpecialPath & "\evtarex\genka.ini") Then
             If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\genka.ini") Then
                 '-->1.5.44 UPDATE START
+                System.IO.Directory.CreateDirectory(SpecialPath & "\evtarex")
                 System.IO.File.Copy(My.Application.Info.DirectoryPath & "\genka.ini", SpecialPath & "\evtarex\genka.ini")
                 '-->1.5.44 UPDATE END
             End If
@@ -473,6 +506,8 @@ Module ModuleApplication
                 Calc.Subsidy = If(IsDBNull(rs.Fields("補助金計算式").Value), 0, rs.Fields("補助金計算式").Value)
             Else
                 '初期設定データの登録
+                CoName = ""
+                BranchOfficeName = ""
                 With Calc
                     .AllCondition = False
                     .SyoukyakuType = 1
@@ -545,28 +580,28 @@ Module ModuleApplication
                 If Not rs.EOF Then
                     ' The name comes from ZaimuKamoku rather than from this recordset. Only the
                     ' two codes are read from M_財務固定コード.
-                    ZaimuKamoku_1.KamokuName = ZaimuKamoku(ZaimuKamokuProp.kamoku1).KamokuName
+                    ZaimuKamoku_1.KamokuName = ZaimuKamoku(enumZaimuKamokuNo.GenkaSyoukyakuPos).KamokuName
                     ZaimuKamoku_1.KoteiCode = If(IsDBNull(rs.Fields("財務固定コード").Value), 0, rs.Fields("財務固定コード").Value)
                     ZaimuKamoku_1.KamokuCode = If(IsDBNull(rs.Fields("財務科目コード").Value), 0, rs.Fields("財務科目コード").Value)
                 End If
 
                 rs.Filter = "Code = 2"
                 If Not rs.EOF Then
-                    ZaimuKamoku_2.KamokuName = ZaimuKamoku(ZaimuKamokuProp.kamoku2).KamokuName
+                    ZaimuKamoku_2.KamokuName = ZaimuKamoku(enumZaimuKamokuNo.KokkoHojokinTokubetuPos).KamokuName
                     ZaimuKamoku_2.KoteiCode = If(IsDBNull(rs.Fields("財務固定コード").Value), 0, rs.Fields("財務固定コード").Value)
                     ZaimuKamoku_2.KamokuCode = If(IsDBNull(rs.Fields("財務科目コード").Value), 0, rs.Fields("財務科目コード").Value)
                 End If
 
                 rs.Filter = "Code = 3"
                 If Not rs.EOF Then
-                    ZaimuKamoku_3.KamokuName = ZaimuKamoku(ZaimuKamokuProp.kamoku3).KamokuName
+                    ZaimuKamoku_3.KamokuName = ZaimuKamoku(enumZaimuKamokuNo.TumitateTorikuzusiPos).KamokuName
                     ZaimuKamoku_3.KoteiCode = If(IsDBNull(rs.Fields("財務固定コード").Value), 0, rs.Fields("財務固定コード").Value)
                     ZaimuKamoku_3.KamokuCode = If(IsDBNull(rs.Fields("財務科目コード").Value), 0, rs.Fields("財務科目コード").Value)
                 End If
 
                 rs.Filter = "Code = 4"
                 If Not rs.EOF Then
-                    ZaimuKamoku_4.KamokuName = ZaimuKamoku(ZaimuKamokuProp.kamoku4).KamokuName
+                    ZaimuKamoku_4.KamokuName = ZaimuKamoku(enumZaimuKamokuNo.TumitateJokyoPos).KamokuName
                     ZaimuKamoku_4.KoteiCode = If(IsDBNull(rs.Fields("財務固定コード").Value), 0, rs.Fields("財務固定コード").Value)
                     ZaimuKamoku_4.KamokuCode = If(IsDBNull(rs.Fields("財務科目コード").Value), 0, rs.Fields("財務科目コード").Value)
                 End If
@@ -600,7 +635,7 @@ Module ModuleApplication
 
         For f = 0 To BottunCount
             ' The loop runs from 0 to BottunCount inclusive, which covers six buttons.
-            MDIForm.comMenu(f).BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            MDIForm.comMenu(f).BackColor = System.Drawing.SystemColors.Control
         Next
 
         '2008/04/08
@@ -761,7 +796,7 @@ Module ModuleApplication
         Dim sb As String, sc As String, sd As String
         sd = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "e", vbSunday, vbFirstJan1)
         sc = Month(TargetDate)
-        sb = Day(TargetDate)
+        sb = Microsoft.VisualBasic.Day(TargetDate)
         ' Year, month and day are padded to two characters with a leading space. For example, era
         ' year 5 on 7 March gives " 5年 3月 7日" after the era name.
         sd = IIf(Len(sd) = 1, " " & sd, sd)
@@ -884,7 +919,7 @@ Module ModuleApplication
                             For col = 0 To .Cols - 1
                                 .Row = Line
                                 .Col = col
-                                .CellForeColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                                .CellForeColor = System.Drawing.SystemColors.Control
                             Next col
                         End If
                         rs.MoveNext()
@@ -952,7 +987,7 @@ Module ModuleApplication
                                     For col = 0 To .Cols - 1
                                         .Row = ItemNo
                                         .Col = col
-                                        .CellForeColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+                                        .CellForeColor = System.Drawing.SystemColors.Control
                                     Next col
                                 End If
                             End With

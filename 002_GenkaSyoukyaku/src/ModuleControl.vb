@@ -23,4 +23,12 @@ Module ModuleControl
         Next
         Return str
     End Function
+    ''フォーカス取得時の背景色
+    Public Sub SetFocusColor(ByVal ctrl As System.Windows.Forms.Control)
+        ctrl.BackColor = System.Drawing.ColorTranslator.FromOle(&HFFD9D9)
+    End Sub
+    ''フォーカス喪失時の背景色
+    Public Sub SetLostColor(ByVal ctrl As System.Windows.Forms.Control)
+        ctrl.BackColor = System.Drawing.SystemColors.Window
+    End Sub
 End Module

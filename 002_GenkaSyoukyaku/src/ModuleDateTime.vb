@@ -394,6 +394,16 @@ Module ModuleDateTime
     End Function
 
     ''' <summary>
+    ''' 開始日から終了日までの月数を返す（開始月を含む）
+    ''' </summary>
+    ''' <param name="StartDate">開始日</param>
+    ''' <param name="EndDate">終了日</param>
+    ''' <returns>月数</returns>
+    Public Function MonthDiff(ByVal StartDate As Date, ByVal EndDate As Date) As Integer
+        Return CInt(DateDiff(DateInterval.Month, StartDate, EndDate)) + 1
+    End Function
+
+    ''' <summary>
     ''' 指定された日付の前月を返す
     ''' </summary>
     ''' <param name="nDate">基準になる日付</param>

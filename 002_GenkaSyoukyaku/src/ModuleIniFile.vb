@@ -39,12 +39,15 @@ Module ModuleIniFile
         'size取得
         ret = 0
         GetiniFile = 1
-        ret = STDMod1.GetPrivateProfileString(lpszSection, lpszKey, "", Buff, 255, UseIniPathName)
+        Dim lines As List(Of String) = ReadIniLines()
+        Dim idx As Integer = FindIniKey(lines, lpszSection, lpszKey, 0)
+        If idx >= 0 Then
+            Buff = Microsoft.VisualBasic.Left(Mid(lines(idx), InStr(lines(idx), "=") + 1).Trim, 254)
+            ret = Len(Buff)
+        End If
         If ret <> 0 Then
             GetiniFile = 0
-            rbuff = ""
-            ' The buffer is padded with spaces, so the value is cut at the terminating null.
-            rbuff = Microsoft.VisualBasic.Left(Buff, InStr(Buff, vbNullChar) - 1)
+            rbuff = Buff
         End If
         GetiniFile = ret
     End Function
@@ -66,9 +69,50 @@ Module ModuleIniFile
         '実行
         ret = 0
         PutiniFile = 1
-        ret = STDMod1.WritePrivateProfileString(lpszSection, lpszKey, rbuff, UseIniPathName)
+        Dim lines As List(Of String) = ReadIniLines()
+        Dim sectionEnd As Integer = -1
+        Dim idx As Integer = FindIniKey(lines, lpszSection, lpszKey, sectionEnd)
+        If idx >= 0 Then
+            lines(idx) = lpszKey & "=" & rbuff
+        ElseIf sectionEnd >= 0 Then
+            lines.Insert(sectionEnd, lpszKey & "=" & rbuff)
+        Else
+            lines.Add("[" & lpszSection & "]")
+            lines.Add(lpszKey & "=" & rbuff)
+        End If
+        System.IO.File.WriteAllLines(UseIniPathName, lines, System.Text.Encoding.GetEncoding("Shift_JIS"))
+        ret = 1
         ' Nonzero means the write succeeded.
         PutiniFile = ret
+    End Function
+
+    Private Function ReadIniLines() As List(Of String)
+        If Not System.IO.File.Exists(UseIniPathName) Then
+            Return New List(Of String)
+        End If
+        Return New List(Of String)(System.IO.File.ReadAllLines(UseIniPathName, System.Text.Encoding.GetEncoding("Shift_JIS")))
+    End Function
+
+    ''' <summary>
+    ''' Returns the line index of the key in the section, or -1. sectionEnd gets the index after the
+    ''' section's last line, or -1 when the section is missing. Names ignore case, as in Windows.
+    ''' </summary>
+    Private Function FindIniKey(ByVal lines As List(Of String), ByVal section As String, ByVal key As String, ByRef sectionEnd As Integer) As Integer
+        Dim inSection As Boolean = False
+        sectionEnd = -1
+        For i As Integer = 0 To lines.Count - 1
+            Dim line As String = lines(i).Trim
+            If line.StartsWith("[") Then
+                inSection = (String.Compare(line, "[" & section & "]", True) = 0)
+                If inSection Then sectionEnd = i + 1
+            ElseIf inSection AndAlso line <> "" Then
+                sectionEnd = i + 1
+                If String.Compare(Trim(Split(line, "=")(0)), key, True) = 0 Then
+                    Return i
+                End If
+            End If
+        Next
+        Return -1
     End Function
 
 End Module

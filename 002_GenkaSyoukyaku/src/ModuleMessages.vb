@@ -30,8 +30,14 @@ Module ModuleMessages
     ''' Calls are expected in pairs.
     ''' </summary>
     Sub SetRedraw(ByVal hwnd As IntPtr, ByVal value As Integer)
-        Const WM_SETREDRAW As Integer = &HB
-        SendMessage(hwnd, WM_SETREDRAW, value, 0)
+        Dim ctrl As System.Windows.Forms.Control = System.Windows.Forms.Control.FromHandle(hwnd)
+        If ctrl Is Nothing Then Exit Sub
+        If value = 0 Then
+            ctrl.SuspendLayout()
+        Else
+            ctrl.ResumeLayout()
+            ctrl.Invalidate()
+        End If
 
     End Sub
 

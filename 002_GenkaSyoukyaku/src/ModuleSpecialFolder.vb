@@ -49,20 +49,10 @@ Module ModuleSpecialFolder
 	Public Const CSIDL_TEMPLATES As Integer = &H15
 	
 	''' <summary>
-	''' Returns "" when the shell call reports failure (result 0). fCreate is 0, so a missing folder
-	''' is not created.
+	''' Returns "" when the folder is unknown. A missing folder is not created.
+	''' The CSIDL values are those of Environment.SpecialFolder.
 	''' </summary>
 	Public Function SpecialFolder(ByRef FolderNo As Integer) As String
-		
-		Dim lngResult As Integer
-		Dim sPath As String
-		SpecialFolder = ""
-        ' Prefilling with NULs guarantees that the terminator search below finds the end of the
-        ' path.
-        sPath = New String(Chr(0), MAX_PATH)
-        lngResult = SHGetSpecialFolderPath(0, sPath, FolderNo, 0)
-        If lngResult <> 0 Then
-            SpecialFolder = Left(sPath, InStr(sPath, Chr(0)) - 1)
-        End If
+        Return Environment.GetFolderPath(CType(FolderNo, Environment.SpecialFolder))
     End Function
 End Module

@@ -10,6 +10,11 @@ Module ModuleSyoukyaku
         Shin_Teigaku '定額法
         Shin_Teiritu '定率法250
         Shin_Teiritu200404 '定率法200
+        Teigaku = Kyu_Teigaku
+        KyuTeiritu = Kyu_Teiritu
+        H19_teigaku = Shin_Teigaku
+        Teiritu = Shin_Teiritu
+        H19_teiritu = Shin_Teiritu200404
     End Enum
 
     ''' <summary>

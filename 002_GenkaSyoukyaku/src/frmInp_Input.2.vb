@@ -129,7 +129,7 @@ Partial Friend Class frmInp_Input
                 ' This is the same limit as for the acquisition date. It is rebuilt here because
                 ' this block can run without the one above.
                 dtLimitDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
-                If DateDiff(DateInterval.Day, dtUseDay, dtLimitDate) < 0 Then
+                If DateDiff(DateInterval.Day, dtUseDay.Value, dtLimitDate) < 0 Then
                     MsgBox("供用開始日が処理年度をこえています。", MsgBoxStyle.Critical, "資産登録")
                     ' エラー個所を選択(全選択)
                     With txtKyouyouYear

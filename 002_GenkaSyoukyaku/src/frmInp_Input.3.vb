@@ -146,8 +146,8 @@ Partial Friend Class frmInp_Input
 
         ' &H8000000F is an OLE system colour value, so the panels follow the Windows button-face
         ' colour.
-        Frame1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        Panel1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        Frame1.BackColor = System.Drawing.SystemColors.Control
+        Panel1.BackColor = System.Drawing.SystemColors.Control
 
         '高さを統一する（コンボボックスの高さ）
         Label13.Height = cmbKeirikubun.Height

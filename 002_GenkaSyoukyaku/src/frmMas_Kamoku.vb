@@ -238,7 +238,7 @@ Friend Class frmMas_Kamoku
         ' The code box is disabled again after TextMask(True) so an existing row keeps its loaded
         ' code. lblOldCode holds that code for comparison in comEntery_Click.
         txtCode.Enabled = False
-        txtCode.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        txtCode.BackColor = System.Drawing.SystemColors.Control
         comAddNew.Enabled = False
         EditMode = True '編集MODE
     End Sub
@@ -767,30 +767,30 @@ Friend Class frmMas_Kamoku
             cmbShisanType.Enabled = False
             ' The &H80000005 background is used for editable fields and &H8000000F for locked ones
             ' throughout this form.
-            cmbShisanType.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            cmbShisanType.BackColor = System.Drawing.SystemColors.Control
             txtCode.Enabled = True
-            txtCode.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            txtCode.BackColor = System.Drawing.SystemColors.Window
             txtViewTitle.Enabled = True
-            txtViewTitle.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            txtViewTitle.BackColor = System.Drawing.SystemColors.Window
             comDelete.Enabled = True
             comEntery.Enabled = True
             comCancel.Enabled = True
             chkUse.Enabled = True
             cmbType.Enabled = True
-            cmbType.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            cmbType.BackColor = System.Drawing.SystemColors.Window
         Else
             cmbShisanType.Enabled = True
-            cmbShisanType.BackColor = System.Drawing.ColorTranslator.FromOle(&H80000005)
+            cmbShisanType.BackColor = System.Drawing.SystemColors.Window
             txtCode.Enabled = False
-            txtCode.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            txtCode.BackColor = System.Drawing.SystemColors.Control
             txtViewTitle.Enabled = False
-            txtViewTitle.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            txtViewTitle.BackColor = System.Drawing.SystemColors.Control
             comDelete.Enabled = False
             comEntery.Enabled = False
             comCancel.Enabled = False
             chkUse.Enabled = False
             cmbType.Enabled = False
-            cmbType.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+            cmbType.BackColor = System.Drawing.SystemColors.Control
             cmbType.SelectedIndex = -1
         End If
     End Sub

@@ -111,7 +111,7 @@ Friend Class frmMent_ZaimuData
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 
         ' Every close of this form returns to the main sub-menu.
-        SubMenuMode = ModeOfSubMenu.ModeMain
+        SubMenuMode = enumSubMenuMode.Maintenance
         frmSubMenu.MdiParent = MDIForm
         frmSubMenu.Show()
 

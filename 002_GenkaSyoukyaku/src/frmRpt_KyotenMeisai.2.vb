@@ -52,18 +52,18 @@ Partial Public Class frmRpt_KyotenMeisai
         LabelStatus.Text = ""
 
         ' An OLE system-colour value, so both panels take their colour from the Windows settings.
-        PanelDate_0.BackColor = Drawing.ColorTranslator.FromOle(&H8000000F)
-        PanelDate_1.BackColor = Drawing.ColorTranslator.FromOle(&H8000000F)
+        PanelDate_0.BackColor = Drawing.SystemColors.Control
+        PanelDate_1.BackColor = Drawing.SystemColors.Control
 
         If YearInputMode = 0 Then
             _lblYear_0.Text = OperateYear
             ' The period ends in the following year, for example OperateYear 2023 shows 2024 here.
-            _lblYear_1.Text = VB.Year(VB.DateAdd(VB.DateInterval.Year, 1, OperateYear & "/1/1"))
+            _lblYear_1.Text = VB.Year(VB.DateAdd(VB.DateInterval.Year, 1, CDate(OperateYear & "/1/1")))
         ElseIf YearInputMode = 1 Then
 
             ' Mode 1 shows the year in Japanese era form through the "ge" format.
             _lblYear_0.Text = VB6.Format(OperateYear & "/1/1", "ge", VB.FirstDayOfWeek.Sunday, VB.FirstWeekOfYear.Jan1)
-            _lblYear_1.Text = VB6.Format(VB.DateAdd(VB.DateInterval.Year, 1, OperateYear & "/1/1"), "ge", VB.FirstDayOfWeek.Sunday, VB.FirstWeekOfYear.Jan1)
+            _lblYear_1.Text = VB6.Format(VB.DateAdd(VB.DateInterval.Year, 1, CDate(OperateYear & "/1/1")), "ge", VB.FirstDayOfWeek.Sunday, VB.FirstWeekOfYear.Jan1)
 
         End If
         _lblMonth_0.Text = HeadMonth

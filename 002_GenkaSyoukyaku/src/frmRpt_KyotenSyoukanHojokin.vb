@@ -421,4 +421,7 @@ Public Class frmRpt_KyotenSyoukanHojokin
         End If
 
     End Sub
+    ' Bare declaration until the reports issue writes it.
+    Private Sub DataGridViewCurrency_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    End Sub
 End Class

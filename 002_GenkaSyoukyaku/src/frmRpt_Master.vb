@@ -1021,8 +1021,8 @@ Friend Class frmRpt_Master
             comPrint.Enabled = False
         End If
 
-        PanelDate_0.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
-        PanelDate_1.BackColor = System.Drawing.ColorTranslator.FromOle(&H8000000F)
+        PanelDate_0.BackColor = System.Drawing.SystemColors.Control
+        PanelDate_1.BackColor = System.Drawing.SystemColors.Control
 
         ' Mode 0 shows OperateYear and the next year, e.g. 2012 and 2013. Mode 1 shows both years
         ' in era form. The end year is always one after the start.

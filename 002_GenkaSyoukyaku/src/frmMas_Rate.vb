@@ -1,0 +1,4 @@
+' Bare declaration until its issue writes this screen.
+Friend Class frmMas_Rate
+    Inherits System.Windows.Forms.Form
+End Class
