@@ -162,8 +162,9 @@ Namespace Global.ADODB
 
         Public Sub Open(Source As Object, ActiveConnection As Connection, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly, Optional LockType As LockTypeEnum = LockTypeEnum.adLockReadOnly, Optional Options As Integer = -1)
             Close()
+            _readOnly = (LockType = LockTypeEnum.adLockReadOnly)
             Dim sql = Jet.Translate(CStr(Source))
-            Dim table = Jet.SingleTable(sql)
+            Dim table = If(_readOnly, Nothing, Jet.SingleTable(sql))
             If table IsNot Nothing AndAlso ActiveConnection.Query("SELECT 1 FROM sqlite_master WHERE type = 'table' AND name = @p0 COLLATE NOCASE", table).Count > 0 Then
                 _table = table
                 sql = Regex.Replace(sql, "^\s*SELECT\b", "SELECT _ROWID_,", RegexOptions.IgnoreCase)
@@ -183,7 +184,6 @@ Namespace Global.ADODB
                 End While
             End Using
             _connection = ActiveConnection
-            _readOnly = (LockType = LockTypeEnum.adLockReadOnly)
             _view = New List(Of Row)(_rows)
         End Sub
 
