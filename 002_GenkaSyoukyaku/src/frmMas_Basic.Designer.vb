@@ -387,7 +387,7 @@
     Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
     Me.BackColor = System.Drawing.SystemColors.Control
-    Me.ClientSize = New System.Drawing.Size(529, 410)
+    Me.ClientSize = New System.Drawing.Size(529, 440)
     Me.ControlBox = False
     Me.Controls.Add(Me.Frame1)
     Me.Controls.Add(Me.Frame2)

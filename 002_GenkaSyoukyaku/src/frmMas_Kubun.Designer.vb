@@ -196,7 +196,7 @@
     Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
     Me.BackColor = System.Drawing.SystemColors.Control
-    Me.ClientSize = New System.Drawing.Size(580, 430)
+    Me.ClientSize = New System.Drawing.Size(580, 460)
     Me.ControlBox = False
     Me.Controls.Add(Me.MSFlexGrid1)
     Me.Controls.Add(Me.Frame1)

@@ -47,9 +47,10 @@
     '
     'MSFlexGrid1
     '
+    Me.MSFlexGrid1.Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
     Me.MSFlexGrid1.Location = New System.Drawing.Point(12, 12)
     Me.MSFlexGrid1.Name = "MSFlexGrid1"
-    Me.MSFlexGrid1.Size = New System.Drawing.Size(776, 420)
+    Me.MSFlexGrid1.Size = New System.Drawing.Size(556, 300)
     Me.MSFlexGrid1.TabIndex = 0
     Me.MSFlexGrid1.Cols = 10
     Me.MSFlexGrid1.FixedCols = 1
@@ -62,9 +63,9 @@
     Me.Frame1.Controls.Add(Me.lblRateName)
     Me.Frame1.Controls.Add(Me._Label1_2)
     Me.Frame1.Controls.Add(Me.txtRate)
-    Me.Frame1.Location = New System.Drawing.Point(12, 440)
+    Me.Frame1.Location = New System.Drawing.Point(12, 318)
     Me.Frame1.Name = "Frame1"
-    Me.Frame1.Size = New System.Drawing.Size(520, 58)
+    Me.Frame1.Size = New System.Drawing.Size(556, 58)
     Me.Frame1.TabIndex = 1
     Me.Frame1.TabStop = False
     Me.Frame1.Text = "償却率の修正（一覧の値をクリックしてください）"
@@ -96,7 +97,7 @@
     Me._Label1_1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
     Me._Label1_1.Location = New System.Drawing.Point(142, 24)
     Me._Label1_1.Name = "_Label1_1"
-    Me._Label1_1.Size = New System.Drawing.Size(60, 20)
+    Me._Label1_1.Size = New System.Drawing.Size(50, 20)
     Me._Label1_1.TabIndex = 12
     Me._Label1_1.Text = "項目"
     Me._Label1_1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -105,9 +106,9 @@
     '
     Me.lblRateName.BackColor = System.Drawing.SystemColors.Window
     Me.lblRateName.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
-    Me.lblRateName.Location = New System.Drawing.Point(204, 24)
+    Me.lblRateName.Location = New System.Drawing.Point(194, 24)
     Me.lblRateName.Name = "lblRateName"
-    Me.lblRateName.Size = New System.Drawing.Size(160, 20)
+    Me.lblRateName.Size = New System.Drawing.Size(170, 20)
     Me.lblRateName.TabIndex = 13
     Me.lblRateName.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
     '
@@ -137,7 +138,7 @@
     Me.comEntery.BackColor = System.Drawing.SystemColors.Control
     Me.comEntery.Image = CType(resources.GetObject("comEntery.Image"), System.Drawing.Image)
     Me.comEntery.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-    Me.comEntery.Location = New System.Drawing.Point(562, 450)
+    Me.comEntery.Location = New System.Drawing.Point(342, 384)
     Me.comEntery.Name = "comEntery"
     Me.comEntery.Size = New System.Drawing.Size(106, 43)
     Me.comEntery.TabIndex = 2
@@ -150,7 +151,7 @@
     Me.comClose.BackColor = System.Drawing.SystemColors.Control
     Me.comClose.Image = CType(resources.GetObject("comClose.Image"), System.Drawing.Image)
     Me.comClose.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-    Me.comClose.Location = New System.Drawing.Point(682, 450)
+    Me.comClose.Location = New System.Drawing.Point(462, 384)
     Me.comClose.Name = "comClose"
     Me.comClose.Size = New System.Drawing.Size(106, 43)
     Me.comClose.TabIndex = 3
@@ -164,7 +165,7 @@
     Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
     Me.BackColor = System.Drawing.SystemColors.Control
-    Me.ClientSize = New System.Drawing.Size(800, 508)
+    Me.ClientSize = New System.Drawing.Size(580, 466)
     Me.ControlBox = False
     Me.Controls.Add(Me.MSFlexGrid1)
     Me.Controls.Add(Me.Frame1)

@@ -12,8 +12,8 @@ Friend Class frmMas_Rate
   ''' exist only with the 2012 revision (Kaitei201204).
   ''' </summary>
   Private ReadOnly RateField() As String = {"定額法", "定率法", "新定額法（償却率）", "新定率法（償却率）", "新定率法（改定償却率）", "新定率法（保証率）", "新定率H24(償却率)", "新定率H24(改定償却率)", "新定率H24(保証率)"}
-  Private ReadOnly RateTitle() As String = {"旧定額法", "旧定率法", "定額法", "定率法250", "定率法250", "定率法250", "定率法200", "定率法200", "定率法200"}
-  Private ReadOnly RateKind() As String = {"償却率", "償却率", "償却率", "償却率", "改定償却率", "保証率", "償却率", "改定償却率", "保証率"}
+  Private ReadOnly RateTitle() As String = {"旧定額法", "旧定率法", "定額法", "定率250%", "定率250%", "定率250%", "定率200%", "定率200%", "定率200%"}
+  Private ReadOnly RateKind() As String = {"償却率", "償却率", "償却率", "償却率", "改定率", "保証率", "償却率", "改定率", "保証率"}
   Private RateCol As Integer
 
   Private Sub comClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comClose.Click
@@ -27,11 +27,11 @@ Friend Class frmMas_Rate
       ' Two caption rows: the method, then the kind of rate.
       .FixedRows = 2
       .RowHeight(-1) = 300
-      .ColWidth(0) = 900
+      .ColWidth(0) = 480
       .set_TextMatrix(0, 0, "耐用")
       .set_TextMatrix(1, 0, "年数")
       For Col As Integer = 1 To .Cols - 1
-        .ColWidth(Col) = 1150
+        .ColWidth(Col) = 825
         .set_TextMatrix(0, Col, RateTitle(Col - 1))
         .set_TextMatrix(1, Col, RateKind(Col - 1))
       Next
