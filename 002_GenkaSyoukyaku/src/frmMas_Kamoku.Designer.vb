@@ -645,6 +645,8 @@ Partial Class frmMas_Kamoku
         Me.MSFlexGrid1.Name = "MSFlexGrid1"
         Me.MSFlexGrid1.OcxState = CType(resources.GetObject("MSFlexGrid1.OcxState"), System.Windows.Forms.AxHost.State)
         Me.MSFlexGrid1.Size = New System.Drawing.Size(260, 540)
+        Me.MSFlexGrid1.Rows = 4
+        Me.MSFlexGrid1.Cols = 5
         Me.MSFlexGrid1.TabIndex = 0
         '
         'frmMas_Kamoku

@@ -706,13 +706,13 @@ Friend Class frmMas_Kamoku
         ' TextMask(False) also sets cmbType.SelectedIndex to -1, so no class stays preselected
         ' after load.
         Call TextMask(False)
-        With MDIFormMain.StatusBar1
+        With MDIForm.StatusBar1
             ' The status bar is split 80/20 of the form width.
             .Items(0).Width = TwipsToPixelsX(PixelsToTwipsX(Me.Width) * 0.8)
             .Items(1).Width = TwipsToPixelsX(PixelsToTwipsX(Me.Width) * (1 - 0.8))
             .Items(0).Text = "資産の種類を選択後、新規ボタンをクリックします。"
         End With
-        MDIFormMain.PanelBottuns.Enabled = False '新規ボタンを押してくれ
+        MDIForm.PanelBottuns.Enabled = False '新規ボタンを押してくれ
         FormLoadNow = False
     End Sub
 
@@ -818,9 +818,10 @@ Friend Class frmMas_Kamoku
                 'RecordCountメソッドで正確なレコ−ド数を事前に確認する
                 RS_Kamoku.MoveLast()
                 RS_Kamoku.MoveFirst()
-                ReDim Code(RS_Kamoku.RecordCount)
+                ReDim Code(RS_Kamoku.RecordCount - 1)
                 For I = 0 To UBound(Code)
                     Code(I) = RS_Kamoku.Fields("Code").Value
+                    RS_Kamoku.MoveNext()
                 Next
             End If
         Finally
@@ -854,6 +855,7 @@ Friend Class frmMas_Kamoku
                     For I = 0 To UBound(Code)
                         RS_KubunInfo.Filter = "科目Code = " & Code(I)
                         If RS_KubunInfo.EOF Then
+                            RS_Kubun.MoveFirst()
                             Do
                                 RS_KubunInfo.AddNew()
                                 RS_KubunInfo.Fields("経理区分").Value = RS_Kubun.Fields("Code").Value
@@ -931,7 +933,7 @@ Friend Class frmMas_Kamoku
     End Sub
 
     Private Sub txtCode_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCode.Enter
-        MDIFormMain.StatusBar1.Items(1).Text = "小数点の使用にて科目の挿入が可能です。"
+        MDIForm.StatusBar1.Items(1).Text = "小数点の使用にて科目の挿入が可能です。"
     End Sub
 
 

@@ -85,6 +85,7 @@
 		Me.MSFlexGrid1.Name = "MSFlexGrid1"
 		Me.MSFlexGrid1.OcxState = CType(resources.GetObject("MSFlexGrid1.OcxState"), System.Windows.Forms.AxHost.State)
 		Me.MSFlexGrid1.Size = New System.Drawing.Size(589, 424)
+		Me.MSFlexGrid1.Cols = 6
 		Me.MSFlexGrid1.TabIndex = 1
 		'
 		'Image1

@@ -383,7 +383,7 @@ Friend Class frmMas_KisyuZan
         sb.AppendLine("  RPT_管理台帳")
         ' Parent rows take their codes from this join on 科目コード_1. Child rows take theirs from 数量
         ' and 耐用年数.
-        sb.AppendLine("  LEFT JOIN M_区分情報 ON RPT_管理台帳.科目コード_1 = M_区分情報.科目Code")
+        sb.AppendLine("  LEFT JOIN M_区分情報 ON RPT_管理台帳.科目コード_1 = M_区分情報.科目Code AND M_区分情報.経理区分 = 0")
         sb.AppendLine("ORDER BY")
         sb.AppendLine("  資産コード,")
         sb.AppendLine("  名称コード_1")

@@ -152,7 +152,7 @@ Public Class frmMas_Kyoten
         _sql.AppendLine("      拠点ID = " & _result.ToString)
         _sql.AppendLine("    ) AS MEISAI ON M_区分.Code = MEISAI.区分ID")
         _sql.AppendLine("WHERE")
-        _sql.AppendLine("  M_拠点区分明細.区分ID IS NULL")
+        _sql.AppendLine("  MEISAI.区分ID IS NULL")
         _sql.AppendLine("ORDER BY")
         _sql.AppendLine("  M_区分.Code")
 
@@ -827,6 +827,7 @@ Public Class frmMas_Kyoten
             Finally
                 _rec.Close()
             End Try
+            _result = Me.ComboBoxKyoten.SelectedIndex
         Catch ex As Exception
             MessageBox.Show(Me, "拠点の登録に失敗しました。", "拠点区分", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
