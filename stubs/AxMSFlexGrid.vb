@@ -241,6 +241,9 @@ Namespace Global.AxMSFlexGridLib
             End Set
         End Property
 
+        ''' <summary>Background of the fixed rows and columns.</summary>
+        Public Property BackColorFixed As Color = SystemColors.Control
+
         Public Property CellBackColor As Color
             Get
                 Dim c As Color = CellAt(_row, _col).BackColor
@@ -625,7 +628,7 @@ Namespace Global.AxMSFlexGridLib
             Dim isFixed As Boolean = r < FixedRows OrElse c < FixedCols
             Dim back As Color, fore As Color
             If isFixed Then
-                back = If(cell.BackColor.IsEmpty, SystemColors.Control, cell.BackColor)
+                back = If(cell.BackColor.IsEmpty, BackColorFixed, cell.BackColor)
                 fore = If(cell.ForeColor.IsEmpty, SystemColors.ControlText, cell.ForeColor)
             ElseIf IsSelected(r, c) Then
                 back = SystemColors.Highlight

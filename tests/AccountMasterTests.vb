@@ -99,7 +99,7 @@ Public Class AccountMasterTests
     End Sub
 
     <Fact>
-    Public Sub AccountsAndSubAccountAreAddedMovedAndDeleted()
+    Public Sub AccountsAndSubAccountAreAddedMovedEditedAndDeleted()
         Dim f = Open(Of frmMas_Kamoku)()
         AddAccount(f, 0, "10", "建物")
         AddAccount(f, 0, "11", "土地")
@@ -118,13 +118,17 @@ Public Class AccountMasterTests
         f._comUpDown_0.PerformClick()
         Assert.Equal("基本財産,土地,建物,本館,その他の固定資産(有形固定資産),車輌運搬具", Names(f.MSFlexGrid1))
         Assert.Equal(2L, CLng(Scalar("SELECT 名称コード FROM M_科目 WHERE Code = 10")))
+        f.MSFlexGrid1.Row = RowOf(f.MSFlexGrid1, "20")
+        f.txtViewTitle.Text = "車両運搬具"
+        f.comEntery.PerformClick()
+        Assert.Equal("車両運搬具", Scalar("SELECT 表示名称 FROM M_科目 WHERE Code = 20"))
         Exec("INSERT INTO M_区分情報 (経理区分, 科目Code) VALUES (0, 10)")
         f.MSFlexGrid1.Row = RowOf(f.MSFlexGrid1, "10")
         Using answers As New MsgBoxAnswers("Yes")
             f.comDelete.PerformClick()
             Assert.Equal({"科目設定:建物 を削除します。よろしいですか？"}, answers.Shown)
         End Using
-        Assert.Equal("基本財産,土地,その他の固定資産(有形固定資産),車輌運搬具", Names(f.MSFlexGrid1))
+        Assert.Equal("基本財産,土地,その他の固定資産(有形固定資産),車両運搬具", Names(f.MSFlexGrid1))
         Assert.Equal("11,20", CStr(Scalar("SELECT group_concat(Code) FROM (SELECT Code FROM M_科目 ORDER BY Code)")))
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM M_区分情報")))
     End Sub

@@ -222,6 +222,8 @@ Partial Class frmMas_Kyoten
         Me.MSFlexGridNoneKyotenService.Name = "MSFlexGridNoneKyotenService"
         Me.MSFlexGridNoneKyotenService.OcxState = CType(resources.GetObject("MSFlexGridNoneKyotenService.OcxState"), System.Windows.Forms.AxHost.State)
         Me.MSFlexGridNoneKyotenService.Size = New System.Drawing.Size(267, 413)
+        Me.MSFlexGridNoneKyotenService.FixedCols = 0
+        Me.MSFlexGridNoneKyotenService.BackColorFixed = System.Drawing.Color.Navy
         Me.MSFlexGridNoneKyotenService.TabIndex = 1
         '
         'Panel7
@@ -311,6 +313,8 @@ Partial Class frmMas_Kyoten
         Me.MSFlexGridKyotenService.Name = "MSFlexGridKyotenService"
         Me.MSFlexGridKyotenService.OcxState = CType(resources.GetObject("MSFlexGridKyotenService.OcxState"), System.Windows.Forms.AxHost.State)
         Me.MSFlexGridKyotenService.Size = New System.Drawing.Size(318, 413)
+        Me.MSFlexGridKyotenService.FixedCols = 0
+        Me.MSFlexGridKyotenService.BackColorFixed = System.Drawing.Color.Navy
         Me.MSFlexGridKyotenService.TabIndex = 1
         '
         'Panel5
