@@ -320,6 +320,9 @@ Namespace Global.ADODB
                 If i < 0 AndAlso key.Contains(".") Then
                     key = key.Substring(key.LastIndexOf("."c) + 1)
                     i = _names.FindIndex(Function(n) Jet.Key(n) = key)
+                ElseIf i < 0 AndAlso _names.Where(Function(n) Jet.Key(n).EndsWith("." & key)).Count = 1 Then
+                    ' Jet names a column "A.B" of a saved query plain "B" where the statement holds it once.
+                    i = _names.FindIndex(Function(n) Jet.Key(n).EndsWith("." & key))
                 End If
                 If i >= 0 Then Return i
             ElseIf IsNumeric(index) AndAlso CInt(index) >= 0 AndAlso CInt(index) < _names.Count Then

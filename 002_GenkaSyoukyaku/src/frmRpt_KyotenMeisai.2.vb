@@ -80,7 +80,7 @@ Partial Public Class frmRpt_KyotenMeisai
 
         Call CenteringForm(Me)
         ' Main panel buttons stay disabled while this report is open.
-        MDIFormMain.PanelBottuns.Enabled = False
+        MDIForm.PanelBottuns.Enabled = False
     End Sub
 #Region "拠点コンボ"
 

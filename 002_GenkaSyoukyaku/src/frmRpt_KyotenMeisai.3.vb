@@ -246,5 +246,118 @@ Partial Public Class frmRpt_KyotenMeisai
 
     End Sub
 
+    ''' <summary>
+    ''' Adds the opening balances of the subject's assets acquired before HeadDate, and this year's and
+    ''' the earlier accumulated depreciation of the assets still held, to each category's totals and to
+    ''' the overall totals. Assets disposed within the period count in the opening balance only.
+    ''' </summary>
+    Private Sub GetKisyuZan(ByVal KubunCode As Integer, ByRef Syukei As stKyotenKeiriKubun)
+
+        Dim strFilter As String
+        Dim i As Integer
+        Dim KeiriNo As Integer
+        Dim KeiriKubun As stKeiriKubun
+        Dim KeiriShisanKingaku As stKeiriShisanKingaku
+        Dim SQL As New System.Text.StringBuilder
+        Dim rs As New ADODB.Recordset
+
+        SQL.AppendLine("SELECT")
+        SQL.AppendLine("  IIF(区分 = 1, 科目コード, 集計先コード) AS 式Code,")
+        SQL.AppendLine("  M_資産.経理区分,")
+        SQL.AppendLine("  M_区分.区分名 AS 経理区分名,")
+        SQL.AppendLine("  M_資産.取得年月日,")
+        SQL.AppendLine("  M_資産.除売済み,")
+        SQL.AppendLine("  M_増減履歴.減少処理日,")
+        SQL.AppendLine("  M_資産.期首残高,")
+        SQL.AppendLine("  M_資産.補助金期首残,")
+        SQL.AppendLine("  M_資産.当期償却費,")
+        SQL.AppendLine("  M_資産.補助金当期償却費,")
+        SQL.AppendLine("  M_資産.減価償却費,")
+        SQL.AppendLine("  M_資産.補助金償却費")
+        SQL.AppendLine("FROM")
+        SQL.AppendLine("  ((M_資産")
+        SQL.AppendLine("  INNER JOIN M_科目 ON M_資産.科目コード = M_科目.Code)")
+        SQL.AppendLine("  INNER JOIN M_区分 ON M_資産.経理区分 = M_区分.Code)")
+        SQL.AppendLine("  LEFT JOIN M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        rs.Open(SQL.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+
+        strFilter = ""
+        For i = 0 To Syukei.KeiriKubun.Count - 1
+            KeiriKubun = DirectCast(Syukei.KeiriKubun.Item(i), stKeiriKubun)
+
+            If i = 0 Then
+                strFilter = "(式Code = " & KubunCode.ToString & " AND 経理区分 = " & KeiriKubun.KeiriID.ToString & ")"
+            Else
+                strFilter = strFilter & " OR (式Code = " & KubunCode.ToString & " AND 経理区分 = " & KeiriKubun.KeiriID.ToString & ")"
+            End If
+        Next i
+
+        Try
+            '// フィルター設定
+            rs.Filter = strFilter
+
+            Do Until rs.EOF
+                Dim Jyobai As Boolean = CBool(rs.Fields("除売済み").Value)
+                '期中に除売却した資産と保有中の資産
+                If Not Jyobai OrElse (IsDate(rs.Fields("減少処理日").Value) AndAlso CDate(rs.Fields("減少処理日").Value) >= HeadDate AndAlso CDate(rs.Fields("減少処理日").Value) <= LastDate) Then
+                    KeiriNo = GetKeiriKubunNo(CInt(rs.Fields("経理区分").Value))
+                    If KeiriNo >= 0 Then
+                        KeiriShisanKingaku = DirectCast(KeiriShisanKingakuList(KeiriNo), stKeiriShisanKingaku)
+                    Else
+                        KeiriShisanKingaku = New stKeiriShisanKingaku
+                        KeiriShisanKingaku.KeiriID = CInt(rs.Fields("経理区分").Value)
+                        KeiriShisanKingaku.KeiriName = rs.Fields("経理区分名").Value.ToString()
+                    End If
+
+                    AddKisyuZan(KeiriShisanKingaku.Shisan, rs, Jyobai)
+                    AddKisyuZan(ShisanKingaku, rs, Jyobai)
+
+                    If KeiriNo >= 0 Then
+                        KeiriShisanKingakuList.Item(KeiriNo) = KeiriShisanKingaku
+                    Else
+                        KeiriShisanKingakuList.Add(KeiriShisanKingaku)
+                    End If
+                End If
+                rs.MoveNext()
+            Loop
+        Finally
+            rs.Close()
+        End Try
+
+    End Sub
+
+    Private Sub AddKisyuZan(ByRef Kingaku As stKingaku, ByVal rs As ADODB.Recordset, ByVal Jyobai As Boolean)
+        Dim Value As Func(Of String, Decimal) = Function(name) If(IsDBNull(rs.Fields(name).Value), 0D, CDec(rs.Fields(name).Value))
+
+        '期首帳簿価額は期首より前に取得した資産
+        If CDate(rs.Fields("取得年月日").Value) < HeadDate Then
+            Kingaku.KisyuChouboGaku += Value("期首残高")
+            Kingaku.KisyuChouboGaku_Hojokin += Value("補助金期首残")
+        End If
+        '除売却した資産の当期償却額は減少額の側で集計する
+        If Not Jyobai Then
+            Kingaku.ToukiSyoukyakuGaku += Value("当期償却費")
+            Kingaku.ToukiSyoukyakuGaku_Hojokin += Value("補助金当期償却費")
+            Kingaku.GenkaSyoukyakuGaku += Value("減価償却費")
+            Kingaku.GenkaSyoukyakuGaku_Hojokin += Value("補助金償却費")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds up every amount of the given totals, field by field.
+    ''' </summary>
+    Private Function SumShisanVariable(ByVal ParamArray Kingaku() As stKingaku) As stKingaku
+        Dim Sum As ValueType = New stKingaku
+
+        For Each Field As Reflection.FieldInfo In GetType(stKingaku).GetFields()
+            Dim Total As Decimal = 0
+            For Each k As stKingaku In Kingaku
+                Total += CDec(Field.GetValue(k))
+            Next
+            Field.SetValue(Sum, Total)
+        Next
+
+        Return DirectCast(Sum, stKingaku)
+    End Function
 
 End Class

@@ -240,7 +240,7 @@ Partial Public Class frmRpt_KyotenMeisai
 						Cnt += 1
 					End If
 
-					If CheckShisan(RS.Fields("Code").Value, stSyukeiKeiri) Then
+					If CheckShisan(CInt(RS.Fields("Code").Value), stSyukeiKeiri) Then
 
 						' The per-category amounts are reset here so that the previous category's
 						' figures are not carried into this one.

@@ -83,6 +83,17 @@ Partial Public Class frmRpt_KyotenMeisai
         Public Shisan As stKingaku '資産金額
     End Structure
 
+    ''' <summary>
+    ''' Orders stKeiriShisanKingaku entries by category ID.
+    ''' </summary>
+    Private Class listCompare
+        Implements IComparer
+
+        Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
+            Return DirectCast(x, stKeiriShisanKingaku).KeiriID.CompareTo(DirectCast(y, stKeiriShisanKingaku).KeiriID)
+        End Function
+    End Class
+
 #End Region
 
 #Region "ワークシート制御メソッド"
@@ -126,6 +137,98 @@ Partial Public Class frmRpt_KyotenMeisai
         ' The report's error number after all cell writes is returned for the caller to check.
         Meisai_NextPage = XLSReport.ErrorNo
     End Function
+
+    '明細書の列（印刷位置, RPT_集計表の項目）
+    Private ReadOnly MeisaiMarker() As String = {"期首帳簿価額", "当期増加額", "当期減価償却額", "当期減少額", "期末帳簿価額", "減価償却累計額", "期末取得原価"}
+    Private ReadOnly MeisaiField() As String = {"期首残高", "期首補助金残高", "増加額", "増加補助金額", "当期償却費", "補助金当期償却費", "減少額", "減少補助金額", "期末残高", "期末補助金残高", "償却累計", "償却累計補助金", "帳簿価額", "補助金帳簿価額"}
+    Private Const MeisaiLines As Integer = 40
+
+    ''' <summary>
+    ''' Prints the site's RPT_集計表 rows, one line each, 40 lines a page. With CheckBoxSyoukanHojokin
+    ''' ticked, the future 償還補助金 line (as negative subsidy amounts) and the total less it follow.
+    ''' </summary>
+    Private Sub Meisai_XLSPrint(ByVal StartDate As Date, ByVal EndDate As Date, ByVal NoneServiceKubun As Boolean)
+        Dim RS As New Recordset
+        Dim XLSReport As New XlsReport
+        Dim PreviewForm As PPLib.frmPreview
+        Dim PageCount As Integer = 1
+        Dim Row As Integer = 0
+        Dim i As Integer
+        Dim Gokei(13) As Decimal
+        Dim Syoukan(13) As Decimal
+
+        RS.Open("SELECT * FROM RPT_集計表 ORDER BY ID", DB, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        RS.Filter = "拠点ID = " & VB6.GetItemData(ComboBoxKyotenKubun, ComboBoxKyotenKubun.SelectedIndex).ToString
+        Try
+            XLSReport.FileName = ReportDirectory & "\固定資産明細書.XLT"
+            PreviewForm = New PPLib.frmPreview
+            PreviewForm.WindowState = System.Windows.Forms.FormWindowState.Maximized
+            PreviewForm.ViewerControl1.Clear()
+            PreviewForm.DocumentTitle = Me.Text
+
+            XLSReport.Report.Start()
+            XLSReport.Report.File()
+            Meisai_NextPage(XLSReport, RS, PageCount, StartDate, EndDate, NoneServiceKubun)
+
+            Do Until RS.EOF
+                If Row >= MeisaiLines Then
+                    XLSReport.Page.End()
+                    PageCount += 1
+                    Meisai_NextPage(XLSReport, RS, PageCount, StartDate, EndDate, NoneServiceKubun)
+                    Row = 0
+                End If
+
+                XLSReport.Cell("**種類名称", 0, Row).Value = RS.Fields("種類名称").Value.ToString
+                For i = 0 To MeisaiField.Length - 1
+                    If Not IsDBNull(RS.Fields(MeisaiField(i)).Value) Then
+                        MeisaiKingaku(XLSReport, i, Row, CDec(RS.Fields(MeisaiField(i)).Value))
+                        '資産の種類ごとの計（名称コード 99）の合計が拠点の合計
+                        If RS.Fields("名称コード").Value = 99 Then Gokei(i) += CDec(RS.Fields(MeisaiField(i)).Value)
+                    End If
+                Next
+                Row += 1
+                RS.MoveNext()
+            Loop
+
+            '将来入金予定の償還補助金（国庫補助金等の期首・増加・減少・期末から差し引く）
+            If CheckBoxSyoukanHojokin.Checked Then
+                Syoukan(1) = -SyoukanHojokin.KisyuKingaku
+                Syoukan(3) = -SyoukanHojokin.ToukiZouka
+                Syoukan(7) = -SyoukanHojokin.ToukiGensyou
+                Syoukan(9) = -SyoukanHojokin.KimatuKingaku
+                If Row + 2 > MeisaiLines Then
+                    XLSReport.Page.End()
+                    PageCount += 1
+                    RS.MoveFirst()
+                    Meisai_NextPage(XLSReport, RS, PageCount, StartDate, EndDate, NoneServiceKubun)
+                    Row = 0
+                End If
+                XLSReport.Cell("**種類名称", 0, Row).Value = "将来入金予定の償還補助金の額"
+                For Each i In New Integer() {1, 3, 7, 9}
+                    MeisaiKingaku(XLSReport, i, Row, Syoukan(i))
+                Next
+                XLSReport.Cell("**種類名称", 0, Row + 1).Value = "差引"
+                For i = 0 To MeisaiField.Length - 1
+                    MeisaiKingaku(XLSReport, i, Row + 1, Gokei(i) + Syoukan(i))
+                Next
+            End If
+
+            XLSReport.Page.End()
+            XLSReport.Report.End()
+            PreviewForm.TotalPage = XLSReport.Page.TotalCount
+            PreviewForm.ViewerControl1.Document = XLSReport.Document
+            PreviewForm.ShowDialog(Me)
+        Finally
+            RS.Close()
+        End Try
+    End Sub
+
+    '金額の印刷（列番号は MeisaiField の位置。偶数が金額、奇数がうち国庫補助金等の額）
+    Private Sub MeisaiKingaku(ByVal XLSReport As XlsReport, ByVal Index As Integer, ByVal Row As Integer, ByVal Kingaku As Decimal)
+        Dim Marker As String = "**" & MeisaiMarker(Index \ 2) & If(Index Mod 2 = 1, "_補助金", "")
+        XLSReport.Cell(Marker, 0, Row).Attr.Format = "#,##0"
+        XLSReport.Cell(Marker, 0, Row).Value = Kingaku
+    End Sub
 
 #End Region
 

@@ -112,14 +112,16 @@ Public Class frmRpt_KyotenSyoukanHojokin
                 DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.KyotanName).Value = adoRs.Fields("拠点名").Value.ToString
                 ' A site with no R_償還補助金 row for this year gets NULL from every subquery. Its
                 ' amount cells are left empty rather than 0.
+                ' The editable amounts are held as text: an edited cell is parsed back to the type of
+                ' its value, and only text takes the "#,0" form that CellFormatting shows in the editor.
                 If Not IsDBNull(adoRs.Fields("期首金額").Value) Then
-                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu).Value = CDec(adoRs.Fields("期首金額").Value)
+                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu).Value = CDec(adoRs.Fields("期首金額").Value).ToString
                 End If
                 If Not IsDBNull(adoRs.Fields("当期増加額").Value) Then
-                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka).Value = CDec(adoRs.Fields("当期増加額").Value)
+                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka).Value = CDec(adoRs.Fields("当期増加額").Value).ToString
                 End If
                 If Not IsDBNull(adoRs.Fields("当期減少額").Value) Then
-                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou).Value = CDec(adoRs.Fields("当期減少額").Value)
+                    DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou).Value = CDec(adoRs.Fields("当期減少額").Value).ToString
                 End If
                 If Not IsDBNull(adoRs.Fields("期末金額").Value) Then
                     DataGridViewRow1.Cells(frmRpt_KyotenSyoukanHojokin.enumGrid.Kimatsu).Value = CDec(adoRs.Fields("期末金額").Value)
@@ -421,7 +423,14 @@ Public Class frmRpt_KyotenSyoukanHojokin
         End If
 
     End Sub
-    ' Bare declaration until the reports issue writes it.
+
+    ''' <summary>
+    ''' 金額欄は数字とカンマだけを受け付ける
+    ''' </summary>
     Private Sub DataGridViewCurrency_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        e.KeyChar = ClassShare.IsKeyCurrency(e.KeyChar)
+        If e.KeyChar = vbNullChar Then
+            e.Handled = True
+        End If
     End Sub
 End Class

@@ -1042,7 +1042,7 @@ Friend Class frmRpt_Master
         CenteringForm(Me)
 
         ' The main form's button panel is disabled while this form is open.
-        MDIFormMain.PanelBottuns.Enabled = False
+        MDIForm.PanelBottuns.Enabled = False
     End Sub
     ''' <summary>
     ''' Every close, for any reason, sets SubMenuMode to 2 and opens a new frmSubMenu as an MDI
