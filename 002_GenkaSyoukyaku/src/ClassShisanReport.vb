@@ -130,8 +130,9 @@ Friend Class ClassShisanReport
     End Function
 
     ''' <summary>
-    ''' Prints the report for the 経理区分 chosen in Combo and the period, from the template and sheet
-    ''' named Title, and shows the preview; with no asset to print, the ledger's message instead.
+    ''' Prints the report for the 経理区分 chosen in Combo and the period, from the template (and its
+    ''' sheet) named as the Owner form's caption, and shows the preview; with no asset to print, the
+    ''' ledger's message instead.
     ''' </summary>
     Public Sub Print(ByVal Owner As Form, ByVal Combo As ComboBox, ByVal StartDate As Date, ByVal EndDate As Date)
         Dim rd As New Recordset
