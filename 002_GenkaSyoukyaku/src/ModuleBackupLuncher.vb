@@ -75,7 +75,7 @@ Module ModuleBackupLuncher
         Catch ex As Exception
             Return False
         End Try
-        Return True
+        Return zipRet <> 0
     End Function
 
     'リストア
@@ -125,12 +125,12 @@ Module ModuleBackupLuncher
             If YearInputMode = 0 Then '和暦
 
                 ''Get OperateYear
-                MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & CStr(OperateYear) & "年"
+                MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & CStr(OperateYear) & "年"
 
             ElseIf YearInputMode = 1 Then '西暦
 
                 ''Get OperateYear
-                MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(CStr(OperateYear) & "/1/1", "ggge") & "年"
+                MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(CStr(OperateYear) & "/1/1", "ggge") & "年"
 
             End If
             Return 0

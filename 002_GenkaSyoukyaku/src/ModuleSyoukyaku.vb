@@ -11,9 +11,9 @@ Module ModuleSyoukyaku
         Shin_Teiritu '定率法250
         Shin_Teiritu200404 '定率法200
         Teigaku = Kyu_Teigaku
-        KyuTeiritu = Kyu_Teiritu
+        KyuTeiritu = Shin_Teiritu
         H19_teigaku = Shin_Teigaku
-        Teiritu = Shin_Teiritu
+        Teiritu = Kyu_Teiritu
         H19_teiritu = Shin_Teiritu200404
     End Enum
 

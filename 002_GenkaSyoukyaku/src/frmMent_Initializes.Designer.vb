@@ -59,6 +59,7 @@ Partial Class frmMent_Initializes
         Me.MSFlexGrid1.Location = New System.Drawing.Point(7, 35)
         Me.MSFlexGrid1.Name = "MSFlexGrid1"
         Me.MSFlexGrid1.OcxState = CType(resources.GetObject("MSFlexGrid1.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.MSFlexGrid1.Cols = 4
         Me.MSFlexGrid1.Size = New System.Drawing.Size(379, 428)
         Me.MSFlexGrid1.TabIndex = 9
         '

@@ -20,7 +20,8 @@ Friend Class frmRenew
         Dim dlg As System.Windows.Forms.SaveFileDialog
 		
         ' The last backup file name from the ini file only supplies the dialog's starting folder.
-        bkupFileName = GetiniFile("Backup", "BackupFileName", s)
+        GetiniFile("Backup", "BackupFileName", s)
+        bkupFileName = s
 
         dlg = New System.Windows.Forms.SaveFileDialog()
         Try
@@ -100,6 +101,7 @@ Friend Class frmRenew
         Dim kaisu As Integer
         Dim btnrtn As MsgBoxResult
         Dim s1 As String
+        Dim W_OldYear As Integer = OperateYear
 
         ' Without a backup in this session the dialog defaults to No.
         If (ActBackUp = False) Then
@@ -144,9 +146,9 @@ Friend Class frmRenew
                         ' BaseDate and the date window at 480 use it.
                         OperateYear = KihonRS("処理年度").Value
                         If YearInputMode = 0 Then
-                            MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & OperateYear & "年"
+                            MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & OperateYear & "年"
                         ElseIf YearInputMode = 1 Then
-                            MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(OperateYear & "/1/1", "ggge") & "年"
+                            MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(OperateYear & "/1/1", "ggge") & "年"
                         End If
 
                         KihonRS.Update()
@@ -238,8 +240,9 @@ Friend Class frmRenew
 
                                             SyoukyakuHouhou = IIf(IsDBNull(RS("計算方法").Value), 0, RS("計算方法").Value)
                                             ' Calc.UseLifeYear is shared state and is set per
-                                            ' asset before any calculation uses it.
-                                            Calc.UseLifeYear = SyoukyakuHouhou
+                                            ' asset before any calculation uses it; 計算方法 0
+                                            ' (by rate) is UseLifeYear 1, as on the input screen.
+                                            Calc.UseLifeYear = 1 - SyoukyakuHouhou
                                             If (W_Shutokukakaku > 0) Then
                                                 ' Subsidy ratio of cost, e.g. 200,000 / 1,000,000 =
                                                 ' 0.2; a cost of 0 or less gives 0 instead of
@@ -342,7 +345,7 @@ Friend Class frmRenew
                                             If W_SiyoTuki <= 24 Then
                                                 If W_Kyumin <> 0 And W_ZenkiKizanUriageSugaku = 0 Then
                                                     RS("期首残高").Value = W_Shutokukakaku
-                                                    RS("補助金期首残").Value = W_Hojokinritu
+                                                    RS("補助金期首残").Value = W_Hojokinritu * W_Shutokukakaku
 
                                                 Else
 
@@ -516,9 +519,11 @@ Friend Class frmRenew
                         Loop Until RS.EOF = True
                     Else
                         ' Rolling back here also undoes the processing year already written at
-                        ' 386.
+                        ' 386, and OperateYear and the title go back with it.
                         MsgBox("資産レコードがみつかりませんした。処理を中止します。", MsgBoxStyle.Critical, Me.Text)
                         DB.RollbackTrans()
+                        OperateYear = W_OldYear
+                        MDIForm.SetTitle()
                         Exit Sub
                     End If
                     ' All asset updates are committed together; a failure outside the per-asset
@@ -537,6 +542,8 @@ Friend Class frmRenew
                 Dim s2 As String
 
                 DB.RollbackTrans()
+                OperateYear = W_OldYear
+                MDIForm.SetTitle()
                 s2 = "年次更新に失敗しました。" & vbCrLf & ex.Message
                 MsgBox(s2, MsgBoxStyle.Critical, Me.Text)
 
