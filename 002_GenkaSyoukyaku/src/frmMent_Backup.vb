@@ -98,8 +98,8 @@ Public Class frmMent_Backup
                     ' so both must run under the same culture.
                     Dim 時刻 As String = 現在.ToString
                     PutiniFile("Backup", "BackupTime", 時刻)
-                    LabelBackupDateTime.Text = String.Format("{0:yyyy年MM月dd日 hh時mm分ss秒}", CDate(時刻))
-                    LabelRestoreDateTime.Text = String.Format("{0:yyyy年MM月dd日 hh時mm分ss秒}", CDate(時刻))
+                    LabelBackupDateTime.Text = String.Format("{0:yyyy年MM月dd日 HH時mm分ss秒}", CDate(時刻))
+                    LabelRestoreDateTime.Text = String.Format("{0:yyyy年MM月dd日 HH時mm分ss秒}", CDate(時刻))
 
                     LabelStatus.Text = "バックアップは終了しました。"
                     LabelStatus.ForeColor = Color.Blue
@@ -221,8 +221,8 @@ Public Class frmMent_Backup
         GetiniFile("Backup", "BackupTime", 前回バックアップ日時)
         ' A missing or unparsable time leaves both labels blank instead of throwing in CDate.
         If IsDate(前回バックアップ日時) Then
-            LabelBackupDateTime.Text = String.Format("{0:yyyy年MM月dd日 hh時mm分ss秒}", CDate(前回バックアップ日時))
-            LabelRestoreDateTime.Text = String.Format("{0:yyyy年MM月dd日 hh時mm分ss秒}", CDate(前回バックアップ日時))
+            LabelBackupDateTime.Text = String.Format("{0:yyyy年MM月dd日 HH時mm分ss秒}", CDate(前回バックアップ日時))
+            LabelRestoreDateTime.Text = String.Format("{0:yyyy年MM月dd日 HH時mm分ss秒}", CDate(前回バックアップ日時))
         Else
             LabelBackupDateTime.Text = ""
             LabelRestoreDateTime.Text = ""
