@@ -62,6 +62,26 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub ArchiveWithoutTheDbRestoresNothing()
+        Start()
+        Dim folder = Path.GetDirectoryName(mdbName)
+        Using New MsgBoxAnswers("OK")
+            Backup(folder).Close()
+        End Using
+        File.WriteAllText(Path.Combine(folder, "memo.txt"), "memo")
+        Dim zip As New ZUTL.ClassZip(Path.Combine(folder, "memo.AZ4"), New ArrayList From {Path.Combine(folder, "memo.txt")})
+        Assert.True(zip.ZipFile())
+        Exec("UPDATE M_資産 SET 名称 = '変更後'")
+        Dim f = OpenMaintenance(Of frmMent_Backup)(1)
+        f.TextBoxRestoreFileName.Text = "memo.AZ4"
+        Using answers As New MsgBoxAnswers("Yes", "OK")
+            f.comStart.PerformClick()
+            Assert.Contains(answers.Shown, Function(s) s.EndsWith("リストアに失敗しました。"))
+        End Using
+        Assert.Equal("変更後", Scalar("SELECT 名称 FROM M_資産 WHERE Code = 1"))
+    End Sub
+
+    <Fact>
     Public Sub FailedBackupIsNotReportedAsDone()
         Start()
         Using answers As New MsgBoxAnswers()

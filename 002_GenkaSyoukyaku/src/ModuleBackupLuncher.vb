@@ -91,6 +91,8 @@ Module ModuleBackupLuncher
             DB.Close()
             path = SpecialFolder(System.Environment.SpecialFolder.ApplicationData) & "\evtarex\Temp"
 
+            ' A compacted copy left by an earlier backup must not pass for the archive's file.
+            If System.IO.File.Exists(path & "\" & System.IO.Path.GetFileName(mdbName)) Then System.IO.File.Delete(path & "\" & System.IO.Path.GetFileName(mdbName))
             '書庫のファイル名をセット
             zipObj = New ZUTL.ClassUnZip(RestoreFileName, path)
 
