@@ -75,7 +75,7 @@ Module ModuleBackupLuncher
         Catch ex As Exception
             Return False
         End Try
-        Return True
+        Return zipRet <> 0
     End Function
 
     'リストア
@@ -91,6 +91,8 @@ Module ModuleBackupLuncher
             DB.Close()
             path = SpecialFolder(System.Environment.SpecialFolder.ApplicationData) & "\evtarex\Temp"
 
+            ' A compacted copy left by an earlier backup must not pass for the archive's file.
+            If System.IO.File.Exists(path & "\" & System.IO.Path.GetFileName(mdbName)) Then System.IO.File.Delete(path & "\" & System.IO.Path.GetFileName(mdbName))
             '書庫のファイル名をセット
             zipObj = New ZUTL.ClassUnZip(RestoreFileName, path)
 
@@ -125,12 +127,12 @@ Module ModuleBackupLuncher
             If YearInputMode = 0 Then '和暦
 
                 ''Get OperateYear
-                MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & CStr(OperateYear) & "年"
+                MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & CStr(OperateYear) & "年"
 
             ElseIf YearInputMode = 1 Then '西暦
 
                 ''Get OperateYear
-                MDIFormMain.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(CStr(OperateYear) & "/1/1", "ggge") & "年"
+                MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(CStr(OperateYear) & "/1/1", "ggge") & "年"
 
             End If
             Return 0
