@@ -265,6 +265,7 @@ Module STDMod1
     ''' negative offset.
     ''' </summary>
     Public Sub CenteringForm(ByVal frm As System.Windows.Forms.Form)
+        FitClientToControls(frm)
         If frm.WindowState = System.Windows.Forms.FormWindowState.Normal Then
             With ModuleApplication.GetMdiClient(MDIForm)
                 frm.Top = (.ClientRectangle.Height - frm.Height) / 2
@@ -272,6 +273,17 @@ Module STDMod1
             End With
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono scales a form's controls to its font but not the form itself, so the client area is
+    ''' widened again to hold them, keeping the left margin on the right and at the bottom.
+    ''' </summary>
+    Private Sub FitClientToControls(ByVal frm As System.Windows.Forms.Form)
+        Dim placed As List(Of System.Windows.Forms.Control) = frm.Controls.Cast(Of System.Windows.Forms.Control).Where(Function(c) c.Visible AndAlso c.Dock = System.Windows.Forms.DockStyle.None).ToList
+        If placed.Count = 0 Then Exit Sub
+        Dim margin As Integer = Math.Max(0, placed.Min(Function(c) c.Left))
+        frm.ClientSize = New System.Drawing.Size(Math.Max(frm.ClientSize.Width, placed.Max(Function(c) c.Right) + margin), Math.Max(frm.ClientSize.Height, placed.Max(Function(c) c.Bottom) + margin))
     End Sub
 
     Public Sub CenteringMDIForm(ByVal MDIForm As System.Windows.Forms.Form)
