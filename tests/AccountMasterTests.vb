@@ -6,9 +6,6 @@ Public Class AccountMasterTests
 
     Public Sub New()
         OpenNewDb()
-        ShisanType(1) = "基本財産"
-        ShisanType(2) = "その他の固定資産(有形固定資産)"
-        ShisanType(3) = "その他の固定資産(無形固定資産)"
         ShowMainForm()
     End Sub
 

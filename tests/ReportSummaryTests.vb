@@ -15,10 +15,6 @@ Public Class ReportSummaryTests
 
     Private Sub OpenData()
         OpenNewDb()
-        ' Main sets these; OpenNewDb does not.
-        ShisanType(1) = "基本財産"
-        ShisanType(2) = "その他の固定資産(有形固定資産)"
-        ShisanType(3) = "その他の固定資産(無形固定資産)"
         Exec("UPDATE M_基本情報 SET 処理年度 = 2024, 法人名 = 'テスト福祉会'")
         SetKihon()
         Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, 'デイサービス')")

@@ -22,6 +22,10 @@ Friend Module TestSupport
         Kaitei201204 = DbKaitei201204Data()
         SetKihon()
         SetRate()
+        ' Main sets these inline.
+        ShisanType = {"", "基本財産", "その他の固定資産(有形固定資産)", "その他の固定資産(無形固定資産)"}
+        ShisanGokeiType = {"", "基本財産", "その他の固定資産(有形固定資産)", "その他の固定資産(無形固定資産)", "その他の固定資産", "基本財産及びその他の固定資産"}
+        SurvivalRate = {0D, 0.1D, 0.05D, 0D, 99D}
         Return file
     End Function
 
