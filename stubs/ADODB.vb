@@ -311,6 +311,18 @@ Namespace Global.ADODB
             row.Changed.Clear()
         End Sub
 
+        ''' <summary>Deletes the current row from its table; the cursor stays on the position it had.</summary>
+        Public Sub Delete()
+            CheckUpdatable()
+            Dim row = CurrentRow()
+            If Not row.IsNew Then
+                If _table Is Nothing Then Throw New InvalidOperationException("The recordset cannot be updated: its query does not read one table.")
+                _connection.Run($"DELETE FROM {Jet.Quote(_table)} WHERE _ROWID_ = @p0", row.RowId)
+            End If
+            _rows.Remove(row)
+            _view.Remove(row)
+        End Sub
+
         ''' <summary>A field by position or by name. Names match ignoring case and width (ｶｳﾝﾄ = カウント,
         ''' １ = 1, （ = (); "Table.Column" also finds a field named Column.</summary>
         Friend Function IndexOf(index As Object) As Integer

@@ -89,7 +89,7 @@ Module ModuleApplication
         Syoukyaku1Yen = 10
         GetPrice = 11
         GetPriceHojokin = 12
-
+        ToukiSyoukyaku = 13
     End Enum
     '****************************************************
     '科目グリッド(STD_Disp_Grid)のカラム定義

@@ -112,10 +112,8 @@ Module ModuleCalc
         If SyoukyakuMode = 1 Or SyoukyakuMode = 3 Then
             SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         ElseIf SyoukyakuMode = 2 Or SyoukyakuMode = 4 Then
-            ' Arguments are positional, so GetPrice goes in as the current value, NowPrice as the
-            ' residual and RestPrice as the cost; Syutokumonth is left at 0, so there is no
-            ' proration.
-            SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(GetPrice, NowPrice, RestPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
+            ' Syutokumonth is left at 0, so there is no proration.
+            SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(NowPrice, RestPrice, GetPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         End If
         ' The yearly amount is capped at 1,800,000 before rounding.
         If SyoukyakuPrice > 1800000 Then SyoukyakuPrice = 1800000

@@ -6,7 +6,7 @@ Partial Friend Class frmInp_Input
     Inherits System.Windows.Forms.Form
 
     ' 登録ボタン
-    Private Sub comEntery_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub comEntery_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comEntery.Click
 
         ' エラーフラグ
         InputError = True
@@ -741,5 +741,54 @@ Partial Friend Class frmInp_Input
         ' Reached only when every check and the save have succeeded.
         InputError = False
 
+    End Sub
+
+    ' 閉じるボタン
+    Private Sub comClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comClose.Click
+        If InitData <> GetControlText(Me) Then
+            Select Case MsgBox("編集中の項目があります。登録をして終了しますか？", MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, Text)
+                Case MsgBoxResult.Yes
+                    ' A failed check leaves InputError set and the form open. In edit mode a
+                    ' successful save has already closed the dialog.
+                    comEntery_Click(comEntery, New System.EventArgs())
+                    If InputError Then Exit Sub
+                Case MsgBoxResult.Cancel
+                    Exit Sub
+            End Select
+        End If
+        Me.Close()
+    End Sub
+
+    ' キャンセルボタン：入力内容を開いた時の状態に戻す
+    Private Sub comCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comCancel.Click
+        If InitData = GetControlText(Me) Then Exit Sub
+        If MsgBox("入力内容を取り消しますか？", MsgBoxStyle.Question Or MsgBoxStyle.YesNo, Text) = MsgBoxResult.No Then Exit Sub
+        FormLoadNow = True
+        ClearText()
+        If OpenMode = enumOpenMode.Edit Then
+            DispData()
+        End If
+        FormLoadNow = False
+        InitData = GetControlText(Me)
+        ToukiSyoukyakuError = False
+    End Sub
+
+    ' 削除ボタン（編集モード）
+    Private Sub comDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comDelete.Click
+        If MsgBox(txtName.Text & " を削除します。よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, Text) = MsgBoxResult.No Then Exit Sub
+        Dim M_資産 As New Recordset
+        M_資産.Open("SELECT * FROM M_資産", DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockPessimistic)
+        Try
+            M_資産.Filter = "Code = " & TargetCode
+            If Not M_資産.EOF Then
+                M_資産.Delete()
+            End If
+        Finally
+            M_資産.Close()
+            M_資産 = Nothing
+        End Try
+        ' The list is redrawn on closing.
+        SaveSyoukyaku = True
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 End Class

@@ -211,6 +211,75 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
     ''' <summary>
+    ''' 編集モード：M_資産 の TargetCode の資産を画面に表示する。The check boxes are set before the
+    ''' amounts, so their handlers see the cleared amounts; the amounts are recalculated at the end.
+    ''' </summary>
+    Private Sub DispData()
+        Dim RS As New ADODB.Recordset
+        RS.Open("SELECT * FROM M_資産", DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        Try
+            RS.Filter = "Code = " & TargetCode
+            If RS.EOF Then Exit Sub
+            With RS
+                txtNumber.Text = VB6.Format(.Fields("Code").Value, "00000000")
+                SetComboBox(cmbKeirikubun, CInt(.Fields("経理区分").Value))
+                txtKamokuCode.Text = .Fields("科目コード").Value.ToString
+                lblShisanType.Text = GetTreeViewText(CInt(.Fields("科目コード").Value))
+                txtName.Text = .Fields("名称").Value.ToString
+                txtMemo.Text = .Fields("Memo").Value.ToString
+                SetDateText(.Fields("取得年月日").Value, txtYear, txtMonth, txtDay)
+                SetDateText(.Fields("供用開始日").Value, txtKyouyouYear, txtKyouyouMonth, txtKyouyouDay)
+                SetComboBox(cmbType, CInt(.Fields("分類").Value))
+                txtQty.Text = .Fields("数量").Value.ToString
+                If Not IsDBNull(.Fields("単位").Value) Then SetComboBox(cmbUnit, CInt(.Fields("単位").Value))
+                If Not IsDBNull(.Fields("償却方法").Value) Then SetComboBox(cmbMethod, CInt(.Fields("償却方法").Value))
+                If Not IsDBNull(.Fields("残存割合").Value) Then SetComboBox(cmbRestRate, CInt(.Fields("残存割合").Value))
+                _optWay_0.Checked = (.Fields("計算方法").Value.ToString = "0")
+                _optWay_1.Checked = (.Fields("計算方法").Value.ToString = "1")
+                txtLife.Text = .Fields("耐用年数").Value.ToString
+                lblRate.Text = .Fields("償却率").Value.ToString
+                JobaiZumi = .Fields("除売済み").Value
+                chkManualSet.Checked = .Fields("手動設定").Value
+                chk5Kintou.Checked = (If(IsDBNull(.Fields("平成19年処理").Value), 0, .Fields("平成19年処理").Value) >= 1)
+                CheckBoxZanzon.Checked = (.Fields("残存到達１円").Value.ToString = "1")
+                CheckBoxKyumin.Checked = (.Fields("休眠資産").Value.ToString = "1")
+                txtGetPrice.Text = VB6.Format(.Fields("取得価額").Value, "#,##0")
+                txtSupport.Text = VB6.Format(.Fields("取得補助金額").Value, "#,##0")
+                txtKisyuZan.Text = VB6.Format(.Fields("期首残高").Value, "#,##0")
+                txtHojyoKisyuZan.Text = VB6.Format(.Fields("補助金期首残").Value, "#,##0")
+                txtSyoukyaku.Text = VB6.Format(.Fields("当期償却費").Value, "#,##0")
+                txtHojyoSyoukyaku.Text = VB6.Format(.Fields("補助金当期償却費").Value, "#,##0")
+            End With
+            ' 除売済みの資産は除売日を表示する
+            If JobaiZumi Then
+                RS.Close()
+                RS.Open("SELECT * FROM M_増減履歴", DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+                RS.Filter = "資産コード = " & TargetCode
+                LabelSyoukyakuStatus.Text = "除売済み"
+                LabelSyoukyakuStatus.Visible = True
+                If Not RS.EOF Then
+                    LabelJobaiDate.Text = VB6.Format(RS.Fields("減少処理日").Value, If(YearInputMode = enumYearInputMode.Gengou, "gee/MM/dd", "yyyy/MM/dd"))
+                    LabelJobaiDate.Visible = True
+                End If
+            End If
+        Finally
+            RS.Close()
+            RS = Nothing
+        End Try
+        SetSyoukyakuPrice_N()
+    End Sub
+    Private Sub SetDateText(ByVal Value As Object, ByVal txtY As TextBox, ByVal txtM As TextBox, ByVal txtD As TextBox)
+        If IsDate(Value) Then
+            If YearInputMode = enumYearInputMode.Gengou Then
+                txtY.Text = VB6.Format(Value, "gee")
+            Else
+                txtY.Text = CStr(Year(Value))
+            End If
+            txtM.Text = CStr(Month(Value))
+            txtD.Text = CStr(CDate(Value).Day)
+        End If
+    End Sub
+    ''' <summary>
     ''' Only active accounts that no other active account aggregates into are listed. This runs one
     ''' extra query per account row.
     ''' </summary>
@@ -371,12 +440,12 @@ Partial Friend Class frmInp_Input
     ''' <summary>
     ''' One-shot: it re-enables the tree once and then stops itself.
     ''' </summary>
-    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
         TreeView1.Enabled = True
         Timer1.Enabled = False
     End Sub
 
-    Private Sub TreeView1_NodeClick(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.TreeNodeMouseClickEventArgs)
+    Private Sub TreeView1_NodeClick(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseClick
         If eventArgs.Button = System.Windows.Forms.MouseButtons.Left Then
             With eventArgs.Node
                 If .GetNodeCount(False) = 0 Then

@@ -133,14 +133,14 @@ Partial Friend Class frmInp_Input
         End Select
     End Sub
 
-	Private Sub txtGetPrice_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtGetPrice_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGetPrice.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
 	
 	
-	Private Sub txtGetPrice_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtGetPrice_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGetPrice.Leave
 		' A blank entry becomes 0 before formatting, and 1234567 shows as "1,234,567".
 		txtGetPrice.Text = VB6.Format(IIf(Trim(txtGetPrice.Text) = "", 0, txtGetPrice.Text), "#,##0")
 
@@ -157,14 +157,14 @@ Partial Friend Class frmInp_Input
         txtHojyoKisyuZan.Text = VB6.Format(IIf(Trim(txtHojyoKisyuZan.Text) = "", 0, txtHojyoKisyuZan.Text), "#,##0")
         SetLostColor(eventSender)
     End Sub
-	Private Sub txtHojyoSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtHojyoSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHojyoSyoukyaku.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
 	
 	
-	Private Sub txtHojyoSyoukyaku_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtHojyoSyoukyaku_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHojyoSyoukyaku.Leave
 		txtHojyoSyoukyaku.Text = VB6.Format(IIf(Trim(txtHojyoSyoukyaku.Text) = "", 0, txtHojyoSyoukyaku.Text), "#,##0")
 		SetLostColor(eventSender)
 	End Sub
@@ -208,14 +208,14 @@ Partial Friend Class frmInp_Input
         SetLostColor(eventSender)
     End Sub
 
-	Private Sub txtKisyuZan_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtKisyuZan_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKisyuZan.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
 	
 	
-	Private Sub txtKisyuZan_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtKisyuZan_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKisyuZan.Leave
 		txtKisyuZan.Text = VB6.Format(IIf(Trim(txtKisyuZan.Text) = "", 0, txtKisyuZan.Text), "#,##0")
 		SetLostColor(eventSender)
 	End Sub
@@ -313,7 +313,7 @@ Partial Friend Class frmInp_Input
         SetLostColor(eventSender)
     End Sub
 	
-	Private Sub txtPrice_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtPrice_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPrice.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         txt.SelectionStart = txt.Text.Length
         txt.SelectionLength = 0
@@ -322,7 +322,7 @@ Partial Friend Class frmInp_Input
 	End Sub
 	
 	
-	Private Sub txtPrice_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtPrice_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPrice.Leave
 		txtPrice.Text = VB6.Format(txtPrice.Text, "#,##0")
 
         ' The acquisition price must be rebuilt before it is copied into the opening balance, and
@@ -334,13 +334,13 @@ Partial Friend Class frmInp_Input
 		SetLostColor(eventSender)
 	End Sub
 
-    Private Sub txtQty_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtQty_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtQty.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数4桁です。"
         SetFocusColor(eventSender)
     End Sub
 
-    Private Sub txtQty_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtQty_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtQty.Leave
         SetLostColor(eventSender)
 
         SetSyoukyakuPrice_N()
@@ -369,14 +369,14 @@ Partial Friend Class frmInp_Input
         SetLostColor(eventSender)
     End Sub
 	
-	Private Sub txtSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSyoukyaku.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
 	
 	
-	Private Sub txtSyoukyaku_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub txtSyoukyaku_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSyoukyaku.Leave
 		txtSyoukyaku.Text = VB6.Format(IIf(Trim(txtSyoukyaku.Text) = "", 0, txtSyoukyaku.Text), "#,##0")
 		
 		SetLostColor(eventSender)
@@ -469,7 +469,7 @@ Partial Friend Class frmInp_Input
         If KeyAscii = 0 Then eventArgs.Handled = True
     End Sub
 	
-    Private Sub cmbUnit_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub cmbUnit_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cmbUnit.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         If KeyAscii = 13 Then
             SendKeys.Send("{Tab}")
@@ -505,7 +505,7 @@ Partial Friend Class frmInp_Input
         If KeyAscii = 0 Then eventArgs.Handled = True
     End Sub
 	
-    Private Sub txtQty_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtQty_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtQty.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         If 48 <= KeyAscii And KeyAscii <= 57 Or KeyAscii = 8 Then Exit Sub
         KeyAscii = 0

@@ -107,19 +107,19 @@ Partial Friend Class frmInp_Input
         StatusLabel1.Text = "償却率で計算します。"
     End Sub
 
-    Private Sub comCancel_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub comCancel_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comCancel.Enter
         StatusLabel1.Text = ""
     End Sub
 
-    Private Sub comEntery_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub comEntery_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comEntery.Enter
         StatusLabel1.Text = ""
     End Sub
 
-    Private Sub comDelete_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub comDelete_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comDelete.Enter
         StatusLabel1.Text = ""
     End Sub
 
-    Private Sub comClose_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub comClose_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comClose.Enter
         StatusLabel1.Text = ""
     End Sub
 
@@ -177,7 +177,7 @@ Partial Friend Class frmInp_Input
     ''' When the dormant box is ticked, both period amounts are forced to zero after the type is
     ''' applied again.
     ''' </summary>
-    Private Sub CheckBoxKyumin_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub CheckBoxKyumin_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CheckBoxKyumin.CheckedChanged
         With CType(eventSender, System.Windows.Forms.CheckBox)
             ' The type handler runs before the dormant check, so the zeroing below is the last
             ' write to both amount boxes.
@@ -201,7 +201,7 @@ Partial Friend Class frmInp_Input
         End With
     End Sub
 
-    Private Sub txtKyouyouYear_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouYear_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouYear.Enter
         With CType(eventSender, System.Windows.Forms.TextBox)
             If YearInputMode = enumYearInputMode.Gengou Then
                 StatusLabel1.Text = "入力例(平成12年の場合):  H24"
@@ -213,7 +213,7 @@ Partial Friend Class frmInp_Input
         End With
     End Sub
 
-    Private Sub txtKyouyouYear_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKyouyouYear_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouYear.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
 
         If YearInputMode = enumYearInputMode.Seireki Then  '西暦
@@ -250,7 +250,7 @@ Partial Friend Class frmInp_Input
         End Try
     End Function
 
-    Private Sub txtKyouyouYear_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouYear_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouYear.Leave
         SetLostColor(eventSender)
         Try
             ' Depreciation is recalculated only when the full in-service date parses and passes
@@ -265,14 +265,14 @@ Partial Friend Class frmInp_Input
         End Try
     End Sub
 
-    Private Sub txtKyouyouMonth_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouMonth_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouMonth.Enter
         With CType(eventSender, System.Windows.Forms.TextBox)
             StatusLabel1.Text = ""
             SetFocusColor(eventSender)
         End With
     End Sub
 
-    Private Sub txtKyouyouMonth_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKyouyouMonth_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouMonth.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
 
         ' Only digits and Backspace are accepted, so pasted or typed separators cannot reach the
@@ -287,7 +287,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtKyouyouMonth_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouMonth_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouMonth.Leave
         SetLostColor(eventSender)
         Try
             ' The three boxes are joined as year/month/day before parsing, so each part must be a
@@ -301,14 +301,14 @@ Partial Friend Class frmInp_Input
         End Try
     End Sub
 
-    Private Sub txtKyouyouDay_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouDay_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouDay.Enter
         With CType(eventSender, System.Windows.Forms.TextBox)
             StatusLabel1.Text = ""
             SetFocusColor(eventSender)
         End With
     End Sub
 
-    Private Sub txtKyouyouDay_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKyouyouDay_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouDay.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
 
         If Not (48 <= KeyAscii And KeyAscii <= 57 Or KeyAscii = 8) Then
@@ -321,7 +321,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtKyouyouDay_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtKyouyouDay_Leave(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouDay.Leave
         SetLostColor(eventSender)
         Try
             Dim _kyouyouDate As Date = CType(VB6.Format(txtKyouyouYear.Text & "/" & txtKyouyouMonth.Text & "/" & txtKyouyouDay.Text, "yyyy/MM/dd"), Date)
@@ -333,5 +333,89 @@ Partial Friend Class frmInp_Input
             End If
         Catch
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' 分類 1（減価償却資産）だけが償却の入力を持つ。非償却固定資産では償却額を 0 にする。
+    ''' </summary>
+    Private Sub cmbType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbType.SelectedIndexChanged
+        Dim Syoukyaku As Boolean = (VB6.GetItemData(cmbType, cmbType.SelectedIndex) = 1)
+        Frame3.Enabled = Syoukyaku
+        chkManualSet.Enabled = Syoukyaku
+        txtKisyuZan.Enabled = Syoukyaku
+        txtHojyoKisyuZan.Enabled = Syoukyaku
+        chkManualSet_CheckStateChanged(chkManualSet, New System.EventArgs())
+    End Sub
+
+    ''' <summary>
+    ''' 手動設定の時だけ当期償却額を入力できる。外した時は計算し直す。
+    ''' </summary>
+    Private Sub chkManualSet_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkManualSet.CheckStateChanged
+        txtSyoukyaku.Enabled = chkManualSet.Enabled And chkManualSet.CheckState = CheckState.Checked
+        txtHojyoSyoukyaku.Enabled = txtSyoukyaku.Enabled
+        If Not FormLoadNow Then
+            SetSyoukyakuPrice_N()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' 平成19年度改正の５年均等償却（旧定額法・旧定率法）：H19GenkaSyori で当期の償却額を求める。
+    ''' Unchecked, the normal calculation runs again.
+    ''' </summary>
+    Private Sub chk5Kintou_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk5Kintou.CheckStateChanged
+        If FormLoadNow Then Exit Sub
+        If chk5Kintou.CheckState <> CheckState.Checked Then
+            SetSyoukyakuPrice_N()
+            Exit Sub
+        End If
+        If cmbMethod.SelectedIndex < 0 Or cmbRestRate.SelectedIndex < 0 Or Not IsNumeric(txtGetPrice.Text) Or Not IsNumeric(txtKisyuZan.Text) Or Not IsNumeric(txtLife.Text) Then Exit Sub
+
+        Dim GetPrice As Double = CDbl(txtGetPrice.Text)
+        Dim Rest As Integer = VB6.GetItemData(cmbRestRate, cmbRestRate.SelectedIndex)
+        Dim Method As Integer = VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
+        Dim LifeYear As Integer = CInt(txtLife.Text)
+        Dim UseMonths As Integer = 0
+        Dim H19Zanzon As Boolean
+        Dim Syoukyakugaku As Double = H19GenkaSyori(CDbl(txtKisyuZan.Text), If(SurvivalRate(Rest) = 99, 1, GetPrice * SurvivalRate(Rest)), GetPrice, LifeYear, UseMonths, If(_optWay_0.Checked, 0, 1), Method, H19Zanzon)
+        If Calc.Round = 1 Then
+            Syoukyakugaku = RoundUp(Syoukyakugaku, 0)
+        Else
+            Syoukyakugaku = RoundDown(Syoukyakugaku, 0)
+        End If
+        Dim HojoSyoukyakugaku As Double = SetHojokinSyoukyaku(GetPrice, Syoukyakugaku, CDbl(txtSupport.Text), CDbl(txtHojyoKisyuZan.Text), False, LifeYear, UseMonths, Method)
+
+        If JobaiZumi = False And chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
+            txtSyoukyaku.Text = VB6.Format(Syoukyakugaku, "#,##0")
+            txtHojyoSyoukyaku.Text = VB6.Format(HojoSyoukyakugaku, "#,##0")
+        End If
+        TextBoxSyoukyakuYear.Text = String.Format("{0:#,##0}", Syoukyakugaku)
+        TextBoxHojoSyoukyakuYear.Text = String.Format("{0:#,##0}", HojoSyoukyakugaku)
+        TextBoxSyoukyakuMonth.Text = String.Format("{0:#,##0}", RoundDown(Syoukyakugaku / 12, 0))
+        TextBoxHojoSyoukyakuMonth.Text = String.Format("{0:#,##0}", RoundDown(HojoSyoukyakugaku / 12, 0))
+    End Sub
+
+    ''' <summary>
+    ''' ５年均等償却は旧定額法・旧定率法の資産だけ。償却率は方法と耐用年数から txtLife_Leave が引き直す。
+    ''' </summary>
+    Private Sub cmbMethod_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbMethod.SelectedIndexChanged
+        Dim Method As Integer = VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
+        chk5Kintou.Enabled = (Method = enumSyoukyakuHouhou.Kyu_Teigaku Or Method = enumSyoukyakuHouhou.Kyu_Teiritu)
+        If Not chk5Kintou.Enabled Then
+            chk5Kintou.Checked = False
+        End If
+        If Not FormLoadNow Then
+            txtLife_Leave(txtLife, eventArgs)
+        End If
+    End Sub
+
+    Private Sub cmbRestRate_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbRestRate.Enter
+        StatusLabel1.Text = "残存割合を選択してください。"
+        SetFocusColor(eventSender)
+    End Sub
+
+    Private Sub cmbRestRate_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbRestRate.SelectedIndexChanged
+        If Not FormLoadNow Then
+            SetSyoukyakuPrice_N()
+        End If
     End Sub
 End Class

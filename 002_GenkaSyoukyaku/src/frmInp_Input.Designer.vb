@@ -1412,7 +1412,6 @@ Partial Class frmInp_Input
         Me.comDelete.Text = "削　除"
         Me.comDelete.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         Me.comDelete.UseVisualStyleBackColor = True
-        Me.comDelete.Visible = False
         '
         'comEntery
         '

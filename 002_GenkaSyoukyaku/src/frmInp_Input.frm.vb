@@ -44,7 +44,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtPrice_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPrice_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPrice.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
 
         If Not (KeyAscii >= 48 And KeyAscii <= 57) And Not KeyAscii = Keys.Back Then
@@ -116,7 +116,7 @@ Partial Friend Class frmInp_Input
     End Sub
 
 
-    Private Sub txtKisyuZan_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKisyuZan_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKisyuZan.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
 
         If Not (KeyAscii >= 48 And KeyAscii <= 57) And Not KeyAscii = Keys.Back Then
@@ -143,7 +143,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtSyoukyaku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtSyoukyaku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSyoukyaku.KeyPress
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         If Not (KeyAscii >= 48 And KeyAscii <= 57) And Not KeyAscii = Keys.Back Then
             KeyAscii = 0
@@ -156,7 +156,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtHojyoSyoukyaku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtHojyoSyoukyaku_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtHojyoSyoukyaku.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If Not (KeyAscii >= 48 And KeyAscii <= 57) And Not KeyAscii = Keys.Back Then
             KeyAscii = 0
@@ -169,7 +169,7 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
-    Private Sub txtGetPrice_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtGetPrice_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtGetPrice.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If Not (KeyAscii >= 48 And KeyAscii <= 57) And Not KeyAscii = Keys.Back Then
             KeyAscii = 0
