@@ -239,8 +239,8 @@ Partial Friend Class frmInp_Input
                 txtLife.Text = .Fields("耐用年数").Value.ToString
                 lblRate.Text = .Fields("償却率").Value.ToString
                 JobaiZumi = .Fields("除売済み").Value
-                chkManualSet.Checked = .Fields("手動設定").Value
-                chk5Kintou.Checked = (If(IsDBNull(.Fields("平成19年処理").Value), 0, .Fields("平成19年処理").Value) >= 1)
+                chkManualSet.CheckState = If(.Fields("手動設定").Value, CheckState.Checked, CheckState.Unchecked)
+                chk5Kintou.CheckState = If(If(IsDBNull(.Fields("平成19年処理").Value), 0, .Fields("平成19年処理").Value) >= 1, CheckState.Checked, CheckState.Unchecked)
                 CheckBoxZanzon.Checked = (.Fields("残存到達１円").Value.ToString = "1")
                 CheckBoxKyumin.Checked = (.Fields("休眠資産").Value.ToString = "1")
                 txtGetPrice.Text = VB6.Format(.Fields("取得価額").Value, "#,##0")

@@ -401,7 +401,7 @@ Partial Friend Class frmInp_Input
         Dim Method As Integer = VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
         chk5Kintou.Enabled = (Method = enumSyoukyakuHouhou.Kyu_Teigaku Or Method = enumSyoukyakuHouhou.Kyu_Teiritu)
         If Not chk5Kintou.Enabled Then
-            chk5Kintou.Checked = False
+            chk5Kintou.CheckState = CheckState.Unchecked
         End If
         If Not FormLoadNow Then
             txtLife_Leave(txtLife, eventArgs)
