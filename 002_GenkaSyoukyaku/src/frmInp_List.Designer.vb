@@ -72,7 +72,7 @@
 		Me.comClose.BackColor = System.Drawing.SystemColors.Control
 		Me.comClose.Image = CType(resources.GetObject("comClose.Image"), System.Drawing.Image)
 		Me.comClose.ImageAlign = System.Drawing.ContentAlignment.TopCenter
-		Me.comClose.Location = New System.Drawing.Point(468, 379)
+		Me.comClose.Location = New System.Drawing.Point(468, 359)
 		Me.comClose.Name = "comClose"
 		Me.comClose.Size = New System.Drawing.Size(106, 43)
 		Me.comClose.TabIndex = 4
@@ -85,7 +85,7 @@
 		'
 		Me.MSFlexGrid1.Location = New System.Drawing.Point(8, 42)
 		Me.MSFlexGrid1.Name = "MSFlexGrid1"
-		Me.MSFlexGrid1.Size = New System.Drawing.Size(454, 380)
+		Me.MSFlexGrid1.Size = New System.Drawing.Size(454, 360)
 		Me.MSFlexGrid1.TabIndex = 1
 		Me.MSFlexGrid1.Cols = 14
 		Me.MSFlexGrid1.SelectionMode = MSFlexGridLib.SelectionModeSettings.flexSelectionByRow
@@ -121,7 +121,7 @@
 		'
 		'Label2
 		'
-		Me.Label2.Location = New System.Drawing.Point(8, 428)
+		Me.Label2.Location = New System.Drawing.Point(8, 408)
 		Me.Label2.Name = "Label2"
 		Me.Label2.Size = New System.Drawing.Size(454, 15)
 		Me.Label2.TabIndex = 5

@@ -7,7 +7,7 @@ Friend Class frmInp_List
 
     '資産グリッドの見出しと列幅（enumShisanGrid の順）
     Private ReadOnly ColTitle() As String = {"コード", "資産の種類及び名称", "", "資産コード", "取得年月日", "数量", "償却方法", "耐用年数", "償却率", "残存割合", "1円", "取得価額", "うち補助金", "当期償却費"}
-    Private ReadOnly ColWidth() As Integer = {600, 3300, 0, 1000, 1200, 500, 1000, 700, 700, 800, 400, 1300, 1200, 1200}
+    Private ReadOnly ColWidth() As Integer = {600, 3300, 0, 1100, 1200, 500, 1000, 700, 700, 800, 400, 1500, 1400, 1400}
 
     Private Sub frmInp_List_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim I As Integer
