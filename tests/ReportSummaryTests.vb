@@ -67,7 +67,7 @@ Public Class ReportSummaryTests
         Assert.Null(Line(doc, "本館"))
         Assert.Null(Line(doc, "送迎用机"))
 
-        DirectCast(Application.OpenForms("frmRpt_Zouka"), frmRpt_Zouka).comClose.PerformClick()
+        Application.OpenForms.OfType(Of frmRpt_Zouka).First.comClose.PerformClick()
         Assert.Equal(2, SubMenuMode)
         Assert.Equal("帳票出力メニュー", Application.OpenForms("frmSubMenu").Text)
     End Sub

@@ -10,15 +10,15 @@ Imports AdvanceSoftware.VBReport7.Xls
 ''' with the subsidy part, with subtotals and a total (減少額内訳表.XLT).
 ''' </summary>
 Friend Class frmRpt_Gensyou
-    Inherits System.Windows.Forms.Form
+    Inherits frmRpt_Shisan
 
-    Private Sub comClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comClose.Click
-        Me.Close()
+    Public Sub New()
+        Me.Text = "減少額内訳表"
     End Sub
 
     Private Sub comPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comPrint.Click
-        Dim StartDate As Date = CDate(_lblYear_0.Text & "/" & _lblMonth_0.Text & "/" & _lblDay_0.Text)
-        Dim EndDate As Date = CDate(_lblYear_1.Text & "/" & _lblMonth_1.Text & "/" & _lblDay_1.Text)
+        Dim StartDate As Date = Me.StartDate
+        Dim EndDate As Date = Me.EndDate
         Dim Report As New ClassShisanReport
 
         Report.Markers = New String() {"**取得価額", "**取得価額_補助金", "**減少額", "**減少額_補助金"}
@@ -29,17 +29,5 @@ Friend Class frmRpt_Gensyou
                             XLSReport.Cell("**減少処理日", 0, Row).Value = ClassShisanReport.PrintDay(rd.Fields("減少処理日").Value)
                         End Sub
         Report.Print(Me, cmbKeirikubun, StartDate, EndDate)
-    End Sub
-
-    Private Sub frmRpt_Gensyou_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        ClassShisanReport.SetForm(Me, cmbKeirikubun, comPrint, {_lblYear_0, _lblYear_1}, {_lblMonth_0, _lblMonth_1}, {_lblDay_0, _lblDay_1})
-    End Sub
-
-    Private Sub frmRpt_Gensyou_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim objSelectForm As New frmSubMenu
-
-        SubMenuMode = 2
-        objSelectForm.MdiParent = MDIForm
-        objSelectForm.Show()
     End Sub
 End Class

@@ -10,15 +10,15 @@ Imports ADODB
 ''' reads them; 期末残高 and 帳簿価額 as 資産明細書 derives them.
 ''' </summary>
 Friend Class frmRpt_Total
-    Inherits System.Windows.Forms.Form
+    Inherits frmRpt_Shisan
 
-    Private Sub comClose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comClose.Click
-        Me.Close()
+    Public Sub New()
+        Me.Text = "集計表"
     End Sub
 
     Private Sub comPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comPrint.Click
-        Dim StartDate As Date = CDate(_lblYear_0.Text & "/" & _lblMonth_0.Text & "/" & _lblDay_0.Text)
-        Dim EndDate As Date = CDate(_lblYear_1.Text & "/" & _lblMonth_1.Text & "/" & _lblDay_1.Text)
+        Dim StartDate As Date = Me.StartDate
+        Dim EndDate As Date = Me.EndDate
         Dim Report As New ClassShisanReport
 
         Report.Markers = New String() {"**期首残高", "**期首補助金残高", "**増加額", "**増加補助金額", "**減少額", "**減少補助金額", "**当期償却費", "**補助金当期償却費",
@@ -55,16 +55,4 @@ Friend Class frmRpt_Total
                               If(Gensyou, k.GensyouGaku, 0), If(Gensyou, k.GensyouGaku_Hojokin, 0),
                               Touki, ToukiHojo, Ruikei, RuikeiHojo}
     End Function
-
-    Private Sub frmRpt_Total_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        ClassShisanReport.SetForm(Me, cmbKeirikubun, comPrint, {_lblYear_0, _lblYear_1}, {_lblMonth_0, _lblMonth_1}, {_lblDay_0, _lblDay_1})
-    End Sub
-
-    Private Sub frmRpt_Total_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Dim objSelectForm As New frmSubMenu
-
-        SubMenuMode = 2
-        objSelectForm.MdiParent = MDIForm
-        objSelectForm.Show()
-    End Sub
 End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmRpt_Total
+Partial Class frmRpt_Shisan
 #Region "Windows フォーム デザイナで生成されたコード "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
 		MyBase.New()
@@ -44,7 +44,7 @@ Partial Class frmRpt_Total
 	'Windows フォーム デザイナーを使用して変更できます。
 	'コード エディターを使って変更しないでください。
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRpt_Total))
+		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmRpt_Shisan))
 		Me.Frame3 = New System.Windows.Forms.GroupBox
 		Me.PanelDate_0 = New System.Windows.Forms.Panel
 		Me._lblDay_0 = New System.Windows.Forms.Label
@@ -302,7 +302,7 @@ Partial Class frmRpt_Total
 		Me.Image1.TabIndex = 24
 		Me.Image1.TabStop = False
 		'
-		'frmRpt_Total
+		'frmRpt_Shisan
 		'
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -319,10 +319,9 @@ Partial Class frmRpt_Total
 		Me.Location = New System.Drawing.Point(3, 22)
 		Me.MaximizeBox = False
 		Me.MinimizeBox = False
-		Me.Name = "frmRpt_Total"
+		Me.Name = "frmRpt_Shisan"
 		Me.ShowInTaskbar = False
 		Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
-		Me.Text = "集計表"
 		Me.Frame3.ResumeLayout(False)
 		Me.PanelDate_0.ResumeLayout(False)
 		Me.PanelDate_1.ResumeLayout(False)
