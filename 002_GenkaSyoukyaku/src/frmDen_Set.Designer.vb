@@ -130,7 +130,7 @@ Partial Class frmDen_Set
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
 		Me.BackColor = System.Drawing.SystemColors.Control
-		Me.ClientSize = New System.Drawing.Size(510, 206)
+		Me.ClientSize = New System.Drawing.Size(510, 228)
 		Me.ControlBox = False
 		Me.Controls.Add(Me.Frame2)
 		Me.Controls.Add(Me.Frame3)
