@@ -17,6 +17,7 @@ Friend Module TestSupport
         mdbName = file
         DB = New ADODB.Connection
         DB.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdbName)
+        Calc = New T_Calc
         DB_Update()
         DbKaitei200704Data()
         Kaitei201204 = DbKaitei201204Data()
