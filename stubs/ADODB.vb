@@ -321,6 +321,8 @@ Namespace Global.ADODB
             End If
             _rows.Remove(row)
             _view.Remove(row)
+            ' As in ADO, the next MoveNext goes to the row after the deleted one.
+            _pos -= 1
         End Sub
 
         ''' <summary>A field by position or by name. Names match ignoring case and width (ｶｳﾝﾄ = カウント,

@@ -121,14 +121,14 @@ Friend Class frmDen_Set
         Rireki.Open("SELECT 資産コード, 減少処理日 FROM M_増減履歴", DB, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         ' 財務コード設定 keeps the codes under 経理区分 0; a code set for the 経理区分 itself comes first.
         Dim Kubun As New ADODB.Recordset
-        Kubun.Open("SELECT * FROM M_区分情報 WHERE 財務コード <> 0 AND 経理区分 IN (0, " & KeiriKubun.ToString & ") ORDER BY 経理区分 DESC", DB, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
+        Kubun.Open("SELECT * FROM M_区分情報 WHERE 財務コード <> 0 ORDER BY 経理区分 DESC", DB, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockReadOnly)
         Try
             SendCode = -1
             Do Until Rs.EOF
                 If Rs.Fields("科目コード").Value <> SendCode Then
                     AddDenpyo(Denpyo, Kamoku, Syoukyaku, Hojo, Tekiyou)
                     SendCode = Rs.Fields("科目コード").Value
-                    Kubun.Filter = "科目Code = " & SendCode.ToString
+                    Kubun.Filter = "科目Code = " & SendCode.ToString & " AND (経理区分 = 0 OR 経理区分 = " & KeiriKubun.ToString & ")"
                     Kamoku.KamokuName = Rs.Fields("表示名称").Value.ToString
                     Kamoku.KoteiCode = If(Kubun.EOF, 0, Kubun.Fields("財務コード").Value)
                     Kamoku.KamokuCode = If(Kubun.EOF OrElse IsDBNull(Kubun.Fields("財務科目コード").Value), 0, Kubun.Fields("財務科目コード").Value)

@@ -100,8 +100,9 @@ Friend Class frmMas_Kubun
     Dim Code As Integer = CInt(lblCode.Text)
     ' A 区分 that still has assets stays; its Code would otherwise pass to the next new 区分.
     Dim RS As New Recordset
-    RS.Open("SELECT Code FROM M_資産 WHERE 経理区分 = " & Code.ToString, DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
+    RS.Open("SELECT Code, 経理区分 FROM M_資産", DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
     Try
+      RS.Filter = "経理区分 = " & Code.ToString
       If Not RS.EOF Then
         MsgBox(txtKubunName.Text & " は資産登録があります。削除できません。", MsgBoxStyle.Critical, Me.Text)
         Exit Sub
@@ -115,9 +116,9 @@ Friend Class frmMas_Kubun
     ' The 区分, its account settings and its place in a 拠点 go together.
     DB.BeginTrans()
     Try
-      DB.Execute("DELETE FROM M_区分 WHERE Code = " & Code.ToString)
-      DB.Execute("DELETE FROM M_区分情報 WHERE 経理区分 = " & Code.ToString)
-      DB.Execute("DELETE FROM M_拠点区分明細 WHERE 区分ID = " & Code.ToString)
+      DeleteRows("M_区分", "Code", Code)
+      DeleteRows("M_区分情報", "経理区分", Code)
+      DeleteRows("M_拠点区分明細", "区分ID", Code)
       DB.CommitTrans()
     Catch ex As Exception
       DB.RollbackTrans()
@@ -149,6 +150,20 @@ Friend Class frmMas_Kubun
     comEntery.Enabled = Value
     comDelete.Enabled = Value
     comCancel.Enabled = Value
+  End Sub
+
+  Private Sub DeleteRows(ByVal Table As String, ByVal Field As String, ByVal Code As Integer)
+    Dim R As New Recordset
+    R.Open("SELECT * FROM " & Table, DB, CursorTypeEnum.adOpenKeyset, LockTypeEnum.adLockPessimistic)
+    Try
+      R.Filter = Field & " = " & Code.ToString
+      Do Until R.EOF
+        R.Delete()
+        R.MoveNext()
+      Loop
+    Finally
+      R.Close()
+    End Try
   End Sub
 
   Private Sub frmMas_Kubun_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
