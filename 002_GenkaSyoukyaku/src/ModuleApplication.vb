@@ -132,10 +132,10 @@ Module ModuleApplication
         Dim KamokuName As String         '財務科目名
     End Structure
 
-    Public ZaimuKamoku_1 As stZaimuKamoku
-    Public ZaimuKamoku_2 As stZaimuKamoku
-    Public ZaimuKamoku_3 As stZaimuKamoku
-    Public ZaimuKamoku_4 As stZaimuKamoku
+    Public ZaimuKamoku_1 As ModuleZaimuKamoku.stZaimuKamoku
+    Public ZaimuKamoku_2 As ModuleZaimuKamoku.stZaimuKamoku
+    Public ZaimuKamoku_3 As ModuleZaimuKamoku.stZaimuKamoku
+    Public ZaimuKamoku_4 As ModuleZaimuKamoku.stZaimuKamoku
 
     Public SendCode As Integer      '財務データ出力科目コード
 

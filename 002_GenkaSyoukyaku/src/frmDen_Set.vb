@@ -14,8 +14,8 @@ Friend Class frmDen_Set
 
     ''' <summary>One voucher: debit and credit accounts with their accounting codes, and the amount.</summary>
     Private Structure stDenpyo
-        Dim Kari As ModuleApplication.stZaimuKamoku
-        Dim Kashi As ModuleApplication.stZaimuKamoku
+        Dim Kari As ModuleZaimuKamoku.stZaimuKamoku
+        Dim Kashi As ModuleZaimuKamoku.stZaimuKamoku
         Dim Kingaku As Decimal
         Dim Tekiyou As String
     End Structure
@@ -44,7 +44,7 @@ Friend Class frmDen_Set
         Dim Denpyo As List(Of stDenpyo) = GetDenpyo(KeiriKubun, HeadDate, MonthDate, Month & "月分")
 
         For Each d As stDenpyo In Denpyo
-            For Each k As ModuleApplication.stZaimuKamoku In {d.Kari, d.Kashi}
+            For Each k As ModuleZaimuKamoku.stZaimuKamoku In {d.Kari, d.Kashi}
                 If k.KoteiCode = 0 Then
                     MsgBox("「" & k.KamokuName & "」の財務コードが設定されていません。" & vbNewLine & "伝票の作成を中止します。", MsgBoxStyle.Critical, Me.Text)
                     Exit Sub
@@ -95,7 +95,7 @@ Friend Class frmDen_Set
     ''' </summary>
     Private Function GetDenpyo(ByVal KeiriKubun As Integer, ByVal HeadDate As Date, ByVal MonthDate As Date, ByVal Tekiyou As String) As List(Of stDenpyo)
         Dim Denpyo As New List(Of stDenpyo)
-        Dim Kamoku As New ModuleApplication.stZaimuKamoku
+        Dim Kamoku As New ModuleZaimuKamoku.stZaimuKamoku
         Dim Syoukyaku, Hojo As Decimal
         Dim StartDate, LastDate As Date
 
@@ -161,7 +161,7 @@ Friend Class frmDen_Set
     ''' <summary>
     ''' Debit 減価償却費, credit the asset account; debit 国庫補助金等特別積立金, credit its 取崩額.
     ''' </summary>
-    Private Sub AddDenpyo(ByVal Denpyo As List(Of stDenpyo), ByVal Kamoku As ModuleApplication.stZaimuKamoku, ByVal Syoukyaku As Decimal, ByVal Hojo As Decimal, ByVal Tekiyou As String)
+    Private Sub AddDenpyo(ByVal Denpyo As List(Of stDenpyo), ByVal Kamoku As ModuleZaimuKamoku.stZaimuKamoku, ByVal Syoukyaku As Decimal, ByVal Hojo As Decimal, ByVal Tekiyou As String)
         If Syoukyaku > 0 Then
             Denpyo.Add(New stDenpyo With {.Kari = ZaimuKamoku_1, .Kashi = Kamoku, .Kingaku = Syoukyaku, .Tekiyou = Kamoku.KamokuName & " " & Tekiyou})
         End If
