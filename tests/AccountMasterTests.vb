@@ -13,40 +13,6 @@ Public Class AccountMasterTests
         CloseDb()
     End Sub
 
-    ''' <summary>Runs an action on each form of type T as it shows (a modal dialog), from a timer.</summary>
-    Private Class OnDialog(Of T As Form)
-        Implements IDisposable
-        Public Count As Integer
-        Private ReadOnly _action As Action(Of T, Integer)
-        Private ReadOnly _done As New HashSet(Of Form)
-        Private _error As Exception
-        Private WithEvents _timer As New Timer With {.Interval = 100}
-
-        Public Sub New(ByVal action As Action(Of T, Integer))
-            _action = action
-            _timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
-            For Each f In Application.OpenForms.OfType(Of T)().ToList()
-                If f.Visible AndAlso _done.Add(f) Then
-                    Count += 1
-                    Try
-                        _action(f, Count)
-                    Catch ex As Exception
-                        _error = ex
-                        f.Close()
-                    End Try
-                End If
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-            If _error IsNot Nothing Then Throw New Exception("In " & GetType(T).Name, _error)
-        End Sub
-    End Class
-
     Private Shared Sub Pump(ByVal until As Func(Of Boolean))
         Dim sw = Stopwatch.StartNew
         While Not until() AndAlso sw.ElapsedMilliseconds < 5000
@@ -167,13 +133,7 @@ Public Class AccountMasterTests
         AddAccounts("10, 1, 1, 1, '建物', NULL, 0, TRUE", "11, 1, 1, 2, '土地', NULL, 1, TRUE", "20, 2, 1, 1, '車輌運搬具', NULL, 0, TRUE",
                     "12, 1, 2, 1, '本館', 10, 0, TRUE", "13, 1, 2, 2, '旧館', 10, 0, FALSE")
         Dim f = Open(Of frmMas_Kamoku)()
-        Dim doc As AdvanceSoftware.VBReport7.ReportDocument = Nothing
-        Using New OnDialog(Of PPLib.frmPreview)(Sub(p, n)
-                                                     doc = p.ViewerControl1.Document
-                                                     p.Close()
-                                                 End Sub)
-            f.comPrint.PerformClick()
-        End Using
+        Dim doc = PrintAndRead(f.comPrint)
         Assert.Equal("科目", doc.SheetName(1))
         Assert.Equal({"基本財産||", "　建物|   10|減価償却資産", "　　本館|   12|減価償却資産", "　土地|   11|非減価償却資産",
                       "その他の固定資産（有形固定資産）||", "　車輌運搬具|   20|減価償却資産", "||"},
@@ -204,13 +164,7 @@ Public Class AccountMasterTests
         AddAccounts("10, 1, 1, 1, '建物', NULL, 0, TRUE", "12, 1, 2, 1, '本館', 10, 0, TRUE")
         Exec("INSERT INTO M_区分情報 (経理区分, 科目Code, 財務コード, 財務科目コード) VALUES (1, 10, 0, 0), (0, 10, 110200, 1120), (2, 10, 0, 0), (1, 12, 0, 0), (0, 12, 120200, 1220)")
         Dim f = Open(Of frmMas_KisyuZan)()
-        Dim doc As AdvanceSoftware.VBReport7.ReportDocument = Nothing
-        Using New OnDialog(Of PPLib.frmPreview)(Sub(p, n)
-                                                     doc = p.ViewerControl1.Document
-                                                     p.Close()
-                                                 End Sub)
-            f.comPrint.PerformClick()
-        End Using
+        Dim doc = PrintAndRead(f.comPrint)
         Assert.Equal("科目_財務", doc.SheetName(1))
         Assert.Equal({"基本財産|||", "　建物|   10|110200|1120", "　　本館|   12|120200|1220", "|||"},
                      Enumerable.Range(4, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) doc.GetText(1, r, c)))))

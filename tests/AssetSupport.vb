@@ -55,37 +55,6 @@ Friend Module AssetSupport
         Return f
     End Function
 
-    ''' <summary>Runs an action on the next frmInp_Input that is shown (for the list's modal dialog).</summary>
-    Public Class OnInputShown
-        Implements IDisposable
-        Private ReadOnly _action As Action(Of frmInp_Input)
-        Private WithEvents _timer As New System.Windows.Forms.Timer With {.Interval = 100}
-        Private _error As Exception
-
-        Public Sub New(ByVal action As Action(Of frmInp_Input))
-            _action = action
-            _timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
-            Dim f = Application.OpenForms.OfType(Of frmInp_Input).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-            If f Is Nothing Then Return
-            _timer.Stop()
-            Try
-                _action(f)
-            Catch ex As Exception
-                _error = ex
-                f.Close()
-            End Try
-        End Sub
-
-        ''' <summary>A failure inside the dialog is thrown here, after the dialog has closed.</summary>
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Dispose()
-            If _error IsNot Nothing Then Throw New Exception("In the input dialog: " & _error.Message, _error)
-        End Sub
-    End Class
-
     ''' <summary>The rows of the list's grid as tab-joined text.</summary>
     Public Function GridLines(ByVal list As frmInp_List) As List(Of String)
         Dim g = list.MSFlexGrid1

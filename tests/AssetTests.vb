@@ -58,7 +58,7 @@ Public Class AssetTests
         AddPc()
         Dim list = OpenList()
         list.MSFlexGrid1.Row = PcRow(list)
-        Using New OnInputShown(Sub(f)
+        Using New OnDialog(Of frmInp_Input)(Sub(f, n)
                                    Assert.Equal("パソコン", f.txtName.Text)
                                    Assert.Equal("60,000", f.txtSyoukyaku.Text)
                                    Type(f.txtGetPrice, "2,400,000")
@@ -76,7 +76,7 @@ Public Class AssetTests
         AddPc()
         Dim list = OpenList()
         list.MSFlexGrid1.Row = PcRow(list)
-        Using answers As New MsgBoxAnswers("Yes"), deleting As New OnInputShown(Sub(f) f.comDelete.PerformClick())
+        Using answers As New MsgBoxAnswers("Yes"), deleting As New OnDialog(Of frmInp_Input)(Sub(f, n) f.comDelete.PerformClick())
             list.comEdit.PerformClick()
             Assert.Equal({"資産登録:パソコン を削除します。よろしいですか？"}, answers.Shown)
         End Using

@@ -37,10 +37,7 @@ Public Class ReportSummaryTests
         f.MdiParent = MDIForm
         f.Show()
         Application.DoEvents()
-        Using p As New PreviewCatcher
-            DirectCast(f.Controls("comPrint"), Button).PerformClick()
-            Return p.Document
-        End Using
+        Return PrintAndRead(DirectCast(f.Controls("comPrint"), Button))
     End Function
 
     ''' <summary>The columns after the name of the first line whose name (trimmed) is Name; Nothing if none.</summary>
@@ -114,27 +111,4 @@ Public Class ReportSummaryTests
             End Using
         Next
     End Sub
-
-    ''' <summary>Takes the pages of the preview that a report shows, and closes the preview.</summary>
-    Private Class PreviewCatcher
-        Implements IDisposable
-        Public Document As ReportDocument
-        Private WithEvents _timer As New System.Windows.Forms.Timer With {.Interval = 100}
-
-        Public Sub New()
-            _timer.Start()
-        End Sub
-
-        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
-            For Each f In Application.OpenForms.OfType(Of PPLib.frmPreview)().Where(Function(x) x.Visible).ToList
-                Document = f.ViewerControl1.Document
-                f.Close()
-            Next
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            _timer.Stop()
-            _timer.Dispose()
-        End Sub
-    End Class
 End Class

@@ -34,22 +34,6 @@ Public Class ReportTests
         Exec("INSERT INTO M_拠点区分明細 (拠点ID, 区分ID) VALUES (1, 1), (1, 2), (2, 3)")
     End Sub
 
-    ''' <summary>Clicks the print button and returns the document of the preview it shows, closing it; Nothing when none shows.</summary>
-    Private Shared Function PrintAndRead(ByVal button As Button) As ReportDocument
-        Dim doc As ReportDocument = Nothing
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   For Each p In Application.OpenForms.OfType(Of PPLib.frmPreview)().ToList
-                                       doc = p.ViewerControl1.Document
-                                       p.Close()
-                                   Next
-                               End Sub
-            t.Start()
-            button.PerformClick()
-        End Using
-        Return doc
-    End Function
-
     Private Shared Function ShowChild(Of T As {Form, New})() As T
         Dim f As New T With {.MdiParent = ShowMainForm()}
         f.Show()

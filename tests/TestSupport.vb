@@ -103,4 +103,51 @@ Friend Module TestSupport
         End Sub
     End Class
 
+    ''' <summary>Runs an action on each form of type T that shows from now on (a modal dialog), from a timer.</summary>
+    Public Class OnDialog(Of T As Form)
+        Implements IDisposable
+        Public Count As Integer
+        Private ReadOnly _action As Action(Of T, Integer)
+        Private ReadOnly _done As New HashSet(Of Form)
+        Private _error As Exception
+        Private WithEvents _timer As New System.Windows.Forms.Timer With {.Interval = 100}
+
+        Public Sub New(ByVal action As Action(Of T, Integer))
+            _action = action
+            _done.UnionWith(Application.OpenForms.OfType(Of T)())
+            _timer.Start()
+        End Sub
+
+        Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+            For Each f In Application.OpenForms.OfType(Of T)().ToList()
+                If f.Visible AndAlso _done.Add(f) Then
+                    Count += 1
+                    Try
+                        _action(f, Count)
+                    Catch ex As Exception
+                        _error = ex
+                        f.Close()
+                    End Try
+                End If
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            _timer.Dispose()
+            If _error IsNot Nothing Then Throw New Exception("In " & GetType(T).Name, _error)
+        End Sub
+    End Class
+
+    ''' <summary>Clicks a print button and returns the pages of the preview it shows, closing it; Nothing when none shows.</summary>
+    Public Function PrintAndRead(ByVal button As Button) As AdvanceSoftware.VBReport7.ReportDocument
+        Dim doc As AdvanceSoftware.VBReport7.ReportDocument = Nothing
+        Using New OnDialog(Of PPLib.frmPreview)(Sub(p, n)
+                                                     doc = p.ViewerControl1.Document
+                                                     p.Close()
+                                                 End Sub)
+            button.PerformClick()
+        End Using
+        Return doc
+    End Function
+
 End Module
