@@ -11,10 +11,10 @@ Module ModuleSyoukyaku
         Shin_Teiritu '定率法250
         Shin_Teiritu200404 '定率法200
         Teigaku = Kyu_Teigaku
-        KyuTeiritu = Shin_Teiritu
-        H19_teigaku = Shin_Teigaku
         Teiritu = Kyu_Teiritu
-        H19_teiritu = Shin_Teiritu200404
+        H19_teigaku = Shin_Teigaku
+        H19_teiritu = Shin_Teiritu
+        KyuTeiritu = Shin_Teiritu200404
     End Enum
 
     ''' <summary>

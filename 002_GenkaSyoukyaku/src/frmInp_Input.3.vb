@@ -144,8 +144,7 @@ Partial Friend Class frmInp_Input
         End If
 
 
-        ' &H8000000F is an OLE system colour value, so the panels follow the Windows button-face
-        ' colour.
+        ' The panels follow the system's button-face colour.
         Frame1.BackColor = System.Drawing.SystemColors.Control
         Panel1.BackColor = System.Drawing.SystemColors.Control
 

@@ -765,7 +765,7 @@ Friend Class frmMas_Kamoku
     Private Sub TextMask(ByVal Value As Boolean)
         If Value = True Then
             cmbShisanType.Enabled = False
-            ' The &H80000005 background is used for editable fields and &H8000000F for locked ones
+            ' The Window background is used for editable fields and the Control one for locked ones
             ' throughout this form.
             cmbShisanType.BackColor = System.Drawing.SystemColors.Control
             txtCode.Enabled = True

@@ -51,7 +51,7 @@ Partial Public Class frmRpt_KyotenMeisai
     Private Sub frmRpt_KyotenMeisai_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         LabelStatus.Text = ""
 
-        ' An OLE system-colour value, so both panels take their colour from the Windows settings.
+        ' Both panels take the system's button-face colour.
         PanelDate_0.BackColor = Drawing.SystemColors.Control
         PanelDate_1.BackColor = Drawing.SystemColors.Control
 
