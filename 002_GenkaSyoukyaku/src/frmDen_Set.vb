@@ -62,7 +62,7 @@ Friend Class frmDen_Set
                 For Each d As stDenpyo In Denpyo
                     Rs.AddNew()
                     Rs.Fields("事業区分").Value = KeiriKubun
-                    Rs.Fields("伝票日付").Value = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, MonthDate))
+                    Rs.Fields("伝票日付").Value = EndMonthDay(MonthDate)
                     Rs.Fields("借方固定コード").Value = d.Kari.KoteiCode
                     Rs.Fields("借方科目コード").Value = d.Kari.KamokuCode
                     Rs.Fields("貸方固定コード").Value = d.Kashi.KoteiCode
