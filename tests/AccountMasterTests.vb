@@ -216,6 +216,18 @@ Public Class AccountMasterTests
     End Sub
 
     <Fact>
+    Public Sub SiteWithADivisionCannotTakeAll()
+        Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, '特養')")
+        Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点')")
+        Exec("INSERT INTO M_拠点区分明細 (拠点ID, 区分ID) VALUES (1, 2)")
+        Dim f As New frmMas_Kyoten
+        f.Show()
+        Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
+        f.MSFlexGridNoneKyotenService.Select()
+        Assert.False(f.ButtonAllIns.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub SiteTakesAllLosesOneAndIsRenamedAndDeleted()
         Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, '特養'), (3, 'デイ')")
         Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点')")

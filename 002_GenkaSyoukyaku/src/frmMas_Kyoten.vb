@@ -346,11 +346,15 @@ Public Class frmMas_Kyoten
                     'グリッドをクリア
                     Me.MSFlexGridKyotenService.Rows = 1
 
-                    ' After RemoveAt, this index holds the item that followed the deleted one.
+                    ' After RemoveAt, this index holds the item that followed the deleted one; when the
+                    ' last item went, the one before it is selected.
                     _index = Me.ComboBoxKyoten.SelectedIndex
 
                     '拠点名リスト項目を削除
+                    ' Removing the selected item clears the selection, which must not clear the grid.
+                    Me.InhComboBoxKyotenText = True
                     Me.ComboBoxKyoten.Items.RemoveAt(_index)
+                    Me.InhComboBoxKyotenText = False
 
                     ' With no site left, the add dialog opens at once, so the screen always has a
                     ' site to work on.
@@ -359,7 +363,7 @@ Public Class frmMas_Kyoten
                         Me.comAddNew.PerformClick()
                     Else
                         '拠点を設定
-                        Me.ComboBoxKyoten.SelectedIndex = _index
+                        Me.ComboBoxKyoten.SelectedIndex = Math.Min(_index, Me.ComboBoxKyoten.Items.Count - 1)
                     End If
 
                 Catch ex As Exception
@@ -653,7 +657,7 @@ Public Class frmMas_Kyoten
 
     Private Sub MSFlexGridNoneKyotenService_Enter(sender As Object, e As EventArgs) Handles MSFlexGridNoneKyotenService.Enter
         '拠点区分にデータがある場合
-        If Me.MSFlexGridKyotenService.Rows > 2 Then
+        If Me.MSFlexGridKyotenService.Rows > 1 Then
             Me.ButtonAllIns.Enabled = False
         Else
             Me.ButtonAllIns.Enabled = True
