@@ -79,6 +79,20 @@ Public Class CalcTests
     End Sub
 
     <Fact>
+    Public Sub NonDepreciableTypeAfterFiveYearEqualIsNotWrittenOff()
+        Dim f = NewAsset(1, "10", "1,000,020", #4/1/1998#, "50,001", 1)
+        f.chk5Kintou.CheckState = CheckState.Checked
+        f.comEntery.PerformClick()
+        Type(f.txtKamokuCode, "7")
+        Type(f.txtName, "土地")
+        f.txtYear.Text = "2020"
+        SetComboBox(f.cmbType, 2)
+        Type(f.txtGetPrice, "10,000,000")
+        f.comEntery.PerformClick()
+        Assert.Equal("10000000|0", Scalar("SELECT 期首残高 || '|' || 当期償却費 FROM M_資産 WHERE 名称 = '土地'"))
+    End Sub
+
+    <Fact>
     Public Sub OneYenResidual()
         ' 定額法 life 5, year 5: the last 200,000 is written down to 1 yen
         Assert.Equal("199,999", NewAsset(3, "5", "1,000,000", #4/1/2021#, "200,000").txtSyoukyaku.Text)

@@ -341,6 +341,9 @@ Partial Friend Class frmInp_Input
     Private Sub cmbType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbType.SelectedIndexChanged
         Dim Syoukyaku As Boolean = (VB6.GetItemData(cmbType, cmbType.SelectedIndex) = 1)
         Frame3.Enabled = Syoukyaku
+        If Not Syoukyaku Then
+            chk5Kintou.CheckState = CheckState.Unchecked
+        End If
         chkManualSet.Enabled = Syoukyaku
         txtKisyuZan.Enabled = Syoukyaku
         txtHojyoKisyuZan.Enabled = Syoukyaku
@@ -358,16 +361,17 @@ Partial Friend Class frmInp_Input
         End If
     End Sub
 
+    Private Sub chk5Kintou_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk5Kintou.CheckStateChanged
+        If Not FormLoadNow Then
+            SetSyoukyakuPrice_N()
+        End If
+    End Sub
+
     ''' <summary>
     ''' 平成19年度改正の５年均等償却（旧定額法・旧定率法）：H19GenkaSyori で当期の償却額を求める。
-    ''' Unchecked, the normal calculation runs again.
+    ''' SetSyoukyakuPrice_N calls it while 5年均等 is ticked.
     ''' </summary>
-    Private Sub chk5Kintou_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chk5Kintou.CheckStateChanged
-        If FormLoadNow Then Exit Sub
-        If chk5Kintou.CheckState <> CheckState.Checked Then
-            SetSyoukyakuPrice_N()
-            Exit Sub
-        End If
+    Private Sub SetSyoukyakuPrice_5Kintou()
         If cmbMethod.SelectedIndex < 0 Or cmbRestRate.SelectedIndex < 0 Or Not IsNumeric(txtGetPrice.Text) Or Not IsNumeric(txtKisyuZan.Text) Or Not IsNumeric(txtLife.Text) Then Exit Sub
 
         Dim GetPrice As Double = CDbl(txtGetPrice.Text)

@@ -227,8 +227,9 @@ Partial Friend Class frmInp_Input
 
         End If
 
-        ' With focus on Close or Cancel, nothing is recalculated and no output changes.
-        If ActiveControl Is comClose Or ActiveControl Is comCancel Then
+        ' With focus on Close or Cancel, nothing is recalculated and no output changes, unless the
+        ' form is being filled again (Cancel restores the loaded asset).
+        If (ActiveControl Is comClose Or ActiveControl Is comCancel) And Not FormLoadNow Then
         Else
             ' Any missing selection, or any non-numeric price or life below, leaves every output
             ' box unchanged.
@@ -246,9 +247,9 @@ Partial Friend Class frmInp_Input
 
             If chk5Kintou.CheckState = CheckState.Checked Then
 
-                ' With chk5Kintou checked, that handler does the whole calculation and nothing
-                ' below runs.
-                chk5Kintou_CheckStateChanged(chk5Kintou, New System.EventArgs())
+                ' With chk5Kintou checked, SetSyoukyakuPrice_5Kintou does the whole calculation and
+                ' nothing below runs.
+                SetSyoukyakuPrice_5Kintou()
             Else
 
                 ' Types above 1 are not depreciated. Period amounts are zeroed, and the opening
