@@ -76,6 +76,11 @@ Public Class CalcTests
         Assert.Equal("10,000", f.txtSyoukyaku.Text)
         SetComboBox(f.cmbMethod, 3)
         Assert.False(f.chk5Kintou.Enabled Or f.chk5Kintou.Checked)
+        ' 旧定率法 life 2 (0.684) from 700,000: 478,800 keeps it above 50,000, so 650,000 capped at
+        ' 1,000,000 x 0.9 x 0.684 = 615,600
+        f = NewAsset(2, "2", "1,000,000", #4/1/2005#, "700,000", 1)
+        f.chk5Kintou.CheckState = CheckState.Checked
+        Assert.Equal("615,600", f.txtSyoukyaku.Text)
     End Sub
 
     <Fact>
@@ -96,6 +101,32 @@ Public Class CalcTests
     Public Sub OneYenResidual()
         ' 定額法 life 5, year 5: the last 200,000 is written down to 1 yen
         Assert.Equal("199,999", NewAsset(3, "5", "1,000,000", #4/1/2021#, "200,000").txtSyoukyaku.Text)
+    End Sub
+
+    <Fact>
+    Public Sub OneYenPerUnitAfterResidualReached()
+        ' 旧定額法 life 10: 90,000 a year against an opening 90,000 for 3 units leaves 3 yen
+        Dim f = NewAsset(1, "10", "1,000,000", #4/1/2005#, "90,000", 1)
+        Type(f.txtQty, "3")
+        f.CheckBoxZanzon.Checked = True
+        Type(f.txtLife, "10")
+        Assert.Equal("89,997", f.txtSyoukyaku.Text)
+    End Sub
+
+    <Fact>
+    Public Sub OneYenResidualYearlyAmount()
+        Dim flag As Boolean
+        ' 定額法 life 10: 100,000 a year; 250% 定率法 life 10: 500,000 x 0.25; the last 50,000 down to 1 yen
+        Assert.Equal(100000D, Zanzon_1Yen_GenkaSyori(500000, 1, 1000000, 10, 0, 0, 3, flag))
+        Assert.Equal(125000D, Zanzon_1Yen_GenkaSyori(500000, 1, 1000000, 10, 0, 0, 4, flag))
+        Assert.Equal(49999D, Zanzon_1Yen_GenkaSyori(50000, 1, 1000000, 10, 0, 0, 3, flag))
+    End Sub
+
+    <Fact>
+    Public Sub RootsAndRounding()
+        Assert.Equal({"2", "111", "1.41", "0.02"}, {PolyRoot("4", 2), PolyRoot("12345", 2), PolyRoot("2", 2, 3), PolyRoot("0.0004", 2, 3)})
+        ' The tenths digit decides: even rounds down, odd rounds up
+        Assert.Equal({12.0, 13.0}, {Round2Down1Up(12.4, 0), Round2Down1Up(12.3, 0)})
     End Sub
 
     <Fact>

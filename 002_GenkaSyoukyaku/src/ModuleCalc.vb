@@ -173,11 +173,11 @@ Module ModuleCalc
     Public Function ToukiSyoukyakuZanzon_1Yen(ByVal NenSyoukyakuGaku As Integer, ByVal ToukiSyoukyakuGaku As Integer, ByVal KisyuZan As Integer, ByVal Suryou As Integer) As Integer
         ToukiSyoukyakuZanzon_1Yen = ToukiSyoukyakuGaku
         ' Up to the yearly amount the yearly amount is used, unless the current amount is under 1
-        ' yen per unit or the opening balance is below the yearly amount.
+        ' yen per unit or the yearly amount would leave less than 1 yen per unit.
         If ToukiSyoukyakuGaku <= NenSyoukyakuGaku Then
             ToukiSyoukyakuZanzon_1Yen = NenSyoukyakuGaku
             '残価1円未満の補正
-            If ToukiSyoukyakuGaku >= 1 * Suryou AndAlso KisyuZan >= NenSyoukyakuGaku Then
+            If ToukiSyoukyakuGaku >= 1 * Suryou AndAlso KisyuZan - NenSyoukyakuGaku >= 1 * Suryou Then
             Else
                 ' This leaves 1 yen per unit, so an opening balance of 5,000 with 3 units gives
                 ' 4,997.
@@ -207,13 +207,13 @@ Module ModuleCalc
         Zanzon_1Yen = False
         Dim rtn As Decimal
         Dim SyoukyakuPrice As Double
-        ' The return value is NowPrice unchanged, and the flag is always True on return.
+        ' The flag is always True on return.
         rtn = NowPrice
         UseMonths += 12
         If SyoukyakuMode = 1 OrElse SyoukyakuMode = 3 Then
             SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         ElseIf SyoukyakuMode = 2 OrElse SyoukyakuMode = 4 OrElse True Then
-            SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(GetPrice, NowPrice, RestPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
+            SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(NowPrice, RestPrice, GetPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         End If
         If SyoukyakuPrice > 1800000 Then SyoukyakuPrice = 1800000
         If ModuleApplication.Calc.Round = 0 Then
@@ -221,6 +221,8 @@ Module ModuleCalc
         ElseIf ModuleApplication.Calc.Round = 1 Then
             SyoukyakuPrice = RoundUp(SyoukyakuPrice, 0)
         End If
+        ' The yearly amount, but no more than leaves 1 yen of book value.
+        rtn = Math.Min(SyoukyakuPrice, NowPrice - 1)
         Zanzon_1Yen = True
         Zanzon_1Yen_GenkaSyori = rtn
     End Function
@@ -272,7 +274,7 @@ Module ModuleCalc
                 Return Int(X * ten + 0.9) / ten
             End If
         Else
-            CalcNum = X / ten / 10 Mod 2
+            CalcNum = X / ten * 10 Mod 2
             If CalcNum = 0 Then
                 Return Int(X / ten) * ten
             Else
@@ -320,7 +322,7 @@ Module ModuleCalc
 
         JJ = InStr(R, ".")
         R = Left(R, JJ - 1) & Right(R, Len(R) - JJ)
-        Intg = "0"
+        Intg = ""
         Cell = "0"
         Do
             Intg = Intg & "0"
@@ -344,12 +346,13 @@ Module ModuleCalc
             Next JJ
             If JJ = -1 Then Err.Raise(6)
 
-            Intg = CDec(Intg) + JJ
+            ' The digit replaces the appended 0 as text, so leading zeros of a root below 1 stay.
+            Intg = Left(Intg, Len(Intg) - 1) & JJ
             II = II + Root
         Loop While Len(Intg) < Limit
         UF = AddPeriod(Intg, nm)
 
-        PolyRoot = UF / 10
+        PolyRoot = UF
         Exit Function
 L0:
         ' Error 6 returns the digits found so far prefixed with "-", and any other error returns
