@@ -169,7 +169,7 @@ Public Class ClassShare
                     cnt = 0
                 Else
                     fld = fld & vbCrLf & Value(i)
-                    cnt = 0
+                    cnt = 2
                 End If
             End If
         Next
@@ -202,7 +202,7 @@ Public Class ClassShare
         ' Start - 1 turns the 1-based position into an array offset.
         Array.Copy(enc.GetBytes(str), Start - 1, buf, 0, Length)
         Dim ret As String = enc.GetString(buf)
-        Dim rest2 As Integer = (System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ret) - Start) + 1
+        Dim rest2 As Integer = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ret)
 
         If Asc(Right(ret, 1)) = 0 Then
             Return ret.Substring(0, ret.Length - 1)     '最後の１バイトが半角文字の後半部の場合は削除する

@@ -15,7 +15,8 @@ Module ModuleDateTime
         New stWareki(1, "M", "明", "明治", 18680908),
         New stWareki(3, "T", "大", "大正", 19120730),
         New stWareki(5, "S", "昭", "昭和", 19261225),
-        New stWareki(7, "H", "平", "平成", 19890108)}
+        New stWareki(7, "H", "平", "平成", 19890108),
+        New stWareki(9, "R", "令", "令和", 20190501)}
 
     Structure stWareki
         Public Code As Integer
@@ -82,8 +83,8 @@ Module ModuleDateTime
         Dim dd As Integer
         Dim index_no As Integer = 0
 
-        ' Here the era number runs from 3 for 明治 up to 6 for 平成, so 3 is subtracted to index
-        ' Gen_Data. Numbers outside 3–6 index outside the table and throw.
+        ' Here the era number runs from 3 for 明治 up to 7 for 令和, so 3 is subtracted to index
+        ' Gen_Data. Numbers outside 3–7 index outside the table and throw.
         index_no = CInt(wareki_no) - 3
         ' The era offset is the Western year before era year 1, e.g. 平成 19890108 -> 1988. Era
         ' yymmdd 20315 + 19880000 = 19900315.
@@ -100,10 +101,10 @@ Module ModuleDateTime
 
     Public Function SeirekiToWarekiStructure(ByVal yyyymmdd As Integer) As stReturnWareki
 
-        ' Eras are scanned newest first, and the first whose start day is strictly earlier wins.
-        ' The comparison is strict, so an era's own start day resolves to the preceding era.
+        ' Eras are scanned newest first, and the first that has started by the date wins, so an
+        ' era's own start day is year 1 of that era.
         For i As Integer = Gen_Data.Length - 1 To 0 Step -1
-            If yyyymmdd > Gen_Data(i).start_yyyymmdd Then
+            If yyyymmdd >= Gen_Data(i).start_yyyymmdd Then
 
 
                 SeirekiToWarekiStructure.Code = Gen_Data(i).Code
@@ -119,7 +120,7 @@ Module ModuleDateTime
             End If
         Next
 
-        ' Dates on or before the 明治 start get Code -1, empty names, and yymmdd unchanged as the
+        ' Dates before the 明治 start get Code -1, empty names, and yymmdd unchanged as the
         ' Western date.
         SeirekiToWarekiStructure.Code = -1
         '和暦の記号
@@ -158,7 +159,7 @@ Module ModuleDateTime
             Loop
 
             If wareki_no >= 0 Then
-                Dim yymmdd As Integer = CInt(items(0).Trim) * 10000 + CInt(items(1).Trim) * 100 + CInt(items(2).Trim)
+                Dim yymmdd As Integer = CInt(Mid(items(0), 2).Trim) * 10000 + CInt(items(1).Trim) * 100 + CInt(items(2).Trim)
                 Dim seirekiyymmdd As Integer = yymmdd + (CInt(Gen_Data(wareki_no).start_yyyymmdd / 10000) - 1) * 10000
                 WarekiStructureToSeireki = seirekiyymmdd
             End If
@@ -454,7 +455,7 @@ Module ModuleDateTime
                 wkError = True
             End Try
 
-            If wkError = False Then
+            If wkError = True Then
                 Dim wkReturn As Integer = WarekiStructureToSeireki(wkStr)
                 wkInt = wkReturn
                 Return wkInt
@@ -501,9 +502,9 @@ Module ModuleDateTime
                 wkError = True
             End Try
 
-            If wkError = False Then
-                Dim wkReturn As Integer = WarekiStructureToSeireki(wkStr)
-                wkInt = wkReturn
+            If wkError = True Then
+                Dim wkReturn As Integer = WarekiStructureToSeireki(wkStr + "/1")
+                wkInt = If(wkReturn < 0, wkReturn, wkReturn \ 100)
                 Return wkInt
             End If
         End If
@@ -533,7 +534,7 @@ Module ModuleDateTime
                 Return wkInt
             Else
                 Dim wkInputTime As Integer = CInt(wkStr)
-                wkTime = Date.Parse((CInt(wkInputTime / 100)).ToString() + ":" + (wkInputTime Mod 100).ToString)
+                wkTime = Date.Parse((wkInputTime \ 100).ToString() + ":" + (wkInputTime Mod 100).ToString)
                 wkInt = wkTime.Hour * 100 + wkTime.Minute
                 Return wkInt
             End If
@@ -546,6 +547,7 @@ Module ModuleDateTime
             Else
             End If
         End If
+        Return wkInt
     End Function
 
     Public Function ConvertWarekiMonth(ByVal yyyymm As Integer) As String

@@ -8,6 +8,8 @@ Module ModuleGridMouseWheel
     Public Delegate Function WindowProcDelegate(ByVal hWnd As Integer, ByVal uMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
     Public Declare Function SetWindowLong Lib "user32.dll" Alias "SetWindowLongA" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As WindowProcDelegate) As Integer
+    ' Restores a saved procedure address.
+    Public Declare Function SetWindowLong Lib "user32.dll" Alias "SetWindowLongA" (ByVal hWnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
 
     Public Declare Function CallWindowProc Lib "user32.dll" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Integer, ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
@@ -23,11 +25,12 @@ Module ModuleGridMouseWheel
     Public Const SB_LINEDOWN As Integer = 1
 
     ''' <summary>
-    ''' Only one control can be hooked at a time. Calling SetMouseWheelScroll again overwrites both
-    ''' values.
+    ''' Only one control can be hooked at a time. Calling SetMouseWheelScroll again overwrites these
+    ''' values. prWndProc keeps the delegate alive while the window calls it.
     ''' </summary>
     Dim prOldWndProc As Object
     Dim prCtrl As Object
+    Dim prWndProc As WindowProcDelegate
 
 
     ''' <summary>
@@ -46,7 +49,7 @@ Module ModuleGridMouseWheel
                 wp = HIWORD(wParam)
                 ' A positive high word sends SB_LINEUP. Zero or any other value sends SB_LINEDOWN.
                 ' When the post fails, the message goes straight to the old procedure.
-                If Not PostMessage(CType(prCtrl, Object).hWnd, WM_VSCROLL, VB.IIf(wp > 0, 0, 1), 0) Then
+                If Not PostMessage(CInt(CType(prCtrl, Control).Handle), WM_VSCROLL, VB.IIf(wp > 0, 0, 1), 0) Then
                     Return CallWindowProc(CInt(prOldWndProc), CInt(hWnd), CInt(vMsg), CInt(wParam), CInt(lParam))
                 End If
             End If
@@ -68,7 +71,8 @@ Module ModuleGridMouseWheel
             prCtrl = rCtrl
             ' The returned previous procedure is kept both for forwarding messages and for the
             ' restore in UnSetMouseWheelScroll.
-            prOldWndProc = SetWindowLong(CInt(CType(prCtrl, Control).Handle), GWL_WNDPROC, AddressOf WndProc)
+            prWndProc = AddressOf WndProc
+            prOldWndProc = SetWindowLong(CInt(CType(prCtrl, Control).Handle), GWL_WNDPROC, prWndProc)
 
         Catch ex As Exception
             SetMouseWheelScroll = False
@@ -84,7 +88,7 @@ Module ModuleGridMouseWheel
         Try
             UnSetMouseWheelScroll = True
 
-            SetWindowLong(prCtrl.hWnd, GWL_WNDPROC, prOldWndProc)
+            SetWindowLong(CInt(CType(prCtrl, Control).Handle), GWL_WNDPROC, CInt(prOldWndProc))
 
         Catch ex As Exception
             UnSetMouseWheelScroll = False
@@ -94,8 +98,9 @@ Module ModuleGridMouseWheel
     End Function
 
     ''' <summary>
-    ''' Takes the hex digits above the lowest four. For example, &amp;H780000 gives "780000", which
-    ''' becomes "78", which is 120. A value of four digits or fewer gives 0, and an error gives -1.
+    ''' Takes the signed high word. For example, &amp;H780000 gives 120, and &amp;HFF880000, a wheel
+    ''' turned toward the user, gives -120. A value of four hex digits or fewer gives 0, and an
+    ''' error gives -1.
     ''' </summary>
     Public Function HIWORD(ByVal vParam As Long) As Long
 
@@ -106,7 +111,7 @@ Module ModuleGridMouseWheel
             wp = Hex(vParam)
 
             If VB.Len(wp) > 4 Then
-                HIWORD = Val("&H" & VB.Left(wp, VB.Len(wp) - 4))
+                HIWORD = vParam >> 16
             Else
                 HIWORD = 0
             End If
