@@ -135,5 +135,8 @@ Public Class ReportTests
         Assert.Equal(70000D, CDec(dg(5, 0).Value))
         Assert.Equal({30000D, 70000D}, {CDec(Scalar("SELECT 当期減少額 FROM R_償還補助金 WHERE 拠点ID = 1")), CDec(Scalar("SELECT 期末金額 FROM R_償還補助金 WHERE 拠点ID = 1"))})
         Assert.Equal({20000D, 20000D}, {CDec(Scalar("SELECT 当期増加額 FROM R_償還補助金 WHERE 拠点ID = 2 AND 処理年度 = 2024")), CDec(Scalar("SELECT 期末金額 FROM R_償還補助金 WHERE 拠点ID = 2"))})
+        ' Out of editing, Home goes to the row's first cell, which passes on to 期首金額.
+        GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dg, {New KeyEventArgs(Keys.Home)})
+        Assert.Equal(2, dg.CurrentCell.ColumnIndex)
     End Sub
 End Class

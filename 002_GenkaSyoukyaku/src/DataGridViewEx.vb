@@ -30,6 +30,8 @@ Public Class DataGridViewEx
         If KeyData <> Keys.Enter And KeyData <> Keys.Tab And cursorKey(KeyData) = False Then
             Return MyBase.ProcessDialogKey(KeyData)
         End If
+        ' Up, Down and Left move in their own direction, as ProcessDataGridViewKey does.
+        If cursorKey(KeyData) And KeyData <> Keys.Right Then Return ProcessDataGridViewKey(New KeyEventArgs(KeyData))
 
         ' Caps the scan so it cannot loop endlessly. 3 rows and 4 columns give 8.
         Dim LoopCount As Long = (Me.Rows.Count - 1) * Me.Columns.Count
@@ -72,9 +74,9 @@ Public Class DataGridViewEx
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As System.Windows.Forms.KeyEventArgs) As Boolean
         Dim LoopCount As Long = (Me.Rows.Count - 1) * Me.Columns.Count
         Dim Flag As Boolean
-        ' For other keys the base is never called, so the grid's built-in handling of them does
-        ' not run, and False is returned.
+        ' Other keys, such as F2, Delete, Home and End, keep the grid's built-in handling.
         If e.KeyCode <> Keys.Return And e.KeyCode <> Keys.Tab And cursorKey(e.KeyCode) = False Then
+            Return MyBase.ProcessDataGridViewKey(e)
         Else
             ' Right behaves like Enter and Tab. Only DataGridViewTextBoxCell cells are targets, so
             ' combo and check cells are skipped.
@@ -111,9 +113,9 @@ Public Class DataGridViewEx
                 Dim StartRow, StartColumn As Integer
                 StartColumn = Me.CurrentCell.ColumnIndex - 1
                 StartRow = Me.CurrentCell.RowIndex
-                ' n counts the cells before the target in row order. Current row 2, column 3 of a
-                ' 4-column grid gives 10. From row 0, column 1, n is 0 and nothing moves.
-                n = StartRow * Me.Columns.Count + StartColumn
+                ' n counts the cells up to the target in row order. Current row 2, column 3 of a
+                ' 4-column grid gives 11, and row 0, column 1 gives 1.
+                n = StartRow * Me.Columns.Count + StartColumn + 1
                 Do While n > 0
                     For j As Integer = StartColumn To 0 Step -1
                         If TypeOf Me.Rows(StartRow).Cells(j) Is DataGridViewTextBoxCell Then
