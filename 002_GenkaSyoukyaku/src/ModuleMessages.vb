@@ -11,19 +11,25 @@ Module ModuleMessages
                                                                     ByRef lpdwProcessId As Integer) As Integer
 
     Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" _
-      (ByVal uiAction As Long, ByVal uiParam As Long, _
-        ByRef pvParam As Long, ByVal fWinIni As Long) As Long
+      (ByVal uiAction As Integer, ByVal uiParam As Integer, _
+        ByRef pvParam As Integer, ByVal fWinIni As Integer) As Integer
+    ' SPI_SETFOREGROUNDLOCKTIMEOUT takes the timeout itself in pvParam.
+    Private Declare Function SystemParametersInfo Lib "user32" Alias "SystemParametersInfoA" _
+      (ByVal uiAction As Integer, ByVal uiParam As Integer, _
+        ByVal pvParam As IntPtr, ByVal fWinIni As Integer) As Integer
 
     Private Const SPI_GETFOREGROUNDLOCKTIMEOUT As Long = &H2000
     Private Const SPI_SETFOREGROUNDLOCKTIMEOUT As Long = &H2001
 
-    Private Declare Function AttachThreadInput Lib "user32" (ByVal idAttach As Long, _
-                                                             ByVal idAttachTo As Long, _
-                                                             ByVal fAttach As Long) As Long
+    Private Declare Function AttachThreadInput Lib "user32" (ByVal idAttach As Integer, _
+                                                             ByVal idAttachTo As Integer, _
+                                                             ByVal fAttach As Integer) As Integer
 
     Private Declare Function GetForegroundWindow Lib "user32" () As IntPtr
 
-    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As Long) As Long
+    Private Declare Function SetForegroundWindow Lib "user32" (ByVal hWnd As IntPtr) As Integer
+
+    Private Declare Function GetCurrentThreadId Lib "kernel32" () As Integer
 
     ''' <summary>
     ''' A value of 0 stops the window from repainting, and a nonzero value lets it repaint again.
@@ -52,14 +58,14 @@ Module ModuleMessages
         Dim idForeProcess         As Long
         Dim idThisProcess         As Long
         Dim pid                   As Integer
-        Dim PreviousTimeout       As Long
+        Dim PreviousTimeout       As Integer
 
         hWndForeground = GetForegroundWindow()
 
         pid = 0
         ' The return value is the thread id. pid receives the process id, which is not used.
         idForeProcess = GetWindowThreadProcessId(hWndForeground, pid)
-        idThisProcess = System.Threading.Thread.CurrentThread.ManagedThreadId
+        idThisProcess = GetCurrentThreadId()
 
         '別プロセスのスレッドをアタッチ (to continue...)
         If idForeProcess <> idThisProcess Then
@@ -74,15 +80,15 @@ Module ModuleMessages
         '特殊な SetForegroundWindow を行う
         SystemParametersInfo(SPI_SETFOREGROUNDLOCKTIMEOUT, _
                              0, _
-                             0, _
+                             IntPtr.Zero, _
                              0)
         '外部プロセスに対するウィンドウのアクティブ化
-        SetForegroundWindow(hWnd)
+        SetForegroundWindow(New IntPtr(hWnd))
 
         '特殊な SetForegroundWindow の後処理
         SystemParametersInfo(SPI_SETFOREGROUNDLOCKTIMEOUT, _
                              0, _
-                             PreviousTimeout, 0)
+                             New IntPtr(PreviousTimeout), 0)
 
         '既にアタッチされている場合、デタッチする
         If idForeProcess <> idThisProcess Then
