@@ -100,11 +100,25 @@ Public Class AccountMasterTests
     Public Sub DuplicateAccountCodeIsRefused()
         Dim f = Open(Of frmMas_Kamoku)()
         AddAccount(f, 0, "10", "建物")
-        Using answers As New MsgBoxAnswers("OK")
+        Using answers As New MsgBoxAnswers("OK", "OK")
             AddAccount(f, 1, "10", "車輌運搬具")
-            Assert.Equal({"科目設定:コードが重複しています。"}, answers.Shown)
+            AddAccount(f, 0, "10.5", "土地")
+            Assert.Equal({"科目設定:コードが重複しています。", "科目設定:コードが重複しています。"}, answers.Shown)
         End Using
         Assert.Equal("建物", Scalar("SELECT group_concat(表示名称) FROM M_科目"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingWithAnEntryThatCannotBeSavedKeepsTheForm()
+        Dim f = Open(Of frmMas_Kamoku)()
+        f.comAddNew.PerformClick()
+        f.txtCode.Text = "10"
+        Using answers As New MsgBoxAnswers("Yes", "OK")
+            f.comClose.PerformClick()
+            Assert.Equal(2, answers.Shown.Count)
+        End Using
+        Assert.False(f.IsDisposed)
+        Assert.Equal("10", f.txtCode.Text)
     End Sub
 
     <Fact>

@@ -140,7 +140,7 @@ Partial Class frmMas_Kamoku
         Me.ShapeContainer2.Location = New System.Drawing.Point(0, 13)
         Me.ShapeContainer2.Margin = New System.Windows.Forms.Padding(0)
         Me.ShapeContainer2.Name = "ShapeContainer2"
-        Me.ShapeContainer2.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.Line4})
+        Me.ShapeContainer2.Shapes.AddRange(New Microsoft.VisualBasic.PowerPacks.Shape() {Me.Line3, Me.Line4})
         Me.ShapeContainer2.Size = New System.Drawing.Size(463, 417)
         Me.ShapeContainer2.TabIndex = 19
         Me.ShapeContainer2.TabStop = False

@@ -109,7 +109,8 @@ Friend Class frmMas_Kamoku
             Dim Result As MsgBoxResult = MsgBox("編集中の項目があります。登録をして終了しますか？", MsgBoxStyle.Critical Or MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, Nothing)
             If Result = MsgBoxResult.Yes Then
                 Call comEntery_Click(comEntery, New System.EventArgs)
-                Me.Close()
+                ' A save refused by a check leaves the entry open (txtCode enabled), so the form stays.
+                If txtCode.Enabled = False Then Me.Close()
             ElseIf Result = MsgBoxResult.No Then
                 Me.Close()
             Else
@@ -279,7 +280,8 @@ Friend Class frmMas_Kamoku
             SQL.AppendLine("FROM")
             SQL.AppendLine("  M_科目")
             SQL.AppendLine("WHERE")
-            SQL.AppendLine("  Code = " & txtCode.Text.Trim)
+            ' The code is checked as it will be stored, rounded to a whole number (10.5 is 10).
+            SQL.AppendLine("  Code = " & CInt(txtCode.Text).ToString)
             RS = New Recordset
             RS.Open(SQL.ToString, DB, CursorTypeEnum.adOpenForwardOnly, LockTypeEnum.adLockReadOnly)
             Try

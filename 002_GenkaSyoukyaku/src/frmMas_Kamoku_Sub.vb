@@ -85,11 +85,18 @@ Friend Class frmMas_Kamoku_Sub
 
                 If Not Rs.EOF Then
 
-                    Rs.AddNew()
-
                     ' The Code comes from a separate query, so it is the first free slot after
                     ' this summary account's code, not the next number after the highest one.
-                    Rs.Fields("Code").Value = GetMyCode(TotalCode)
+                    ' 0 means all 99 codes after it are taken, and nothing is stored.
+                    Dim MyCode As Integer = GetMyCode(TotalCode)
+                    If MyCode = 0 Then
+                        MsgBox("補助科目のコードに空きがありません。", CShort(MsgBoxStyle.Critical), Me.Text)
+                        Exit Sub
+                    End If
+
+                    Rs.AddNew()
+
+                    Rs.Fields("Code").Value = MyCode
                     Rs.Fields("資産コード").Value = ShisanCode
                     Rs.Fields("区分").Value = 2
                     Rs.Fields("名称コード").Value = HojyoCode
