@@ -197,6 +197,14 @@ Public Class AccountMasterTests
         Assert.Equal(0, Open(Of frmMas_Denpyo)().txtZaimuKamokuCode_3.Text.Length)
     End Sub
 
+    <Fact>
+    Public Sub AccountingCodePrintLeavesOutSubAccountsOfSubAccounts()
+        AddAccounts("10, 1, 1, 1, '建物', NULL, 0, TRUE", "12, 1, 2, 1, '本館', 10, 0, TRUE", "13, 1, 2, 1, '本館別棟', 12, 0, TRUE")
+        Exec("INSERT INTO M_区分情報 (経理区分, 科目Code, 財務コード, 財務科目コード) VALUES (0, 10, 110200, 1120)")
+        Dim doc = PrintAndRead(Open(Of frmMas_KisyuZan)().comPrint)
+        Assert.Equal({"基本財産", "　建物", "　　本館", ""}, Enumerable.Range(4, 4).Select(Function(r) doc.GetText(1, r, 1)))
+    End Sub
+
     Private Shared Function KyotenRows() As String
         Return CStr(Scalar("SELECT group_concat(拠点ID || ':' || 区分ID) FROM (SELECT * FROM M_拠点区分明細 ORDER BY 拠点ID, 区分ID)"))
     End Function

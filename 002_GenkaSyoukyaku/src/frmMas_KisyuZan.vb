@@ -17,8 +17,7 @@ Friend Class frmMas_KisyuZan
 
     Private Sub cmbKeirikubun_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbKeirikubun.SelectedIndexChanged
         With cmbKeirikubun
-            ' BusinessType is the division chosen here. comCopy_Click uses it to skip this
-            ' division when copying.
+            ' BusinessType is the division chosen here.
             BusinessType = VB6.GetItemData(cmbKeirikubun, .SelectedIndex)
         End With
         Disp_Grid()
@@ -66,9 +65,9 @@ Friend Class frmMas_KisyuZan
             sb.AppendLine("FROM")
             sb.AppendLine("  M_区分情報")
             sb.AppendLine("WHERE")
-            ' Every division except the one now selected in the combo box is rewritten. The
-            ' selected division is the source and is left unchanged.
-            sb.AppendLine("  経理区分 <> " & BusinessType.ToString)
+            ' Every division except 0 is rewritten. The grid, the source, always holds division 0
+            ' (Disp_Grid), which is left unchanged.
+            sb.AppendLine("  経理区分 <> 0")
 
             Dim Rs As New ADODB.Recordset
             ' A keyset cursor with pessimistic locking is needed both for the record count and for
@@ -261,7 +260,7 @@ Friend Class frmMas_KisyuZan
         sb.AppendLine("  RIGHT JOIN M_科目 ON M_科目_1.集計先コード = M_科目.Code")
         sb.AppendLine("WHERE")
         sb.AppendLine("  M_科目.区分 = 1")
-        sb.AppendLine("  AND M_科目_1.使用 IS NULL OR M_科目_1.使用 = TRUE")
+        sb.AppendLine("  AND (M_科目_1.使用 IS NULL OR M_科目_1.使用 = TRUE)")
         sb.AppendLine("ORDER BY")
         sb.AppendLine("  M_科目.資産コード,")
         sb.AppendLine("  M_科目.名称コード,")
@@ -580,8 +579,8 @@ Friend Class frmMas_KisyuZan
         ''表示情報セット
         Call Disp_Grid()
 
-        ' Row 0 is the header. The first data row selected is row 2.
-        If MSFlexGrid1.Rows >= 2 Then
+        ' Row 0 is the header. The first data row selected is row 2, when there is one.
+        If MSFlexGrid1.Rows > 2 Then
             MSFlexGrid1.Row = 2
             MSFlexGrid1.Col = 1
 
@@ -784,8 +783,8 @@ Friend Class frmMas_KisyuZan
     End Sub
 
     Private Sub frmMas_KisyuZan_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        ' This closes the connection opened at Load.
-        If Me.DB_Zaimu IsNot Nothing Then
+        ' This closes the connection opened at Load, if its Open there succeeded.
+        If Me.DB_Zaimu IsNot Nothing AndAlso Me.DB_Zaimu.State = ObjectStateEnum.adStateOpen Then
             Me.DB_Zaimu.Close()
         End If
     End Sub
