@@ -250,6 +250,37 @@ Public Class AccountMasterTests
     End Sub
 
     <Fact>
+    Public Sub TakingAllAfterOneAddsEachDivisionOnce()
+        Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, '特養')")
+        Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点')")
+        Dim f As New frmMas_Kyoten
+        f.Show()
+        Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
+        f.MSFlexGridNoneKyotenService.Select()
+        f.MSFlexGridNoneKyotenService.Row = 1
+        f.ButtonIns.PerformClick()
+        f.ButtonAllIns.PerformClick()
+        f.comEntery.PerformClick()
+        Assert.Equal("本部,特養", Names(f.MSFlexGridKyotenService))
+        Assert.Equal("1:1,1:2", KyotenRows())
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheLastSiteSelectsTheOneBefore()
+        Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点'), (2, '南拠点')")
+        Dim f As New frmMas_Kyoten
+        f.Show()
+        Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
+        f.ComboBoxKyoten.SelectedIndex = 1
+        Using answers As New MsgBoxAnswers("Yes")
+            f.comDelete.PerformClick()
+            Assert.Equal(1, answers.Shown.Count)
+        End Using
+        Assert.Equal("北拠点", f.ComboBoxKyoten.Text)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM M_拠点区分")))
+    End Sub
+
+    <Fact>
     Public Sub SiteTakesAllLosesOneAndIsRenamedAndDeleted()
         Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, '特養'), (3, 'デイ')")
         Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点')")

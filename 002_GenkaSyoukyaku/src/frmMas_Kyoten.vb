@@ -462,8 +462,8 @@ Public Class frmMas_Kyoten
             SetGridKyotenService(_kyotenID)
 
         Else
-            ' Rows = 0 removes the caption row as well.
-            Me.MSFlexGridKyotenService.Rows = 0
+            ' Rows = 1 keeps the caption row, which later loads do not rebuild.
+            Me.MSFlexGridKyotenService.Rows = 1
         End If
 
 
@@ -479,12 +479,15 @@ Public Class frmMas_Kyoten
             Dim _kyotenID, _row, _insertRow As Integer
 
             For i As Integer = 1 To Me.MSFlexGridNoneKyotenService.Rows - 1
-                _insertRow = Me.MSFlexGridKyotenService.Rows
-                Me.MSFlexGridKyotenService.Rows = _insertRow + 1
                 _row = Me.MSFlexGridNoneKyotenService.RowSel
+                ' A category already in the site grid (moved there one at a time) is not added again.
+                If Not CheckKyotenDuplicate(Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 0)) Then
+                    _insertRow = Me.MSFlexGridKyotenService.Rows
+                    Me.MSFlexGridKyotenService.Rows = _insertRow + 1
 
-                Me.MSFlexGridKyotenService.TextMatrix(_insertRow, 0) = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 0)
-                Me.MSFlexGridKyotenService.TextMatrix(_insertRow, 1) = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1)
+                    Me.MSFlexGridKyotenService.TextMatrix(_insertRow, 0) = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 0)
+                    Me.MSFlexGridKyotenService.TextMatrix(_insertRow, 1) = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1)
+                End If
 
                 ' RemoveItem cannot delete the last non-fixed row, so the grid is cut back to the
                 ' caption row instead.
@@ -734,8 +737,8 @@ Public Class frmMas_Kyoten
             SetGridKyotenService(_kyotenID)
             IsModified = False
         Else
-            ' With no site selected, the grid is emptied, caption included.
-            Me.MSFlexGridKyotenService.Rows = 0
+            ' With no site selected, the grid is emptied down to its caption.
+            Me.MSFlexGridKyotenService.Rows = 1
         End If
 
     End Sub
@@ -785,6 +788,8 @@ Public Class frmMas_Kyoten
 
         Dim _result As Integer = -1
 
+        ' The delete and the inserts run in one transaction, so a failed insert keeps the old rows.
+        DB.BeginTrans()
         Try
             ''選択された拠点を取得
             Dim _kyotenID As Integer
@@ -831,8 +836,10 @@ Public Class frmMas_Kyoten
             Finally
                 _rec.Close()
             End Try
+            DB.CommitTrans()
             _result = Me.ComboBoxKyoten.SelectedIndex
         Catch ex As Exception
+            DB.RollbackTrans()
             MessageBox.Show(Me, "拠点の登録に失敗しました。", "拠点区分", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
