@@ -100,11 +100,25 @@ Public Class AccountMasterTests
     Public Sub DuplicateAccountCodeIsRefused()
         Dim f = Open(Of frmMas_Kamoku)()
         AddAccount(f, 0, "10", "建物")
-        Using answers As New MsgBoxAnswers("OK")
+        Using answers As New MsgBoxAnswers("OK", "OK")
             AddAccount(f, 1, "10", "車輌運搬具")
-            Assert.Equal({"科目設定:コードが重複しています。"}, answers.Shown)
+            AddAccount(f, 0, "10.5", "土地")
+            Assert.Equal({"科目設定:コードが重複しています。", "科目設定:コードが重複しています。"}, answers.Shown)
         End Using
         Assert.Equal("建物", Scalar("SELECT group_concat(表示名称) FROM M_科目"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingWithAnEntryThatCannotBeSavedKeepsTheForm()
+        Dim f = Open(Of frmMas_Kamoku)()
+        f.comAddNew.PerformClick()
+        f.txtCode.Text = "10"
+        Using answers As New MsgBoxAnswers("Yes", "OK")
+            f.comClose.PerformClick()
+            Assert.Equal(2, answers.Shown.Count)
+        End Using
+        Assert.False(f.IsDisposed)
+        Assert.Equal("10", f.txtCode.Text)
     End Sub
 
     <Fact>
@@ -183,6 +197,14 @@ Public Class AccountMasterTests
         Assert.Equal(0, Open(Of frmMas_Denpyo)().txtZaimuKamokuCode_3.Text.Length)
     End Sub
 
+    <Fact>
+    Public Sub AccountingCodePrintLeavesOutSubAccountsOfSubAccounts()
+        AddAccounts("10, 1, 1, 1, '建物', NULL, 0, TRUE", "12, 1, 2, 1, '本館', 10, 0, TRUE", "13, 1, 2, 1, '本館別棟', 12, 0, TRUE")
+        Exec("INSERT INTO M_区分情報 (経理区分, 科目Code, 財務コード, 財務科目コード) VALUES (0, 10, 110200, 1120)")
+        Dim doc = PrintAndRead(Open(Of frmMas_KisyuZan)().comPrint)
+        Assert.Equal({"基本財産", "　建物", "　　本館", ""}, Enumerable.Range(4, 4).Select(Function(r) doc.GetText(1, r, 1)))
+    End Sub
+
     Private Shared Function KyotenRows() As String
         Return CStr(Scalar("SELECT group_concat(拠点ID || ':' || 区分ID) FROM (SELECT * FROM M_拠点区分明細 ORDER BY 拠点ID, 区分ID)"))
     End Function
@@ -225,6 +247,37 @@ Public Class AccountMasterTests
         Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
         f.MSFlexGridNoneKyotenService.Select()
         Assert.False(f.ButtonAllIns.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TakingAllAfterOneAddsEachDivisionOnce()
+        Exec("INSERT INTO M_区分 (Code, 区分名) VALUES (1, '本部'), (2, '特養')")
+        Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点')")
+        Dim f As New frmMas_Kyoten
+        f.Show()
+        Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
+        f.MSFlexGridNoneKyotenService.Select()
+        f.MSFlexGridNoneKyotenService.Row = 1
+        f.ButtonIns.PerformClick()
+        f.ButtonAllIns.PerformClick()
+        f.comEntery.PerformClick()
+        Assert.Equal("本部,特養", Names(f.MSFlexGridKyotenService))
+        Assert.Equal("1:1,1:2", KyotenRows())
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheLastSiteSelectsTheOneBefore()
+        Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, '北拠点'), (2, '南拠点')")
+        Dim f As New frmMas_Kyoten
+        f.Show()
+        Pump(Function() f.ComboBoxKyoten.SelectedIndex = 0)
+        f.ComboBoxKyoten.SelectedIndex = 1
+        Using answers As New MsgBoxAnswers("Yes")
+            f.comDelete.PerformClick()
+            Assert.Equal(1, answers.Shown.Count)
+        End Using
+        Assert.Equal("北拠点", f.ComboBoxKyoten.Text)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM M_拠点区分")))
     End Sub
 
     <Fact>
