@@ -91,6 +91,24 @@ Public Class MaintenanceTests
         End Using
     End Sub
 
+    Private Shared Function Archive(ByVal folder As String, ByVal entry As String) As String
+        Dim file = Path.Combine(folder, Guid.NewGuid.ToString("N") & ".AZ4")
+        Using zip As New IO.Compression.ZipArchive(IO.File.Create(file), IO.Compression.ZipArchiveMode.Create)
+            zip.CreateEntry(entry)
+        End Using
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub ArchiveEntriesStayInTheTargetFolder()
+        Dim folder = Path.GetDirectoryName(OpenNewDb())
+        Dim temp = Path.Combine(folder, "Temp")
+        File.WriteAllText(Path.Combine(folder, "memo.txt"), "memo")
+        Call New ZUTL.ClassUnZip(Archive(folder, "/../memo.txt"), temp).ExecuteUnZip(New ArrayList)
+        Assert.False(New ZUTL.ClassUnZip(Archive(folder, "../memo.txt"), temp).UnZipFile(New ArrayList))
+        Assert.Equal("memo", File.ReadAllText(Path.Combine(folder, "memo.txt")))
+    End Sub
+
     <Fact>
     Public Sub DataLocationSwitchesToAnotherDbAndBack()
         Start()

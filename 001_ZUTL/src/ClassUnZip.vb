@@ -30,8 +30,9 @@ Public Class ClassUnZip
 
             If zipObject.Count > 0 Then
                 For Each entryObject In zipObject
-                    If System.IO.File.Exists(Me.UnZipFolder & entryObject.FileName) Then
-                        System.IO.File.Delete(Me.UnZipFolder & entryObject.FileName)
+                    ' The file that the flattened extraction writes, inside the folder.
+                    If System.IO.File.Exists(Path.Combine(Me.UnZipFolder, Path.GetFileName(entryObject.FileName))) Then
+                        System.IO.File.Delete(Path.Combine(Me.UnZipFolder, Path.GetFileName(entryObject.FileName)))
                     End If
                     entryObject.Extract(Me.UnZipFolder, Ionic.Zip.ExtractExistingFileAction.OverwriteSilently)
                     FileList.Add(entryObject.FileName)
@@ -49,9 +50,10 @@ Public Class ClassUnZip
         Dim Flag As Boolean = False
 
         Dim zip As ICSharpCode.SharpZipLib.Zip.ZipEntry
+        Dim zipFileStreamer As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
         Try
             ' ZIPファイル名を絶対パスで指定する.
-            Dim zipFileStreamer As New ICSharpCode.SharpZipLib.Zip.ZipFile(Me.ZipFileName)
+            zipFileStreamer = New ICSharpCode.SharpZipLib.Zip.ZipFile(Me.ZipFileName)
 
             For Each zip In zipFileStreamer
                 If Not zip Is Nothing Then
@@ -63,27 +65,29 @@ Public Class ClassUnZip
 
                         ' フォルダを作成する.
                         Dim directoryName As String = Path.Combine(Me.UnZipFolder, Path.GetDirectoryName(zip.Name))
+                        ' An entry whose name leads out of the folder (.. or a rooted name) stops the extraction.
+                        If Not Path.GetFullPath(Path.Combine(directoryName, fileName)).StartsWith(Path.GetFullPath(Me.UnZipFolder).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
+                            Throw New IOException("The entry leads out of the folder: " & zip.Name)
+                        End If
                         Directory.CreateDirectory(directoryName)
 
                         ' 保存実体がとしてのファイル名を絶対パスとする.
                         Dim absoluteFilePath As String = Path.Combine(directoryName, fileName)
 
                         ' ストリームを使用してデータを解凍する.
-                        Dim inputStream As Stream = zipFileStreamer.GetInputStream(zip)
-                        Dim outputStream As New FileStream(absoluteFilePath, FileMode.Create, FileAccess.Write)
+                        Using inputStream As Stream = zipFileStreamer.GetInputStream(zip), outputStream As New FileStream(absoluteFilePath, FileMode.Create, FileAccess.Write)
 
-                        ' 入力ストリームから出力ストリームに新しいデータブロックをコピーする.
-                        Dim data(2047) As Byte
-                        Dim size As Integer
-                        While True
-                            size = inputStream.Read(data, 0, data.Length)
-                            If size = 0 Then Exit While
-                            outputStream.Write(data, 0, size)
-                        End While
+                            ' 入力ストリームから出力ストリームに新しいデータブロックをコピーする.
+                            Dim data(2047) As Byte
+                            Dim size As Integer
+                            While True
+                                size = inputStream.Read(data, 0, data.Length)
+                                If size = 0 Then Exit While
+                                outputStream.Write(data, 0, size)
+                            End While
 
-                        ' ストリームを閉じる.
-                        outputStream.Close()
-                        inputStream.Close()
+                            ' ストリームを閉じる.
+                        End Using
                     End If
                 End If
             Next
@@ -93,6 +97,9 @@ Public Class ClassUnZip
 
         Catch ex As Exception
 
+        Finally
+            ' The archive is closed on a failed entry too, so it is not left locked.
+            If zipFileStreamer IsNot Nothing Then zipFileStreamer.Close()
         End Try
 
         Return Flag

@@ -53,10 +53,10 @@ Public Class ClassZip
 
     Public Function ZipFile(Optional ByVal progressBar As ToolStripProgressBar = Nothing) As Boolean
         Dim Flag As Boolean = False
+        Dim zipFileStreamer As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
 
         Try
-            Dim zipFileStreamer As ICSharpCode.SharpZipLib.Zip.ZipFile _
-                                     = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(Me.ZipFileName)
+            zipFileStreamer = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(Me.ZipFileName)
             ' ファイル名の間の階層構造をフォルダとして定義する.
             Dim ziptransform As New ICSharpCode.SharpZipLib.Zip.ZipNameTransform(Me.ZipFolder)
 
@@ -89,6 +89,9 @@ Public Class ClassZip
 
         Catch ex As Exception
 
+        Finally
+            ' The archive is closed on a failed file too, so it is not left locked.
+            If zipFileStreamer IsNot Nothing Then zipFileStreamer.Close()
         End Try
 
         Return Flag
