@@ -62,4 +62,17 @@ Public Class YearEndTests
         Assert.Equal(2023, OperateYear)
         Assert.EndsWith("令和5年", MDIForm.lblTitle.Text)
     End Sub
+
+    <Fact>
+    Public Sub AssetErrorRollsTheRenewalBack()
+        Dim f = OpenRenew()
+        Exec("INSERT INTO M_資産 (Code, 科目コード, 経理区分, 名称, 取得年月日, 分類, 数量, 償却方法, 残存割合, 計算方法, 耐用年数, 取得価額, 取得補助金額, 期首残高, 補助金期首残, 当期償却費, 補助金当期償却費, 減価償却費, 補助金償却費, 平成19年処理, 残存到達１円, 休眠資産) " &
+             "VALUES (1, 1, 1, '送迎車', #2021/04/01#, 1, 1, NULL, 4, 0, 6, 1200000, 600000, 799200, 399600, 200400, 100200, 400800, 200400, 0, 0, 0)")
+        Using answers As New MsgBoxAnswers("Yes", "OK")
+            f.comStart.PerformClick()
+            Assert.Contains(answers.Shown, Function(s) s.Contains("年次更新に失敗しました。"))
+        End Using
+        Assert.Equal(2023, CInt(Scalar("SELECT 処理年度 FROM M_基本情報")))
+        Assert.Equal(2023, OperateYear)
+    End Sub
 End Class

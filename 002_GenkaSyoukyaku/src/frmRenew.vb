@@ -8,8 +8,8 @@ Friend Class frmRenew
 	Inherits System.Windows.Forms.Form
 	
 	''' <summary>
-	''' True once the backup button has been used in this session; it only changes the confirmation
-	''' prompt.
+	''' True once a backup made with the backup button has succeeded in this session; it only
+	''' changes the confirmation prompt.
 	''' </summary>
 	Dim ActBackUp As Boolean
 	
@@ -31,14 +31,12 @@ Friend Class frmRenew
                     .InitialDirectory = System.IO.Path.GetDirectoryName(bkupFileName)
                 End If
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    BackupLaunch(.FileName)
+                    ActBackUp = BackupLaunch(.FileName)
                 End If
             End With
         Finally
             dlg.Dispose()
         End Try
-
-        ActBackUp = True
 
     End Sub
 
@@ -193,14 +191,19 @@ Friend Class frmRenew
 
                 Dim RS As New ADODB.Recordset
 
-                RS.Open(stw.ToString, DB, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
+                Try
+                    RS.Open(stw.ToString, DB, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockPessimistic)
+                Catch
+                    ' The Finally below that closes KamokuRS is not reached yet.
+                    KamokuRS.Close()
+                    Throw
+                End Try
 
                 Try
                     If RS.EOF = False Then
                         Do
-                            ' An exception for one asset is written to the console and the loop
-                            ' moves on to the next asset; the transaction is still committed at
-                            ' 707.
+                            ' An exception for one asset is written to the console and thrown on,
+                            ' so the outer Catch rolls the whole renewal back.
                             Try
                                 ' An asset whose 科目コード has no row in M_科目 is left untouched.
                                 KamokuRS.Filter = "Code = " & RS("科目コード").Value
@@ -277,8 +280,8 @@ Friend Class frmRenew
                                             End If
 
                                             W_Kyumin = If(IsDBNull(RS("休眠資産").Value), 0, CInt(RS("休眠資産").Value))
-                                            ' A null 償却方法 throws here, and the asset is skipped by
-                                            ' the Catch at 696.
+                                            ' A null 償却方法 throws here, and the renewal is rolled
+                                            ' back.
                                             W_HouhouCode = RS("償却方法").Value
 
                                             '旧定額法、定額法、平成１９年処理
@@ -458,9 +461,8 @@ Friend Class frmRenew
                                                         '2017 / 残存到達1円後計算(補助金含む)
                                                         W_HojoToukiSyoukyakuGaku = SetHojokinSyoukyaku(W_Shutokukakaku, W_Calc, CDec(RS("取得補助金額").Value), CInt(RS("補助金期首残").Value), bError, W_SyoukyakukaisuNow, W_SiyoTuki, W_HouhouCode, True) 'mod20070406
                                                         ' CInt rounds to even and throws OverflowException
-                                                        ' above Integer range; that exception is caught at
-                                                        ' 696 and this asset's remaining changes are not
-                                                        ' written.
+                                                        ' above Integer range; that exception rolls the
+                                                        ' renewal back.
                                                         r = ToukiSyoukyakuZanzon_1Yen(CInt(W_Calc), CInt(W_ToukiSyoukyakuGaku), RS("期首残高").Value, kaisu)
                                                         If r < 0 Then
                                                             r = 0
@@ -513,6 +515,7 @@ Friend Class frmRenew
 
                             Catch ex As Exception
                                 Console.Write(ex.Message)
+                                Throw
                             End Try
 
                             RS.MoveNext()
@@ -526,8 +529,8 @@ Friend Class frmRenew
                         MDIForm.SetTitle()
                         Exit Sub
                     End If
-                    ' All asset updates are committed together; a failure outside the per-asset
-                    ' Try goes to 717 and rolls back everything, including the new year.
+                    ' All asset updates are committed together; a failure in any asset or outside
+                    ' the loop goes to 717 and rolls back everything, including the new year.
                     DB.CommitTrans()
                     MDIForm.SetTitle()
                     MsgBox("年次更新を完了しました。", MsgBoxStyle.Information, Me.Text)
