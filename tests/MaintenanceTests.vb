@@ -91,6 +91,67 @@ Public Class MaintenanceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LowercaseExtensionNamesTheSameFile()
+        Start()
+        Dim folder = Path.GetDirectoryName(mdbName)
+        Using New MsgBoxAnswers("OK")
+            Dim f = OpenMaintenance(Of frmMent_Backup)(0)
+            f.TextBoxBackupFolder.Text = folder
+            f.TextBoxBackupFile.Text = "genka.az4"
+            f.comStart.PerformClick()
+            f.Close()
+        End Using
+        Assert.Equal({"genka.az4"}, Directory.GetFiles(folder, "genka*").Select(Function(s) Path.GetFileName(s)))
+        Using answers As New MsgBoxAnswers("Yes", "OK")
+            OpenMaintenance(Of frmMent_Backup)(1).comStart.PerformClick()
+            Assert.Contains(answers.Shown, Function(s) s.EndsWith("リストアは正常に終了しました。"))
+        End Using
+    End Sub
+
+    ''' <summary>Picks a file in Mono's file dialog: its name in the file name box, then Open/Save.</summary>
+    Private Shared Sub PickFile(ByVal d As Form, ByVal file As String)
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim dialog = d.GetType.GetField("owner", flags).GetValue(d)
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = file
+        CType(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub RestorePickStillAsksBeforeOverwritingABackup()
+        Start()
+        Dim folder = Path.GetDirectoryName(mdbName)
+        Using New MsgBoxAnswers("OK")
+            Backup(folder).Close()
+        End Using
+        Dim f = OpenMaintenance(Of frmMent_Backup)(1)
+        Using New OnDialog(Of Form)(Sub(d, n) PickFile(d, Path.Combine(folder, "genka.AZ4")))
+            f.ButtonRestoreRefer.PerformClick()
+        End Using
+        f.TabControl1.SelectedTab = f.TabPageBackup
+        Using answers As New MsgBoxAnswers("No")
+            f.comStart.PerformClick()
+            Assert.Contains(answers.Shown, Function(s) s.EndsWith("置き換えますか？"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FailedRestoreLeavesTheFormUsable()
+        Start()
+        Dim folder = Path.GetDirectoryName(mdbName)
+        Dim damaged = Path.Combine(folder, "bad", GENKA_DBNAME)
+        Directory.CreateDirectory(Path.GetDirectoryName(damaged))
+        File.WriteAllText(damaged, "damaged")
+        Assert.True(New ZUTL.ClassZip(Path.Combine(folder, "bad.AZ4"), New ArrayList From {damaged}).ZipFile())
+        Dim f = OpenMaintenance(Of frmMent_Backup)(1)
+        f.TextBoxRestoreFolder.Text = folder
+        f.TextBoxRestoreFileName.Text = "bad.AZ4"
+        Using New MsgBoxAnswers("Yes", "OK")
+            Record.Exception(Sub() f.comStart.PerformClick())
+        End Using
+        Assert.True(f.Enabled)
+    End Sub
+
     Private Shared Function Archive(ByVal folder As String, ByVal entry As String) As String
         Dim file = Path.Combine(folder, Guid.NewGuid.ToString("N") & ".AZ4")
         Using zip As New IO.Compression.ZipArchive(IO.File.Create(file), IO.Compression.ZipArchiveMode.Create)

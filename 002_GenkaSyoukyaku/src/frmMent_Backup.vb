@@ -65,9 +65,9 @@ Public Class frmMent_Backup
             End If
             ファイル名 += Me.TextBoxBackupFile.Text
 
-            ' This comparison is case-sensitive. A name without the exact extension gets it
-            ' appended, e.g. "data" becomes "data.AZ4".
-            If Path.GetExtension(ファイル名) <> ("." & BACKUP_EXT) Then
+            ' Compared in upper case, as the save dialog does, so "data.az4" stays as chosen. A
+            ' name without the extension gets it appended, e.g. "data" becomes "data.AZ4".
+            If StrConv(Path.GetExtension(ファイル名), VbStrConv.Uppercase) <> ("." & BACKUP_EXT) Then
                 ファイル名 = ファイル名 & "." & BACKUP_EXT
             End If
 
@@ -116,9 +116,8 @@ Public Class frmMent_Backup
 
             Finally
                 Me.Cursor = Cursors.Default
+                Me.Enabled = True
             End Try
-
-            Me.Enabled = True
 
             ' Cleared after each run so the next backup to an existing file asks again.
             forceBackup = False
@@ -137,7 +136,7 @@ Public Class frmMent_Backup
             End If
             ファイル名 += Me.TextBoxRestoreFileName.Text
 
-            If System.IO.Path.GetExtension(ファイル名) <> ("." & BACKUP_EXT) Then
+            If StrConv(System.IO.Path.GetExtension(ファイル名), VbStrConv.Uppercase) <> ("." & BACKUP_EXT) Then
                 ファイル名 = ファイル名 & "." & BACKUP_EXT
             End If
 
@@ -183,9 +182,8 @@ Public Class frmMent_Backup
 
             Finally
                 Me.Cursor = Cursors.Default
+                Me.Enabled = True
             End Try
-
-            Me.Enabled = True
         End If
 
     End Sub
@@ -313,7 +311,8 @@ Public Class frmMent_Backup
                 End If
                 Me.TextBoxRestoreFolder.Text = Path.GetDirectoryName(file)
                 Me.TextBoxRestoreFileName.Text = Path.GetFileName(file)
-                Me.forceBackup = True
+                ' The open dialog asked nothing about overwriting the backup file.
+                Me.forceBackup = False
             Else
                 Me.forceBackup = False
             End If
