@@ -226,6 +226,18 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub PasswordComesFromTheSettings()
+        SaveSetting(My.Application.Info.AssemblyName, "INITIALIZE", "PASSWORD", "henkou")
+        Try
+            Using New MsgBoxAnswers("OK")
+                Assert.True(OpenInitializes("henkou")._comExecute_0.Enabled)
+            End Using
+        Finally
+            DeleteSetting(My.Application.Info.AssemblyName, "INITIALIZE")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WrongPasswordIsRefused()
         Using answers As New MsgBoxAnswers("OK")
             Dim f = OpenInitializes("password")

@@ -9,7 +9,8 @@ Friend Class frmMent_Initializes
 
 	Private Sub comCheckPassword_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comCheckPassword.Click
 
-        If Trim(txtPassword.Text) = "YOUR_PASSWORD" Then
+        ' The password is a setting (registry INITIALIZE\PASSWORD), with the built-in one as default.
+        If Trim(txtPassword.Text) = GetSetting(My.Application.Info.AssemblyName, "INITIALIZE", "PASSWORD", "YOUR_PASSWORD") Then
             MenuEnabled(True)
         Else
             MenuEnabled(False)
@@ -34,7 +35,7 @@ Friend Class frmMent_Initializes
 		
 		Select Case Index
 			Case 0  '全初期化
-                ANS = MsgBox("全て削除します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, Me.Text)
+                ANS = MsgBox("全て削除します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Me.Text)
                 If ANS = MsgBoxResult.Yes Then
                     ' All eight deletes share one transaction, so any failure rolls them all back.
                     DB.BeginTrans()
@@ -61,7 +62,7 @@ Friend Class frmMent_Initializes
 
                 End If
 			Case 1  '資産データを初期化
-                ANS = MsgBox("資産データを削除します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical, Me.Text)
+                ANS = MsgBox("資産データを削除します。よろしいですか？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, Me.Text)
                 If ANS = MsgBoxResult.Yes Then
                     ' This single delete runs outside any transaction.
                     DB.Execute("DELETE FROM M_資産")
