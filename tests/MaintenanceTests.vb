@@ -171,6 +171,12 @@ Public Class MaintenanceTests
     End Sub
 
     <Fact>
+    Public Sub GetOverDirEndsOnAnyPath()
+        Assert.Equal("", GetOverDir("C:\DataBase\Genka\"))
+        Assert.True(Threading.Tasks.Task.Run(Function() GetOverDir("SYOUKYAKU.MDB")).Wait(5000))
+    End Sub
+
+    <Fact>
     Public Sub DataLocationSwitchesToAnotherDbAndBack()
         Start()
         Dim first = mdbName

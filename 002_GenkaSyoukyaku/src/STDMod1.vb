@@ -137,7 +137,9 @@ Module STDMod1
         Do Until workInt = Len(StWork)
             DpCount = DpCount + 1
             StWork = VB.Right(StWork, Len(StWork) - workInt)
-            workInt = workInt + InStr(1, StWork, "\")
+            ' The position of the next "\" in what is left; none left ends the walk.
+            workInt = InStr(1, StWork, "\")
+            If workInt = 0 Then Exit Do
         Loop
 
     End Function
@@ -194,7 +196,7 @@ Module STDMod1
                 ' re-entrantly here.
                 System.Windows.Forms.Application.DoEvents()
             Loop While lngExitCode = STILL_ACTIVE
-            ShellMoveing = True
+            ShellMoveing = False
         End If
 
         lngResult = CloseHandle(ProcHandle)
