@@ -33,7 +33,8 @@ Friend Class frmMent_ZaimuData
         ' The filter matches only the file named DB_KAIKEI.mdb.
         OpenDialog1.Filter = "財務会計データ*.mdb|DB_KAIKEI.mdb"
 
-        OpenDialog1.InitialDirectory = txtZaimuDataPath.Text
+        ' The box holds the file's full path; the dialog starts in its folder.
+        OpenDialog1.InitialDirectory = If(txtZaimuDataPath.Text = "", "", System.IO.Path.GetDirectoryName(txtZaimuDataPath.Text))
         If OpenDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             txtZaimuDataPath.Text = OpenDialog1.FileName
         End If
