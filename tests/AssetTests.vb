@@ -94,4 +94,25 @@ Public Class AssetTests
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM M_資産")))
     End Sub
 
+    <Fact>
+    Public Sub BlankOpeningBalanceAndTextPriceAreHandled()
+        ' 250% 定率法 life 10 with no opening balance: from the cost, 1,200,000 x 0.25 x 6 / 12
+        Dim f = NewAsset(4, "10", "1,200,000", #10/15/2025#)
+        f.txtKisyuZan.Text = ""
+        Type(f.txtLife, "10")
+        Assert.Equal("150,000", f.txtSyoukyaku.Text)
+        Type(f.txtGetPrice, "abc")
+        Using answers As New MsgBoxAnswers("OK")
+            f.comEntery.PerformClick()
+            Assert.Equal({"資産登録:取得価額の値が不正です。"}, answers.Shown)
+        End Using
+        Type(f.txtGetPrice, "1,200,000")
+        f.txtKisyuZan.Text = ""
+        Using answers As New MsgBoxAnswers("OK")
+            f.comEntery.PerformClick()
+            Assert.Equal({"資産登録:期首残高の値が不正です。"}, answers.Shown)
+        End Using
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM M_資産")))
+    End Sub
+
 End Class

@@ -196,6 +196,16 @@ Partial Friend Class frmInp_Input
         '平成19年度税制改正対応
 
         ' 取得価額
+        If Not IsNumeric(txtGetPrice.Text) Then
+            MsgBox("取得価額の値が不正です。", MsgBoxStyle.Critical, "資産登録")
+            ' エラー個所を選択(全選択)
+            With txtGetPrice
+                .SelectionStart = 0
+                .SelectionLength = Len(.Text)
+                .Focus()
+            End With
+            Exit Sub
+        End If
         ' 減価償却の場合、晩期価額10万円未満のものは、警告を出す
         If CDec(txtGetPrice.Text) < 100000 And GetItemData(cmbType, cmbType.SelectedIndex) = 1 Then
             ' 取得価額が10万円未満です。減価償却の処理をお仕倍化？
@@ -250,6 +260,17 @@ Partial Friend Class frmInp_Input
         End If
 
         ' 期首残高チェック
+        If Not IsNumeric(txtKisyuZan.Text) Then
+            MsgBox("期首残高の値が不正です。", MsgBoxStyle.Critical, "資産登録")
+            With txtKisyuZan
+                If .Enabled Then
+                    .SelectionStart = 0
+                    .SelectionLength = Len(.Text)
+                    .Focus()
+                End If
+            End With
+            Exit Sub
+        End If
         ' 期首残高は取得価格を超えられない
         If CDec(txtGetPrice.Text) < CDec(txtKisyuZan.Text) Then
             ' An opening balance equal to the acquisition price is allowed. Only a larger one is

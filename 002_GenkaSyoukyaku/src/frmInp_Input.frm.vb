@@ -433,7 +433,7 @@ Partial Friend Class frmInp_Input
 
                             ' With a zero txtKisyuZan, the calculation starts from GetPrice with
                             ' iUH 0. The annual figure is kept only in the start period.
-                            If CDec(txtKisyuZan.Text) = 0 Then
+                            If kisuuZann = 0 Then
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
                                     MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
@@ -472,9 +472,9 @@ Partial Friend Class frmInp_Input
                             Syoukyakugaku = 1 * iZanzon
                         End If
 
-                        If CDec(txtKisyuZan.Text) - Syoukyakugaku < MonthlySyoukyakugaku Then
+                        If If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - Syoukyakugaku < MonthlySyoukyakugaku Then
 
-                            MonthlySyoukyakugaku = CDec(txtKisyuZan.Text) - Syoukyakugaku
+                            MonthlySyoukyakugaku = If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - Syoukyakugaku
                             If MonthlySyoukyakugaku < 0 Then
                                 MonthlySyoukyakugaku = 0
                             End If
@@ -498,7 +498,7 @@ Partial Friend Class frmInp_Input
 
 
                     '期末金額が１円の場合の調整
-                    If CDec(txtKisyuZan.Text) - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
+                    If If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
                         MonthlySyoukyakugaku = MonthlySyoukyakugaku + 1 * iZanzon
                     End If
                     ' ToukiSyoukyakuError is set once when the box is not manual and is never
@@ -552,7 +552,7 @@ Partial Friend Class frmInp_Input
 
                             If GoteiHantei = False Then
                                 If Me.CheckBoxZanzon.Checked = True Then
-                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(txtKisyuZan.Text), iZanzon)
+                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0)), iZanzon)
 
 
                                     If SyoukyakugakuHan < 0 Then
