@@ -29,7 +29,7 @@ Public Class ReportTests
              "(5, 21, 2, '入浴装置', '', #2021/4/1#, 1, 1, 3, 4, 0.25, 1000000, 0, 500000, 0, 250000, 0, 500000, 0, 0)," &
              "(6, 20, 1, '廃車', '', #2015/4/1#, 1, 1, 3, 6, 0.167, 900000, 0, 300000, 0, 50000, 0, 600000, 0, 1)," &
              "(7, 20, 3, '園バス', '', #2020/4/1#, 1, 1, 3, 6, 0.167, 1000000, 0, 600000, 0, 100000, 0, 400000, 0, 0)")
-        Exec("INSERT INTO M_増減履歴 (資産コード, 減少処理日, 減少事由コード) VALUES (3, #2024/10/31#, 1), (6, #2023/5/1#, 1)")
+        Exec("INSERT INTO M_増減履歴 (資産コード, 減少処理日, 減少事由コード) VALUES (3, #2024/6/1#, 2), (3, #2024/10/31#, 1), (6, #2023/5/1#, 1)")
         Exec("INSERT INTO M_拠点区分 (拠点ID, 拠点名) VALUES (1, 'A拠点'), (2, 'B拠点')")
         Exec("INSERT INTO M_拠点区分明細 (拠点ID, 区分ID) VALUES (1, 1), (1, 2), (2, 3)")
     End Sub
@@ -72,6 +72,22 @@ Public Class ReportTests
         ' Grand total, with the subsidy columns.
         Assert.Equal({"5,600,000", "300,000", "1,200,000", "200,000", "700,000", "50,000", "800,000", "150,000", "2,800,000", "150,000"},
                      Enumerable.Range(8, 10).Select(Function(c) doc.GetText(1, 17, c)).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub LedgerTakesEachAssetOnceWithNullCodesAndDates()
+        OpenDb(0)
+        InsertAssets()
+        ' An account with no 名称コード; an asset with only 供用開始日.
+        Exec("INSERT INTO M_科目 (Code, 資産コード, 区分, 名称コード, 表示名称, 償却種類, 使用) VALUES (22, 2, 1, NULL, '構築物', 1, 1)")
+        Exec("INSERT INTO M_資産 (Code, 科目コード, 経理区分, 名称, Memo, 供用開始日, 分類, 数量, 償却方法, 耐用年数, 償却率, 取得価額, 取得補助金額, 期首残高, 補助金期首残, " &
+             "当期償却費, 補助金当期償却費, 減価償却費, 補助金償却費, 除売済み) VALUES (8, 22, 1, '門扉', '', #2024/5/1#, 1, 1, 3, 10, 0.1, 400000, 0, 0, 0, 40000, 0, 0, 0, 0)")
+        Dim doc = PrintAndRead(ShowChild(Of frmRpt_Master)().comPrint)
+        Dim names = Enumerable.Range(7, 15).Select(Function(r) doc.GetText(1, r, 1).Trim()).ToArray
+        Assert.Equal({"構築物", "門扉"}, names.Take(2))
+        Assert.Equal(1, names.Count(Function(n) n = "旧送迎車"))
+        Assert.Equal({"2024.05.01", ""}, {doc.GetText(1, 8, 2), doc.GetText(1, 8, 18)})
+        Assert.Equal({"【　固定資産合計　】", "6,000,000", "3,160,000"}, {names(14), doc.GetText(1, 21, 8), doc.GetText(1, 21, 16)})
     End Sub
 
     <Fact>

@@ -181,8 +181,8 @@ Friend Class frmRpt_Master
         Sql.AppendLine("  (Q_科目印刷")
         Sql.AppendLine("  INNER JOIN M_資産 ON Q_科目印刷.式Code = M_資産.科目コード)")
         ' The LEFT JOIN keeps assets that have no 増減履歴 row. An asset with several history rows
-        ' comes back once per row and is printed and totalled once per row.
-        Sql.AppendLine("  LEFT JOIN M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        ' comes back once, with its latest 減少処理日.
+        Sql.AppendLine("  LEFT JOIN (SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
         Sql.AppendLine("WHERE")
         ' Rows with no 経理区分 are included whatever category is chosen.
         Sql.AppendLine("  (M_資産.経理区分=" & Keirikubun.ToString & " OR M_資産.経理区分 IS NULL)")
@@ -284,7 +284,7 @@ Friend Class frmRpt_Master
                 End If
 
                 '中区分が変わってから項目の書き込み
-                If Daiclassr <> rd.Fields("資産コード").Value Or SyuClassr <> rd.Fields("M_科目.名称コード").Value Then
+                If Daiclassr <> rd.Fields("資産コード").Value Or SyuClassr <> SyuClassCode Then
 
                     TabCount = 1
 
@@ -341,7 +341,7 @@ Friend Class frmRpt_Master
                 ' null sub-account code is stored as 0 to match the comparisons at 672 and 1022.
                 Daiclassr = rd.Fields("資産コード").Value
 
-                SyuClassr = rd.Fields("M_科目.名称コード").Value
+                SyuClassr = SyuClassCode
                 ChuClassr = IIf(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, rd.Fields("M_科目_1.名称コード").Value)
 
                 ' ShokyakuFlg decides the code 3 total label at 1193.
@@ -417,7 +417,7 @@ Friend Class frmRpt_Master
                     'メモが記入されている場合は印刷する
                     XLSReport.Cell("**摘要", 0, Row).Value = rd.Fields("Memo").Value.ToString
                 Else
-                    If IsDate(rd.Fields("供用開始日").Value) = True AndAlso CDate(rd.Fields("供用開始日").Value) <> CDate(rd.Fields("取得年月日").Value) Then
+                    If IsDate(rd.Fields("供用開始日").Value) = True AndAlso IsDate(rd.Fields("取得年月日").Value) AndAlso CDate(rd.Fields("供用開始日").Value) <> CDate(rd.Fields("取得年月日").Value) Then
                         '取得年月と供用開始が異なる場合は取得年月を印刷する。
                         If YearInputMode = 0 Then
                             XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
@@ -630,11 +630,11 @@ Friend Class frmRpt_Master
                 Else
                     ' A null sub-account code on the next record is compared as 0, matching 759.
                     If Daiclassr <> rd.Fields("資産コード").Value Or _
-                         SyuClassr <> rd.Fields("M_科目.名称コード").Value Or _
+                         SyuClassr <> If(IsDBNull(rd.Fields("M_科目.名称コード").Value), 0, CInt(rd.Fields("M_科目.名称コード").Value)) Or _
                          ChuClassr <> If(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, CInt(rd.Fields("M_科目_1.名称コード").Value)) Then
                         SyouKubunCountFlg = True
                     End If
-                    If Daiclassr <> rd.Fields("資産コード").Value Or SyuClassr <> rd.Fields("M_科目.名称コード").Value Then
+                    If Daiclassr <> rd.Fields("資産コード").Value Or SyuClassr <> If(IsDBNull(rd.Fields("M_科目.名称コード").Value), 0, CInt(rd.Fields("M_科目.名称コード").Value)) Then
                         ChuKubunCountFlg = True
                     End If
                     If Daiclassr <> rd.Fields("資産コード").Value Then
@@ -961,6 +961,7 @@ Friend Class frmRpt_Master
             PreviewForm.ShowDialog(Me)
         Else
             MsgBox("印刷するデータはありませんでした。", MsgBoxStyle.Critical, Me.Text)
+            rd.Close()
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -988,6 +989,7 @@ Friend Class frmRpt_Master
         Sql.AppendLine("  M_増減履歴")
         Sql.AppendLine("WHERE")
         Sql.AppendLine("  M_増減履歴.資産コード=" & Code.ToString)
+        Sql.AppendLine("ORDER BY M_増減履歴.減少処理日 DESC")
 
         rd = New Recordset
         rd.Open(Sql.ToString(), DB)
