@@ -363,7 +363,7 @@ Module ModuleApplication
         Try
 
             If Not rs.EOF Then
-                If rs.Fields("表示順番のカウント").Value > 1 Then
+                If rs.Fields("表示順番のｶｳﾝﾄ").Value > 1 Then
                     kousinn = True
                 End If
             End If
@@ -723,9 +723,9 @@ Module ModuleApplication
                         'Add:1.5.56.9
                         If Kaitei201204 Then
                             ' While Kaitei201204 is False the 2012 tables stay all 0.
-                            FixedRateNew2012(lStart) = If(IsDBNull(rs.Fields("新定率H24(償却率)").Value), 0, rs.Fields("新定率H24(償却率)").Value)
-                            FixedRateDep2012(lStart) = If(IsDBNull(rs.Fields("新定率H24(改定償却率)").Value), 0, rs.Fields("新定率H24(改定償却率)").Value)
-                            FixedRateAssure2012(lStart) = If(IsDBNull(rs.Fields("新定率H24(保証率)").Value), 0, rs.Fields("新定率H24(保証率)").Value)
+                            FixedRateNew2012(lStart) = If(IsDBNull(rs.Fields("新定率H24（償却率）").Value), 0, rs.Fields("新定率H24（償却率）").Value)
+                            FixedRateDep2012(lStart) = If(IsDBNull(rs.Fields("新定率H24（改定償却率）").Value), 0, rs.Fields("新定率H24（改定償却率）").Value)
+                            FixedRateAssure2012(lStart) = If(IsDBNull(rs.Fields("新定率H24（保証率）").Value), 0, rs.Fields("新定率H24（保証率）").Value)
                         End If
                     End If
                 Next   'lStart

@@ -8,7 +8,8 @@ Module ModuleDB_Kaitei
     ''' <summary>
     ''' Fills the four new straight-line and declining-balance rate columns of M_償却率 from the
     ''' bundled rate database, matched on 耐用年数. Nothing happens when the bundled file is absent. All
-    ''' updates run inside one transaction on DB, and any exception rolls them back.
+    ''' updates run inside one transaction on DB, and any exception rolls them back. Returns True once
+    ''' the updates are committed.
     ''' </summary>
     Public Function DbKaitei200704Data() As Boolean
 
@@ -51,7 +52,13 @@ Module ModuleDB_Kaitei
                 Sql.AppendLine("  耐用年数")
 
                 Dim Target As New ADODB.Recordset
-                Target.Open(Sql.ToString(), DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockPessimistic)
+                Try
+                    Target.Open(Sql.ToString(), DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockPessimistic)
+                Catch
+                    Source.Close()
+                    ActiveDS.Close()
+                    Throw
+                End Try
 
                 Try
                     While Target.EOF = False
@@ -80,6 +87,7 @@ Module ModuleDB_Kaitei
                     ActiveDS = Nothing
                 End Try
                 DB.CommitTrans()
+                DbKaitei200704Data = True
             Catch ex As Exception
                 DB.RollbackTrans()
             End Try
@@ -152,9 +160,9 @@ Module ModuleDB_Kaitei
                         ActiveSet.Filter = "耐用年数 = " & TargetSet.Fields("耐用年数").Value
                         If ActiveSet.EOF = False Then
                             '上書き処理
-                            TargetSet.Fields("新定率H24(償却率)").Value = ActiveSet.Fields("新定率H24(償却率)").Value
-                            TargetSet.Fields("新定率H24(改定償却率)").Value = ActiveSet.Fields("新定率H24(改定償却率)").Value
-                            TargetSet.Fields("新定率H24(保証率)").Value = ActiveSet.Fields("新定率H24(保証率)").Value
+                            TargetSet.Fields("新定率H24（償却率）").Value = ActiveSet.Fields("新定率H24(償却率)").Value
+                            TargetSet.Fields("新定率H24（改定償却率）").Value = ActiveSet.Fields("新定率H24(改定償却率)").Value
+                            TargetSet.Fields("新定率H24（保証率）").Value = ActiveSet.Fields("新定率H24(保証率)").Value
                             TargetSet.Update()
                         End If
 

@@ -149,16 +149,22 @@ Partial Friend Class frmInp_Input
                 ' gray.
                 If (eventArgs.State And DrawItemState.Selected) <> 0 Then
                     If .Enabled Then
-                        eventArgs.Graphics.FillRectangle(New SolidBrush(.BackColor), eventArgs.Bounds)
+                        Using fill As New SolidBrush(.BackColor)
+                            eventArgs.Graphics.FillRectangle(fill, eventArgs.Bounds)
+                        End Using
                     Else
-                        eventArgs.Graphics.FillRectangle(New SolidBrush(ColorTranslator.FromOle(&HE0E0E0)), eventArgs.Bounds)
+                        Using fill As New SolidBrush(ColorTranslator.FromOle(&HE0E0E0))
+                            eventArgs.Graphics.FillRectangle(fill, eventArgs.Bounds)
+                        End Using
                     End If
 
                 Else
                     If .Enabled Then
                         eventArgs.Graphics.FillRectangle(SystemBrushes.Window, eventArgs.Bounds)
                     Else
-                        eventArgs.Graphics.FillRectangle(New SolidBrush(ColorTranslator.FromOle(&HE0E0E0)), eventArgs.Bounds)
+                        Using fill As New SolidBrush(ColorTranslator.FromOle(&HE0E0E0))
+                            eventArgs.Graphics.FillRectangle(fill, eventArgs.Bounds)
+                        End Using
                     End If
                 End If
 
@@ -167,6 +173,7 @@ Partial Friend Class frmInp_Input
                 Dim myBrush As Brush = New SolidBrush(SystemColors.WindowText)
 
                 eventArgs.Graphics.DrawString(s, eventArgs.Font, myBrush, eventArgs.Bounds)
+                myBrush.Dispose()
 
                 eventArgs.DrawFocusRectangle()
             End If

@@ -11,7 +11,7 @@ Friend Class frmMas_Rate
   ''' Grid column c (from 1) shows field RateField(c - 1), the columns SetRate reads. The last three
   ''' exist only with the 2012 revision (Kaitei201204).
   ''' </summary>
-  Private ReadOnly RateField() As String = {"定額法", "定率法", "新定額法（償却率）", "新定率法（償却率）", "新定率法（改定償却率）", "新定率法（保証率）", "新定率H24(償却率)", "新定率H24(改定償却率)", "新定率H24(保証率)"}
+  Private ReadOnly RateField() As String = {"定額法", "定率法", "新定額法（償却率）", "新定率法（償却率）", "新定率法（改定償却率）", "新定率法（保証率）", "新定率H24（償却率）", "新定率H24（改定償却率）", "新定率H24（保証率）"}
   Private ReadOnly RateTitle() As String = {"旧定額法", "旧定率法", "定額法", "定率250%", "定率250%", "定率250%", "定率200%", "定率200%", "定率200%"}
   Private ReadOnly RateKind() As String = {"償却率", "償却率", "償却率", "償却率", "改定率", "保証率", "償却率", "改定率", "保証率"}
   Private RateCol As Integer
