@@ -198,6 +198,7 @@ Partial Public Class frmRpt_KyotenMeisai
 
                     KeiriKubunRS.MoveNext()
                 End While
+                KeiriKubunRS.Close()
 
                 KyotenKeiri.Add(Kyoten)
 

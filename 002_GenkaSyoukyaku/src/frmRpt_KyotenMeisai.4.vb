@@ -114,6 +114,9 @@ Partial Public Class frmRpt_KyotenMeisai
 		' exist first.
 		If KyotenKeiri.Count = 0 Then
 			MsgBox("拠点区分を設定してください。", MsgBoxStyle.Critical, "資産明細表印刷")
+			RS_3.Close()
+			RS_4.Close()
+			RS_5.Close()
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 			Exit Sub
 		End If
@@ -142,6 +145,10 @@ Partial Public Class frmRpt_KyotenMeisai
 		If RS.EOF Then
 			LabelStatus.Text = "印刷データはありませんでした。"
 			MsgBox("印刷データはありませんでした。", MsgBoxStyle.Critical)
+			RS.Close()
+			RS_3.Close()
+			RS_4.Close()
+			RS_5.Close()
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 			Exit Sub
 		End If
@@ -639,6 +646,7 @@ Partial Public Class frmRpt_KyotenMeisai
 					Cnt += 1
 				Next
 			End If
+			RS_Kyoten.Close()
 			RS.MoveFirst()
 		End If
 
@@ -649,6 +657,8 @@ Partial Public Class frmRpt_KyotenMeisai
 		RS_3.Close()
 
 		RS_4.Close()
+		RS_5.Close()
+		RS2.Close()
 
 		ProgressBar1.Value = 0
 		LabelStatus.Text = "印刷の準備中です..."
