@@ -118,7 +118,7 @@ Friend Class ClassShisanReport
         Sql.AppendLine("  ((Q_科目印刷")
         Sql.AppendLine("  INNER JOIN M_資産 ON Q_科目印刷.式Code = M_資産.科目コード)")
         Sql.AppendLine("  INNER JOIN M_区分 ON M_資産.経理区分 = M_区分.Code)")
-        Sql.AppendLine("  LEFT JOIN (SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        Sql.AppendLine("  LEFT JOIN " & ZOUGEN_RIREKI_BY_ASSET & " ON M_資産.Code = M_増減履歴.資産コード")
         Sql.AppendLine("ORDER BY")
         Sql.AppendLine("  Q_科目印刷.M_科目.資産コード,")
         Sql.AppendLine("  Q_科目印刷.M_科目.名称コード,")

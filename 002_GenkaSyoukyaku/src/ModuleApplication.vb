@@ -9,6 +9,8 @@ Module ModuleApplication
     ''' </summary>
     Public Const GENKA_DBNAME As String = "SYOUKYAKU.MDB"
     Public Const DEFAULT_FOLDER As String = "C:\DataBase\Genka"
+    ''' <summary>M_増減履歴 with one row per asset, its latest 減少処理日, joined under the table's own name.</summary>
+    Public Const ZOUGEN_RIREKI_BY_ASSET As String = "(SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴"
     Public DB As ADODB.Connection
     Public mdbName As String
     '財務データベース名

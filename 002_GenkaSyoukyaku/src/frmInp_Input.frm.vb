@@ -399,6 +399,8 @@ Partial Friend Class frmInp_Input
 
                     SyoukyakugakuZennnou = CDec(0)
                     HojoSyoukyakugakuZennnou = CDec(0)
+                    ' A blank or non-numeric 期首残高 counts as 0.
+                    Dim kisuuZann As Decimal = If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0)
                     Select Case Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
                         Case 1, 3
 
@@ -426,10 +428,6 @@ Partial Friend Class frmInp_Input
                             End If
 
                         Case 2, 4, 5
-                            Dim kisuuZann As Decimal
-
-                            kisuuZann = If(IsNumeric(txtKisyuZan.Text), CInt(txtKisyuZan.Text), 0)
-
 
                             ' With a zero txtKisyuZan, the calculation starts from GetPrice with
                             ' iUH 0. The annual figure is kept only in the start period.
@@ -472,9 +470,9 @@ Partial Friend Class frmInp_Input
                             Syoukyakugaku = 1 * iZanzon
                         End If
 
-                        If If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - Syoukyakugaku < MonthlySyoukyakugaku Then
+                        If kisuuZann - Syoukyakugaku < MonthlySyoukyakugaku Then
 
-                            MonthlySyoukyakugaku = If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - Syoukyakugaku
+                            MonthlySyoukyakugaku = kisuuZann - Syoukyakugaku
                             If MonthlySyoukyakugaku < 0 Then
                                 MonthlySyoukyakugaku = 0
                             End If
@@ -498,7 +496,7 @@ Partial Friend Class frmInp_Input
 
 
                     '期末金額が１円の場合の調整
-                    If If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0) - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
+                    If kisuuZann - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
                         MonthlySyoukyakugaku = MonthlySyoukyakugaku + 1 * iZanzon
                     End If
                     ' ToukiSyoukyakuError is set once when the box is not manual and is never
@@ -552,7 +550,7 @@ Partial Friend Class frmInp_Input
 
                             If GoteiHantei = False Then
                                 If Me.CheckBoxZanzon.Checked = True Then
-                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0)), iZanzon)
+                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(kisuuZann), iZanzon)
 
 
                                     If SyoukyakugakuHan < 0 Then

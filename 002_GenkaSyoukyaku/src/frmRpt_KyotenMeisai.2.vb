@@ -258,7 +258,7 @@ Partial Public Class frmRpt_KyotenMeisai
         strSQL.AppendLine("FROM")
         strSQL.AppendLine("  (M_科目")
         strSQL.AppendLine("  INNER JOIN M_資産 ON M_科目.Code = M_資産.科目コード)")
-        strSQL.AppendLine("  LEFT JOIN (SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        strSQL.AppendLine("  LEFT JOIN " & ZOUGEN_RIREKI_BY_ASSET & " ON M_資産.Code = M_増減履歴.資産コード")
         strSQL.AppendLine("WHERE")
         strSQL.AppendLine(KeyField & " = " & ShisanCode.ToString)
         strSQL.AppendLine("  AND (")

@@ -278,7 +278,7 @@ Partial Public Class frmRpt_KyotenMeisai
         SQL.AppendLine("  ((M_資産")
         SQL.AppendLine("  INNER JOIN M_科目 ON M_資産.科目コード = M_科目.Code)")
         SQL.AppendLine("  INNER JOIN M_区分 ON M_資産.経理区分 = M_区分.Code)")
-        SQL.AppendLine("  LEFT JOIN (SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        SQL.AppendLine("  LEFT JOIN " & ZOUGEN_RIREKI_BY_ASSET & " ON M_資産.Code = M_増減履歴.資産コード")
         rs.Open(SQL.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
         strFilter = ""

@@ -182,7 +182,7 @@ Friend Class frmRpt_Master
         Sql.AppendLine("  INNER JOIN M_資産 ON Q_科目印刷.式Code = M_資産.科目コード)")
         ' The LEFT JOIN keeps assets that have no 増減履歴 row. An asset with several history rows
         ' comes back once, with its latest 減少処理日.
-        Sql.AppendLine("  LEFT JOIN (SELECT 資産コード, MAX(減少処理日) AS 減少処理日, MAX(減少事由コード) AS 減少事由コード FROM M_増減履歴 GROUP BY 資産コード) AS M_増減履歴 ON M_資産.Code = M_増減履歴.資産コード")
+        Sql.AppendLine("  LEFT JOIN " & ZOUGEN_RIREKI_BY_ASSET & " ON M_資産.Code = M_増減履歴.資産コード")
         Sql.AppendLine("WHERE")
         ' Rows with no 経理区分 are included whatever category is chosen.
         Sql.AppendLine("  (M_資産.経理区分=" & Keirikubun.ToString & " OR M_資産.経理区分 IS NULL)")
