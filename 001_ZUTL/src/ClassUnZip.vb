@@ -49,25 +49,25 @@ Public Class ClassUnZip
     Public Function UnZipFile(ByRef FileList As System.Collections.ArrayList) As Boolean
         Dim Flag As Boolean = False
 
-        Dim zip As ICSharpCode.SharpZipLib.Zip.ZipEntry
-        Dim zipFileStreamer As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
+        Dim entry As ICSharpCode.SharpZipLib.Zip.ZipEntry
+        Dim zipArchive As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
         Try
             ' ZIPファイル名を絶対パスで指定する.
-            zipFileStreamer = New ICSharpCode.SharpZipLib.Zip.ZipFile(Me.ZipFileName)
+            zipArchive = New ICSharpCode.SharpZipLib.Zip.ZipFile(Me.ZipFileName)
 
-            For Each zip In zipFileStreamer
-                If Not zip Is Nothing Then
-                    If zip.IsFile Then
+            For Each entry In zipArchive
+                If Not entry Is Nothing Then
+                    If entry.IsFile Then
 
                         ' 解凍するファイルは相対パスとされているので.
                         ' 解凍処理側で相対パスを絶対パスに変換して解凍終了後に設定する.
-                        Dim fileName As String = Path.GetFileName(zip.Name)
+                        Dim fileName As String = Path.GetFileName(entry.Name)
 
                         ' フォルダを作成する.
-                        Dim directoryName As String = Path.Combine(Me.UnZipFolder, Path.GetDirectoryName(zip.Name))
+                        Dim directoryName As String = Path.Combine(Me.UnZipFolder, Path.GetDirectoryName(entry.Name))
                         ' An entry whose name leads out of the folder (.. or a rooted name) stops the extraction.
                         If Not Path.GetFullPath(Path.Combine(directoryName, fileName)).StartsWith(Path.GetFullPath(Me.UnZipFolder).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar, StringComparison.Ordinal) Then
-                            Throw New IOException("The entry leads out of the folder: " & zip.Name)
+                            Throw New IOException("The entry leads out of the folder: " & entry.Name)
                         End If
                         Directory.CreateDirectory(directoryName)
 
@@ -75,7 +75,7 @@ Public Class ClassUnZip
                         Dim absoluteFilePath As String = Path.Combine(directoryName, fileName)
 
                         ' ストリームを使用してデータを解凍する.
-                        Using inputStream As Stream = zipFileStreamer.GetInputStream(zip), outputStream As New FileStream(absoluteFilePath, FileMode.Create, FileAccess.Write)
+                        Using inputStream As Stream = zipArchive.GetInputStream(entry), outputStream As New FileStream(absoluteFilePath, FileMode.Create, FileAccess.Write)
 
                             ' 入力ストリームから出力ストリームに新しいデータブロックをコピーする.
                             Dim data(2047) As Byte
@@ -91,7 +91,7 @@ Public Class ClassUnZip
                     End If
                 End If
             Next
-            zipFileStreamer.Close()
+            zipArchive.Close()
 
             Flag = True
 
@@ -99,7 +99,7 @@ Public Class ClassUnZip
 
         Finally
             ' The archive is closed on a failed entry too, so it is not left locked.
-            If zipFileStreamer IsNot Nothing Then zipFileStreamer.Close()
+            If zipArchive IsNot Nothing Then zipArchive.Close()
         End Try
 
         Return Flag

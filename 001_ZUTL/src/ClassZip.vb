@@ -35,11 +35,8 @@ Public Class ClassZip
             'エラー時は例外を送出.
             zipObject.ZipErrorAction = ZipErrorAction.Throw
 
-            Dim strFileName As String
-            For Each FileName In ZipFileList
-                strFileName = CType(FileName, String)
-
-                zipObject.AddFile(strFileName, System.IO.Path.GetDirectoryName(strFileName))
+            For Each FileName As String In ZipFileList
+                zipObject.AddFile(FileName, System.IO.Path.GetDirectoryName(FileName))
             Next
 
             'Zipを保存.
@@ -53,12 +50,12 @@ Public Class ClassZip
 
     Public Function ZipFile(Optional ByVal progressBar As ToolStripProgressBar = Nothing) As Boolean
         Dim Flag As Boolean = False
-        Dim zipFileStreamer As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
+        Dim zipArchive As ICSharpCode.SharpZipLib.Zip.ZipFile = Nothing
 
         Try
-            zipFileStreamer = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(Me.ZipFileName)
+            zipArchive = ICSharpCode.SharpZipLib.Zip.ZipFile.Create(Me.ZipFileName)
             ' ファイル名の間の階層構造をフォルダとして定義する.
-            Dim ziptransform As New ICSharpCode.SharpZipLib.Zip.ZipNameTransform(Me.ZipFolder)
+            Dim nameTransform As New ICSharpCode.SharpZipLib.Zip.ZipNameTransform(Me.ZipFolder)
 
             ' プログレスバー.
             If Not progressBar Is Nothing Then
@@ -68,13 +65,13 @@ Public Class ClassZip
             End If
 
             ' ファイル名の間の階層構造をフォルダとして定義する.
-            Dim Streamer_FileName As String
+            Dim entryName As String
             For Each FileName As String In ZipFileList
-                Streamer_FileName = ziptransform.TransformFile(FileName)
+                entryName = nameTransform.TransformFile(FileName)
 
-                zipFileStreamer.BeginUpdate()
-                zipFileStreamer.Add(FileName, Streamer_FileName) ' ストリームに変換中のファイルを追加する.
-                zipFileStreamer.CommitUpdate()
+                zipArchive.BeginUpdate()
+                zipArchive.Add(FileName, entryName) ' ストリームに変換中のファイルを追加する.
+                zipArchive.CommitUpdate()
 
                 If Not progressBar Is Nothing Then
                     If progressBar.Value < progressBar.Maximum Then
@@ -83,7 +80,7 @@ Public Class ClassZip
                 End If
             Next
 
-            zipFileStreamer.Close()
+            zipArchive.Close()
 
             Flag = True
 
@@ -91,7 +88,7 @@ Public Class ClassZip
 
         Finally
             ' The archive is closed on a failed file too, so it is not left locked.
-            If zipFileStreamer IsNot Nothing Then zipFileStreamer.Close()
+            If zipArchive IsNot Nothing Then zipArchive.Close()
         End Try
 
         Return Flag
