@@ -5,7 +5,7 @@ Module ModuleAdo
         temp = False
         ' Stops at the first match. A catalog with no tables returns False.
         For Each table In cat.Tables
-            If CType(table, ADOX._Table).Name = tableName Then
+            If table.Name = tableName Then
                 temp = True
                 Exit For
             End If
@@ -20,7 +20,7 @@ Module ModuleAdo
         ' tableName must name an existing table, because the Tables lookup fails on a missing
         ' name. Check with TableExist first.
         For Each column In cat.Tables(tableName).Columns
-            If CType(column, ADOX._Column).Name = fieldName Then
+            If column.Name = fieldName Then
                 temp = True
                 Exit For
             End If
