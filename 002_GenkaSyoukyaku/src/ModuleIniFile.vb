@@ -32,10 +32,8 @@ Module ModuleIniFile
     Public Function GetiniFile(ByRef lpszSection As String, ByRef lpszKey As String, ByRef rbuff As String) As Integer
         Dim Buff As String = Space(255)
         Dim ret As Integer
-        Dim res As String
         'ini ファイルパス取得
-        res = SpecialFolder(26) 'CSIDL_APPDATA
-        UseIniPathName = res & "\" & IniFolderName & "\" & IniFileName
+        UseIniPathName = SpecialFolder(CSIDL_APPDATA) & "\" & IniFolderName & "\" & IniFileName
         'size取得
         ret = 0
         GetiniFile = 1
@@ -54,10 +52,8 @@ Module ModuleIniFile
 
     Public Function PutiniFile(ByRef lpszSection As String, ByRef lpszKey As String, ByVal rbuff As String) As Integer
         Dim ret As Integer
-        Dim res As String
 
-        res = SpecialFolder(26)
-        UseIniPathName = res & "\" & IniFolderName & "\" & IniFileName
+        UseIniPathName = SpecialFolder(CSIDL_APPDATA) & "\" & IniFolderName & "\" & IniFileName
 
         ' WritePrivateProfileString creates the file but not its folder, so the folder is made
         ' first.
