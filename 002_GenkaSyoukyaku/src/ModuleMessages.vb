@@ -55,8 +55,8 @@ Module ModuleMessages
     Public Sub SetForceForegroundWindow(ByVal hWnd As Long)
 
         Dim hWndForeground        As IntPtr
-        Dim idForeProcess         As Long
-        Dim idThisProcess         As Long
+        Dim idForeThread          As Long
+        Dim idThisThread          As Long
         Dim pid                   As Integer
         Dim PreviousTimeout       As Integer
 
@@ -64,12 +64,12 @@ Module ModuleMessages
 
         pid = 0
         ' The return value is the thread id. pid receives the process id, which is not used.
-        idForeProcess = GetWindowThreadProcessId(hWndForeground, pid)
-        idThisProcess = GetCurrentThreadId()
+        idForeThread = GetWindowThreadProcessId(hWndForeground, pid)
+        idThisThread = GetCurrentThreadId()
 
         '別プロセスのスレッドをアタッチ (to continue...)
-        If idForeProcess <> idThisProcess Then
-            AttachThreadInput(idThisProcess, idForeProcess, 1)
+        If idForeThread <> idThisThread Then
+            AttachThreadInput(idThisThread, idForeThread, 1)
         End If
 
         '特殊な SetForegroundWindow の後処理用に値を記録しておく
@@ -91,10 +91,10 @@ Module ModuleMessages
                              New IntPtr(PreviousTimeout), 0)
 
         '既にアタッチされている場合、デタッチする
-        If idForeProcess <> idThisProcess Then
+        If idForeThread <> idThisThread Then
             ' Detaching uses the same condition as attaching, so every attach is undone.
-            AttachThreadInput(idThisProcess, _
-                              idForeProcess, _
+            AttachThreadInput(idThisThread, _
+                              idForeThread, _
                               0)
         End If
 
