@@ -67,7 +67,7 @@ Module ModuleMessages
         idForeThread = GetWindowThreadProcessId(hWndForeground, pid)
         idThisThread = GetCurrentThreadId()
 
-        '別プロセスのスレッドをアタッチ (to continue...)
+        '別プロセスのスレッドをアタッチ
         If idForeThread <> idThisThread Then
             AttachThreadInput(idThisThread, idForeThread, 1)
         End If
