@@ -794,17 +794,17 @@ Module ModuleApplication
     Public Function GetPrintDate(ByVal TargetDate As Date) As String
         ' The era name and era year come from the VB6 Format because the .NET format strings do
         ' not give the Japanese era.
-        Dim sa As String = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "ggg", vbSunday, vbFirstJan1)
-        Dim sb As String, sc As String, sd As String
-        sd = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "e", vbSunday, vbFirstJan1)
-        sc = Month(TargetDate)
-        sb = Microsoft.VisualBasic.Day(TargetDate)
+        Dim EraName As String = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "ggg", vbSunday, vbFirstJan1)
+        Dim DayText As String, MonthText As String, EraYear As String
+        EraYear = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "e", vbSunday, vbFirstJan1)
+        MonthText = Month(TargetDate)
+        DayText = Microsoft.VisualBasic.Day(TargetDate)
         ' Year, month and day are padded to two characters with a leading space. For example, era
         ' year 5 on 7 March gives " 5年 3月 7日" after the era name.
-        sd = IIf(Len(sd) = 1, " " & sd, sd)
-        sc = IIf(Len(sc) = 1, " " & sc, sc)
-        sb = IIf(Len(sb) = 1, " " & sb, sb)
-        GetPrintDate = sa & " " & sd & "年" & sc & "月" & sb & "日"
+        EraYear = IIf(Len(EraYear) = 1, " " & EraYear, EraYear)
+        MonthText = IIf(Len(MonthText) = 1, " " & MonthText, MonthText)
+        DayText = IIf(Len(DayText) = 1, " " & DayText, DayText)
+        GetPrintDate = EraName & " " & EraYear & "年" & MonthText & "月" & DayText & "日"
     End Function
 
     '*************************************************************************
