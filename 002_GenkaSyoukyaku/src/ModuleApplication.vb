@@ -841,7 +841,7 @@ Module ModuleApplication
 
         rs = New ADODB.Recordset
         rs.Open(sbtxt.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-        Dim Lastvl, MeiLastVl As Integer
+        Dim Lastvl, RowColorIndex As Integer
 
         Try
             If Not rs.EOF Then
@@ -854,7 +854,7 @@ Module ModuleApplication
 
                     ' Lastvl starts at 0, so a 資産コード of 0 never gets a header row of its own.
                     Lastvl = 0
-                    MeiLastVl = -1
+                    RowColorIndex = -1
 
                     Do Until rs.EOF
                         '資産コード
@@ -870,20 +870,20 @@ Module ModuleApplication
                             '小計欄はテキストとして「0」を入れる
                             .set_TextMatrix(Line, myColumn.Pset1Colum, CStr(0))
 
-                            ' MeiLastVl starts at -1, so the first header uses SyuRowColor(0) and
+                            ' RowColorIndex starts at -1, so the first header uses SyuRowColor(0) and
                             ' each later header takes the next entry. The index goes back to 0
                             ' once it reaches UBound(SyuRowColor).
-                            MeiLastVl = MeiLastVl + 1
-                            SetRowColor(TargetGrid, SyuRowColor(MeiLastVl), Line)
+                            RowColorIndex = RowColorIndex + 1
+                            SetRowColor(TargetGrid, SyuRowColor(RowColorIndex), Line)
 
                             'Windowsのスクロールのメモリが大きい場合、すべてが参照出来ない為
                             '配列を初期化する。
-                            If MeiLastVl = UBound(SyuRowColor) Then
+                            If RowColorIndex = UBound(SyuRowColor) Then
                                 'MDI子に一旦スクロール情報を戻す
                                 If TargetGrid.Name = "Page1Flex" Then
                                     MDIForm.ScrollInfoSetControl(ScrollNames.Page1Name)    '-->1.5.11 add
                                 End If
-                                MeiLastVl = 0
+                                RowColorIndex = 0
                             End If
                             Line = Line + 1
                         End If
