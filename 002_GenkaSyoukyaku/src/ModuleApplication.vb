@@ -868,7 +868,7 @@ Module ModuleApplication
                             .set_TextMatrix(Line, myColumn.ShisanTypeName, ShisanType(rs.Fields("資産コード").Value))
 
                             '小計欄はテキストとして「0」を入れる
-                            .set_TextMatrix(Line, myColumn.Pset1Colum, CStr(0))
+                            .set_TextMatrix(Line, myColumn.Pset1Colum, "0")
 
                             ' RowColorIndex starts at -1, so the first header uses SyuRowColor(0) and
                             ' each later header takes the next entry. The index goes back to 0
