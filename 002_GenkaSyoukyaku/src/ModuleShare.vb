@@ -14,8 +14,8 @@ Module ModuleShare
         Dim SQL As New System.Text.StringBuilder()
 
         SQL.AppendLine("SELECT")
-        sql.AppendLine("  COUNT(Code) AS COUNT_KEIRI")
-        sql.AppendLine("FROM")
+        SQL.AppendLine("  COUNT(Code) AS COUNT_KEIRI")
+        SQL.AppendLine("FROM")
         SQL.AppendLine("  M_区分")
 
         RS = New ADODB.Recordset
