@@ -77,7 +77,7 @@ Module ModuleDB_Update
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub Check003()
-        Dim BA() As Double = {}
+        Dim Ritu() As Double = {}
         ' Only the first of the four new columns is tested. If it exists, the other three are
         ' taken to exist too, and the rate data below is not rewritten.
         If Not FieldExist(cat, "M_償却率", "新定額法（償却率）") Then
@@ -122,15 +122,15 @@ Module ModuleDB_Update
                     ' Array positions map to columns: 0 to 定額法, 1 to 定率法, 2 to 新定額法（償却率）, 3 to
                     ' 新定率法（償却率）, 4 to 新定率法（改定償却率）, 5 to 新定率法（保証率）. A row is left unchanged when no
                     ' array comes back.
-                    BA = ArraySyoukyakuRitu(fld.Value)
+                    Ritu = ArraySyoukyakuRitu(fld.Value)
 
-                    If IsArray(BA) Then
-                        rec.Fields("定額法").Value = BA(0)
-                        rec.Fields("定率法").Value = BA(1)
-                        rec.Fields("新定額法（償却率）").Value = BA(2)
-                        rec.Fields("新定率法（償却率）").Value = BA(3)
-                        rec.Fields("新定率法（改定償却率）").Value = BA(4)
-                        rec.Fields("新定率法（保証率）").Value = BA(5)
+                    If IsArray(Ritu) Then
+                        rec.Fields("定額法").Value = Ritu(0)
+                        rec.Fields("定率法").Value = Ritu(1)
+                        rec.Fields("新定額法（償却率）").Value = Ritu(2)
+                        rec.Fields("新定率法（償却率）").Value = Ritu(3)
+                        rec.Fields("新定率法（改定償却率）").Value = Ritu(4)
+                        rec.Fields("新定率法（保証率）").Value = Ritu(5)
                         rec.Update()
                     End If
 
