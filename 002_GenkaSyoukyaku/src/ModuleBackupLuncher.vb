@@ -10,7 +10,7 @@ Module ModuleBackupLuncher
     '最適化
     Public Function CompactMdb(ByVal UserFolder As String, ByVal MdbName As String) As Integer
         Dim JRO As JRO.JetEngine
-        Dim mdbName2 As String
+        Dim mdbFileName As String
         Try
             If Not System.IO.Directory.Exists(UserFolder) Then
                 System.IO.Directory.CreateDirectory(UserFolder)
@@ -19,12 +19,12 @@ Module ModuleBackupLuncher
                 ''一時ファイルがあれば削除
                 System.IO.File.Delete(UserFolder & "\" & tempDBName)
             End If
-            mdbName2 = System.IO.Path.GetFileName(MdbName)
+            mdbFileName = System.IO.Path.GetFileName(MdbName)
             ' CompactDatabase needs its destination not to exist, so a leftover compacted copy
             ' from an earlier run is removed first.
-            If System.IO.File.Exists(UserFolder & "\" & mdbName2) Then
+            If System.IO.File.Exists(UserFolder & "\" & mdbFileName) Then
                 ''本ファイルがあれば削除
-                System.IO.File.Delete(UserFolder & "\" & mdbName2)
+                System.IO.File.Delete(UserFolder & "\" & mdbFileName)
             End If
             Try
                 ''一時ファイル作成
@@ -32,7 +32,7 @@ Module ModuleBackupLuncher
                 ' Compacting works from the temp copy, so the live database file is only read,
                 ' never rewritten.
                 JRO = New JRO.JetEngineClass
-                JRO.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UserFolder & "\" & tempDBName, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UserFolder & "\" & mdbName2)
+                JRO.CompactDatabase("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UserFolder & "\" & tempDBName, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & UserFolder & "\" & mdbFileName)
                 ''本ファイル作成
                 System.IO.File.Copy(MdbName, UserFolder & "\" & tempDBName, True)
             Finally
