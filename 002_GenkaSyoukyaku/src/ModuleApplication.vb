@@ -794,17 +794,17 @@ Module ModuleApplication
     Public Function GetPrintDate(ByVal TargetDate As Date) As String
         ' The era name and era year come from the VB6 Format because the .NET format strings do
         ' not give the Japanese era.
-        Dim sa As String = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "ggg", vbSunday, vbFirstJan1)
-        Dim sb As String, sc As String, sd As String
-        sd = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "e", vbSunday, vbFirstJan1)
-        sc = Month(TargetDate)
-        sb = Microsoft.VisualBasic.Day(TargetDate)
+        Dim EraName As String = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "ggg", vbSunday, vbFirstJan1)
+        Dim DayText As String, MonthText As String, EraYear As String
+        EraYear = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(TargetDate, "e", vbSunday, vbFirstJan1)
+        MonthText = Month(TargetDate)
+        DayText = Microsoft.VisualBasic.Day(TargetDate)
         ' Year, month and day are padded to two characters with a leading space. For example, era
         ' year 5 on 7 March gives " 5年 3月 7日" after the era name.
-        sd = IIf(Len(sd) = 1, " " & sd, sd)
-        sc = IIf(Len(sc) = 1, " " & sc, sc)
-        sb = IIf(Len(sb) = 1, " " & sb, sb)
-        GetPrintDate = sa & " " & sd & "年" & sc & "月" & sb & "日"
+        EraYear = IIf(Len(EraYear) = 1, " " & EraYear, EraYear)
+        MonthText = IIf(Len(MonthText) = 1, " " & MonthText, MonthText)
+        DayText = IIf(Len(DayText) = 1, " " & DayText, DayText)
+        GetPrintDate = EraName & " " & EraYear & "年" & MonthText & "月" & DayText & "日"
     End Function
 
     '*************************************************************************
@@ -841,7 +841,7 @@ Module ModuleApplication
 
         rs = New ADODB.Recordset
         rs.Open(sbtxt.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-        Dim Lastvl, MeiLastVl As Integer
+        Dim Lastvl, RowColorIndex As Integer
 
         Try
             If Not rs.EOF Then
@@ -854,7 +854,7 @@ Module ModuleApplication
 
                     ' Lastvl starts at 0, so a 資産コード of 0 never gets a header row of its own.
                     Lastvl = 0
-                    MeiLastVl = -1
+                    RowColorIndex = -1
 
                     Do Until rs.EOF
                         '資産コード
@@ -868,22 +868,22 @@ Module ModuleApplication
                             .set_TextMatrix(Line, myColumn.ShisanTypeName, ShisanType(rs.Fields("資産コード").Value))
 
                             '小計欄はテキストとして「0」を入れる
-                            .set_TextMatrix(Line, myColumn.Pset1Colum, CStr(0))
+                            .set_TextMatrix(Line, myColumn.Pset1Colum, "0")
 
-                            ' MeiLastVl starts at -1, so the first header uses SyuRowColor(0) and
+                            ' RowColorIndex starts at -1, so the first header uses SyuRowColor(0) and
                             ' each later header takes the next entry. The index goes back to 0
                             ' once it reaches UBound(SyuRowColor).
-                            MeiLastVl = MeiLastVl + 1
-                            SetRowColor(TargetGrid, SyuRowColor(MeiLastVl), Line)
+                            RowColorIndex = RowColorIndex + 1
+                            SetRowColor(TargetGrid, SyuRowColor(RowColorIndex), Line)
 
                             'Windowsのスクロールのメモリが大きい場合、すべてが参照出来ない為
                             '配列を初期化する。
-                            If MeiLastVl = UBound(SyuRowColor) Then
+                            If RowColorIndex = UBound(SyuRowColor) Then
                                 'MDI子に一旦スクロール情報を戻す
                                 If TargetGrid.Name = "Page1Flex" Then
                                     MDIForm.ScrollInfoSetControl(ScrollNames.Page1Name)    '-->1.5.11 add
                                 End If
-                                MeiLastVl = 0
+                                RowColorIndex = 0
                             End If
                             Line = Line + 1
                         End If
