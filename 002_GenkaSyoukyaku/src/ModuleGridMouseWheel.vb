@@ -49,7 +49,7 @@ Module ModuleGridMouseWheel
                 wp = HIWORD(wParam)
                 ' A positive high word sends SB_LINEUP. Zero or any other value sends SB_LINEDOWN.
                 ' When the post fails, the message goes straight to the old procedure.
-                If Not PostMessage(CInt(CType(prCtrl, Control).Handle), WM_VSCROLL, VB.IIf(wp > 0, 0, 1), 0) Then
+                If Not PostMessage(CInt(CType(prCtrl, Control).Handle), WM_VSCROLL, VB.IIf(wp > 0, SB_LINEUP, SB_LINEDOWN), 0) Then
                     Return CallWindowProc(CInt(prOldWndProc), CInt(hWnd), CInt(vMsg), CInt(wParam), CInt(lParam))
                 End If
             End If
