@@ -60,7 +60,7 @@ Friend Class ClassShisanReport
     ''' <summary>A date as the ledger prints it, by 年表示.</summary>
     Public Shared Function PrintDay(ByVal Value As Object) As String
         If Not IsDate(Value) Then Return ""
-        If YearInputMode = 1 Then Return VB6.Format(Value, "gee.MM.dd")
+        If YearInputMode = enumYearInputMode.Gengou Then Return VB6.Format(Value, "gee.MM.dd")
         Return String.Format("{0:yyyy.MM.dd}", Value)
     End Function
 
@@ -70,7 +70,7 @@ Friend Class ClassShisanReport
             MsgBox("経理区分データが見つかりません。", MsgBoxStyle.Critical, Owner.Text)
             comPrint.Enabled = False
         End If
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             lblYear(0).Text = OperateYear
             lblYear(1).Text = OperateYear + 1
         Else
