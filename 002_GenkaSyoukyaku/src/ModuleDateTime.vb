@@ -54,7 +54,7 @@ Module ModuleDateTime
         ' year. AddMonths carries across the year, e.g. 202401 -> 202312.
         Dim WD As New Date(CInt(KyuyoSyoriMonth / 100), KyuyoSyoriMonth Mod 100, 1)
         WD = WD.AddMonths(-1)
-        Return CInt(WD.Year * 100 + WD.Month)
+        Return WD.Year * 100 + WD.Month
     End Function
 
     ''' <summary>
@@ -94,7 +94,7 @@ Module ModuleDateTime
         ' Because mmdd/10000 and dd/100 stay below .5, CInt truncates here. For 19900315 this
         ' gives 1990, 3 and 15.
         mm = CInt(yyyymmdd / 100) Mod 100
-        dd = CInt(yyyymmdd Mod 100)
+        dd = yyyymmdd Mod 100
 
         Return Date.Parse(yy.ToString + "/" + mm.ToString + "/" + dd.ToString)
     End Function
