@@ -160,8 +160,7 @@ Module ModuleDateTime
 
             If wareki_no >= 0 Then
                 Dim yymmdd As Integer = CInt(Mid(items(0), 2).Trim) * 10000 + CInt(items(1).Trim) * 100 + CInt(items(2).Trim)
-                Dim seirekiyymmdd As Integer = yymmdd + (CInt(Gen_Data(wareki_no).start_yyyymmdd / 10000) - 1) * 10000
-                WarekiStructureToSeireki = seirekiyymmdd
+                WarekiStructureToSeireki = yymmdd + (CInt(Gen_Data(wareki_no).start_yyyymmdd / 10000) - 1) * 10000
             End If
         End If
     End Function
@@ -456,8 +455,7 @@ Module ModuleDateTime
             End Try
 
             If wkError = True Then
-                Dim wkReturn As Integer = WarekiStructureToSeireki(wkStr)
-                wkInt = wkReturn
+                wkInt = WarekiStructureToSeireki(wkStr)
                 Return wkInt
             End If
 
