@@ -311,27 +311,27 @@ Module ModuleDateTime
 
 
     Public Function GetAge(ByRef Birthday As Date) As Integer
-        Dim month_diff As Integer
-        Dim year_next As Integer
+        Dim year_adjust As Integer
+        Dim birth_year As Integer
 
 
         Dim year As Integer = Today.Year
         Dim WkBase As Date = Date.Parse(Today.Year & "/" & Today.Month & "/" & Today.Day)
 
-        year_next = Birthday.Year
+        birth_year = Birthday.Year
 
         '誕生日を今年の日付にしたものを作成
-        Dim WkDt As Date = Date.Parse(Birthday.Year & "/" & Birthday.Month & "/" & Birthday.Day).AddYears(year - year_next)
+        Dim WkDt As Date = Date.Parse(Birthday.Year & "/" & Birthday.Month & "/" & Birthday.Day).AddYears(year - birth_year)
         '満年齢の計算
-        month_diff = 0
+        year_adjust = 0
         ' A negative day difference means this year's birthday has not arrived yet, so one year is
         ' taken off.
         If (DateDiff(DateInterval.Day, WkDt, WkBase, FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)) < 0 Then
             '誕生日を迎えていない場合は -1
-            month_diff = 1
+            year_adjust = 1
         End If
 
-        GetAge = year - year_next - month_diff
+        GetAge = year - birth_year - year_adjust
     End Function
 
     ''' <summary>
@@ -437,8 +437,8 @@ Module ModuleDateTime
             '８桁に区切る
             Dim wkInputDate As Integer = CInt(wkStr)
             Try
-                Dim wkStr2 As String = (CInt(wkInputDate / 10000)).ToString() + "/" + (CInt((wkInputDate / 100) Mod 100)).ToString() + "/" + (wkInputDate Mod 100).ToString()
-                wkDate = Date.Parse(wkStr2)
+                Dim wkDateStr As String = (CInt(wkInputDate / 10000)).ToString() + "/" + (CInt((wkInputDate / 100) Mod 100)).ToString() + "/" + (wkInputDate Mod 100).ToString()
+                wkDate = Date.Parse(wkDateStr)
                 wkInt = wkDate.Year * 10000 + wkDate.Month * 100 + wkDate.Day
                 Return wkInt
             Catch WkDateErr
