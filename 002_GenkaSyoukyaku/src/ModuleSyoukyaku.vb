@@ -20,13 +20,13 @@ Module ModuleSyoukyaku
     ''' <summary>
     ''' 【関数】 ArraySyoukyakuRitu
     ''' </summary>
-    ''' <param name="SyoukyakuRitu">耐用年数</param>
+    ''' <param name="LifeYear">耐用年数</param>
     ''' <returns>耐用年数に対応する償却率等の係数（6要素）</returns>
-    Public Function ArraySyoukyakuRitu(ByRef SyoukyakuRitu As Integer) As Double()
+    Public Function ArraySyoukyakuRitu(ByRef LifeYear As Integer) As Double()
 
         ' Every row keeps the same six-slot layout. Adding a life means adding a full row of six
         ' values in that order.
-        Select Case SyoukyakuRitu
+        Select Case LifeYear
             ' Life 2 has zeros in the last two slots, so a zero there does not by itself mean an
             ' unsupported life. Only Case Else puts a zero in slot 0.
             Case 2
