@@ -32,21 +32,21 @@ Module ModuleCalc
     'Syutokumonth 当期中取得月数還付用(H26～)
     Public Function GetSyoukyakuPrice_Teiritu(ByVal NowPrice As Double, ByRef RestPrice As Double, ByRef GetPrice As Double, ByRef LifeYear As Integer, ByRef UseMonths As Integer, ByRef CalcMode As Integer, ByRef SyoukyakuMode As Integer, Optional ByRef Syutokumonth As Integer = 0) As Decimal
         Dim rtn As Double = 0
-        Dim tmp As Double
+        Dim AssurePrice As Double
         Select Case SyoukyakuMode
             Case 4
                 rtn = NowPrice * FixedRateNew(LifeYear)
                 ' The guaranteed amount is cost times FixedRateAssure; once the normal amount
                 ' falls below it, the yearly amount switches to a revised base.
-                tmp = GetPrice * FixedRateAssure(LifeYear)
-                If rtn < tmp Then
+                AssurePrice = GetPrice * FixedRateAssure(LifeYear)
+                If rtn < AssurePrice Then
                     Dim tmpGetPrice As Double = GetPrice
                     Dim tmpPrice As Double = GetPrice * FixedRateNew(LifeYear)
                     Dim cnt As Integer = 0
                     ' This replays yearly balances from cost until a year's amount no longer
                     ' exceeds the guarantee, and that balance times FixedRateDep becomes the
                     ' amount.
-                    While tmpGetPrice * FixedRateNew(LifeYear) > tmp
+                    While tmpGetPrice * FixedRateNew(LifeYear) > AssurePrice
                         If cnt = 0 Then
                             If Syutokumonth Mod 12 > 0 Then
                                 ' Only the first replayed year is prorated by acquisition months,
@@ -67,12 +67,12 @@ Module ModuleCalc
                 End If
             Case 5
                 rtn = NowPrice * FixedRateNew2012(LifeYear)
-                tmp = GetPrice * FixedRateAssure2012(LifeYear)
-                If rtn < tmp Then
+                AssurePrice = GetPrice * FixedRateAssure2012(LifeYear)
+                If rtn < AssurePrice Then
                     Dim tmpGetPrice As Double = GetPrice
                     Dim tmpPrice As Double = GetPrice * FixedRateNew2012(LifeYear)
                     Dim cnt As Integer = 0
-                    While tmpGetPrice * FixedRateNew2012(LifeYear) > tmp
+                    While tmpGetPrice * FixedRateNew2012(LifeYear) > AssurePrice
                         If cnt = 0 Then
                             If Syutokumonth Mod 12 > 0 Then
                                 tmpPrice = tmpGetPrice * FixedRateNew2012(LifeYear) * (Syutokumonth Mod 12) / 12
