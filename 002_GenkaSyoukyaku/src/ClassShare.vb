@@ -202,11 +202,11 @@ Public Class ClassShare
         ' Start - 1 turns the 1-based position into an array offset.
         Array.Copy(enc.GetBytes(str), Start - 1, buf, 0, Length)
         Dim ret As String = enc.GetString(buf)
-        Dim rest2 As Integer = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ret)
+        Dim retLenB As Integer = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(ret)
 
         If Asc(Right(ret, 1)) = 0 Then
             Return ret.Substring(0, ret.Length - 1)     '最後の１バイトが半角文字の後半部の場合は削除する
-        ElseIf Length = rest2 - 1 Then
+        ElseIf Length = retLenB - 1 Then
             Return ret.Substring(0, ret.Length - 1)     '２バイト文字の途中を返そうとしたとき、後半部を削除する
         Else
             Return ret
