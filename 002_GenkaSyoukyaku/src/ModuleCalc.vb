@@ -116,7 +116,7 @@ Module ModuleCalc
             SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(NowPrice, RestPrice, GetPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         End If
         ' The yearly amount is capped at 1,800,000 before rounding.
-        If SyoukyakuPrice > 1800000 Then SyoukyakuPrice = 1800000
+        If SyoukyakuPrice > MAX_TOUKI_SYOUKYAKU Then SyoukyakuPrice = MAX_TOUKI_SYOUKYAKU
         If ModuleApplication.Calc.Round = 0 Then
             SyoukyakuPrice = RoundDown(SyoukyakuPrice, 0)
         ElseIf ModuleApplication.Calc.Round = 1 Then
@@ -215,7 +215,7 @@ Module ModuleCalc
         ElseIf SyoukyakuMode = 2 OrElse SyoukyakuMode = 4 OrElse True Then
             SyoukyakuPrice = Convert.ToDouble(GetSyoukyakuPrice_Teiritu(NowPrice, RestPrice, GetPrice, LifeYear, UseMonths, CalcMode, SyoukyakuMode))
         End If
-        If SyoukyakuPrice > 1800000 Then SyoukyakuPrice = 1800000
+        If SyoukyakuPrice > MAX_TOUKI_SYOUKYAKU Then SyoukyakuPrice = MAX_TOUKI_SYOUKYAKU
         If ModuleApplication.Calc.Round = 0 Then
             SyoukyakuPrice = RoundDown(SyoukyakuPrice, 0)
         ElseIf ModuleApplication.Calc.Round = 1 Then
