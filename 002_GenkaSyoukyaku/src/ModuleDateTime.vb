@@ -54,7 +54,7 @@ Module ModuleDateTime
         ' year. AddMonths carries across the year, e.g. 202401 -> 202312.
         Dim WD As New Date(CInt(KyuyoSyoriMonth / 100), KyuyoSyoriMonth Mod 100, 1)
         WD = WD.AddMonths(-1)
-        Return CInt(WD.Year * 100 + WD.Month)
+        Return WD.Year * 100 + WD.Month
     End Function
 
     ''' <summary>
@@ -94,7 +94,7 @@ Module ModuleDateTime
         ' Because mmdd/10000 and dd/100 stay below .5, CInt truncates here. For 19900315 this
         ' gives 1990, 3 and 15.
         mm = CInt(yyyymmdd / 100) Mod 100
-        dd = CInt(yyyymmdd Mod 100)
+        dd = yyyymmdd Mod 100
 
         Return Date.Parse(yy.ToString + "/" + mm.ToString + "/" + dd.ToString)
     End Function
@@ -160,8 +160,7 @@ Module ModuleDateTime
 
             If wareki_no >= 0 Then
                 Dim yymmdd As Integer = CInt(Mid(items(0), 2).Trim) * 10000 + CInt(items(1).Trim) * 100 + CInt(items(2).Trim)
-                Dim seirekiyymmdd As Integer = yymmdd + (CInt(Gen_Data(wareki_no).start_yyyymmdd / 10000) - 1) * 10000
-                WarekiStructureToSeireki = seirekiyymmdd
+                WarekiStructureToSeireki = yymmdd + (CInt(Gen_Data(wareki_no).start_yyyymmdd / 10000) - 1) * 10000
             End If
         End If
     End Function
@@ -312,27 +311,27 @@ Module ModuleDateTime
 
 
     Public Function GetAge(ByRef Birthday As Date) As Integer
-        Dim month_diff As Integer
-        Dim year_next As Integer
+        Dim year_adjust As Integer
+        Dim birth_year As Integer
 
 
         Dim year As Integer = Today.Year
         Dim WkBase As Date = Date.Parse(Today.Year & "/" & Today.Month & "/" & Today.Day)
 
-        year_next = Birthday.Year
+        birth_year = Birthday.Year
 
         '誕生日を今年の日付にしたものを作成
-        Dim WkDt As Date = Date.Parse(Birthday.Year & "/" & Birthday.Month & "/" & Birthday.Day).AddYears(year - year_next)
+        Dim WkDt As Date = Date.Parse(Birthday.Year & "/" & Birthday.Month & "/" & Birthday.Day).AddYears(year - birth_year)
         '満年齢の計算
-        month_diff = 0
+        year_adjust = 0
         ' A negative day difference means this year's birthday has not arrived yet, so one year is
         ' taken off.
         If (DateDiff(DateInterval.Day, WkDt, WkBase, FirstDayOfWeek.Sunday, Microsoft.VisualBasic.FirstWeekOfYear.Jan1)) < 0 Then
             '誕生日を迎えていない場合は -1
-            month_diff = 1
+            year_adjust = 1
         End If
 
-        GetAge = year - year_next - month_diff
+        GetAge = year - birth_year - year_adjust
     End Function
 
     ''' <summary>
@@ -438,8 +437,8 @@ Module ModuleDateTime
             '８桁に区切る
             Dim wkInputDate As Integer = CInt(wkStr)
             Try
-                Dim wkStr2 As String = (CInt(wkInputDate / 10000)).ToString() + "/" + (CInt((wkInputDate / 100) Mod 100)).ToString() + "/" + (wkInputDate Mod 100).ToString()
-                wkDate = Date.Parse(wkStr2)
+                Dim wkDateStr As String = (CInt(wkInputDate / 10000)).ToString() + "/" + (CInt((wkInputDate / 100) Mod 100)).ToString() + "/" + (wkInputDate Mod 100).ToString()
+                wkDate = Date.Parse(wkDateStr)
                 wkInt = wkDate.Year * 10000 + wkDate.Month * 100 + wkDate.Day
                 Return wkInt
             Catch WkDateErr
@@ -456,8 +455,7 @@ Module ModuleDateTime
             End Try
 
             If wkError = True Then
-                Dim wkReturn As Integer = WarekiStructureToSeireki(wkStr)
-                wkInt = wkReturn
+                wkInt = WarekiStructureToSeireki(wkStr)
                 Return wkInt
             End If
 
