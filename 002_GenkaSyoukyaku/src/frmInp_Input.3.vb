@@ -99,9 +99,9 @@ Partial Friend Class frmInp_Input
         End With
 
         ' Any other YearInputMode leaves the label text unchanged.
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             lblInputMsg.Text = "(西暦入力)"
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
             lblInputMsg.Text = "(和暦入力)"
         End If
 
@@ -171,9 +171,9 @@ Partial Friend Class frmInp_Input
         lblShisanType.Text = ""
         txtName.Text = ""
 
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             txtYear.Text = CStr(Year(Today()))
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
             ' "gee" gives the era name and era year; the other branch gives the four-digit Western
             ' year.
             txtYear.Text = VB6.Format(Today(), "gee")

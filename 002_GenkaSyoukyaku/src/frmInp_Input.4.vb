@@ -385,7 +385,7 @@ Partial Friend Class frmInp_Input
 	Private Sub txtYear_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtYear.Enter
         Dim txt As System.Windows.Forms.TextBox = eventSender
         ' YearInputMode 1 expects an era-prefixed year; any other mode expects four digits.
-        If YearInputMode = 1 Then
+        If YearInputMode = enumYearInputMode.Gengou Then
             StatusLabel1.Text = "入力例(平成12年の場合):  H24"
         Else
             StatusLabel1.Text = "入力例(平成12年の場合):  2012"

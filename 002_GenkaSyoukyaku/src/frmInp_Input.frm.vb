@@ -8,7 +8,7 @@ Partial Friend Class frmInp_Input
         ' Setting KeyAscii to 0 rejects the key. It is written back as Chr(0) and marked Handled.
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         '"数字の入力モードが"0:制限なし"の場合のみフォーマットチェック
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
 
             ' Only 0 to 9 (codes 48 to 57) and Backspace pass. Minus, comma, the decimal point and
             ' Enter are dropped.
