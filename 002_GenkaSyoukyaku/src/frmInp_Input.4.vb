@@ -254,16 +254,16 @@ Partial Friend Class frmInp_Input
 			' The method's ItemData (1 to 5) picks the rate table. With no selection or any other
 			' value, lblRate is left unchanged.
 			If cmbMethod.SelectedIndex >= 0 Then
-				If VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 1 Then
+				If VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teigaku Then
                     lblRate.Text = FixedPrice(Trim(txtLife.Text))
-				ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 2 Then 
+				ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teiritu Then 
                     lblRate.Text = FixedRate(Trim(txtLife.Text))
-                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 3 Then
+                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Shin_Teigaku Then
                     lblRate.Text = FixedPriceNew(Trim(txtLife.Text))
-                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 4 Then
+                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Shin_Teiritu Then
                     lblRate.Text = FixedRateNew(Trim(txtLife.Text))
                     '2012/04/01
-                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 5 Then
+                ElseIf VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Shin_Teiritu200404 Then
                     lblRate.Text = FixedRateNew2012(Trim(txtLife.Text))
 				End If
 			End If

@@ -402,7 +402,7 @@ Partial Friend Class frmInp_Input
                     ' A blank or non-numeric 期首残高 counts as 0.
                     Dim kisuuZann As Decimal = If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0)
                     Select Case Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
-                        Case 1, 3
+                        Case enumSyoukyakuHouhou.Kyu_Teigaku, enumSyoukyakuHouhou.Shin_Teigaku
 
                             If _optWay_0.Checked = True Then
                                 JT = 0
@@ -427,7 +427,7 @@ Partial Friend Class frmInp_Input
                                 SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             End If
 
-                        Case 2, 4, 5
+                        Case enumSyoukyakuHouhou.Kyu_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu200404
 
                             ' With a zero txtKisyuZan, the calculation starts from GetPrice with
                             ' iUH 0. The annual figure is kept only in the start period.
@@ -545,7 +545,7 @@ Partial Friend Class frmInp_Input
                         ' For methods 1 and 2 outside the start period with CheckBoxZanzon set,
                         ' ToukiSyoukyakuZanzon_1Yen replaces the shown amount. Other methods
                         ' outside the start period only recompute the subsidy.
-                        If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 1 Or Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 2 Then
+                        If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teigaku Or Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teiritu Then
 
 
                             If GoteiHantei = False Then
