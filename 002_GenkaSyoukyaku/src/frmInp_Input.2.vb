@@ -324,44 +324,43 @@ Partial Friend Class frmInp_Input
             End If
         End If
 
-        Dim dtGetPrice As Decimal
-        dtGetPrice = CDec(txtGetPrice.Text)
+        Dim decGetPrice As Decimal
+        decGetPrice = CDec(txtGetPrice.Text)
         If GetItemData(cmbType, cmbType.SelectedIndex) <> 2 Then
             ' 実際に適用する残存割合（少数値）を割り出す
-            Dim dblApplyRate As Double
-            ' Despite its name, dblApplyRate holds the residual amount in currency, not a ratio.
+            Dim dblRestPrice As Double
             ' For a price of 1,000,000: case 1 gives 100,000, case 2 gives 50,000, case 3 gives 0,
             ' and case 4 gives a memo value of 1. Any other item value leaves 0.
             Select Case GetItemData(cmbRestRate, cmbRestRate.SelectedIndex)
                 Case 1
                     '10%
-                    dblApplyRate = CDbl(dtGetPrice) * 0.1
+                    dblRestPrice = CDbl(decGetPrice) * 0.1
                 Case 2
                     '5%
-                    dblApplyRate = CDbl(dtGetPrice) * 0.05
+                    dblRestPrice = CDbl(decGetPrice) * 0.05
                 Case 3
                     '0%
-                    dblApplyRate = 0
+                    dblRestPrice = 0
                 Case 4
                     ' 備忘価額
-                    dblApplyRate = 1
+                    dblRestPrice = 1
             End Select
 
             ' 丸め区分（切り捨て）
             If Calc.Round = 0 Then
                 ' Round 0 truncates and Round 1 rounds up. Any other value leaves the amount
                 ' unrounded. For example, 123,457 × 0.05 = 6,172.85 becomes 6,172 or 6,173.
-                dblApplyRate = RoundDown(dblApplyRate, 0)
+                dblRestPrice = RoundDown(dblRestPrice, 0)
                 ' 丸め区分（切り上げ）
             ElseIf Calc.Round = 1 Then
-                dblApplyRate = RoundUp(dblApplyRate, 0)
+                dblRestPrice = RoundUp(dblRestPrice, 0)
             End If
 
             ' The check applies only when both the opening balance and the current depreciation
             ' are nonzero, and it rejects only when OperateYear is before 2007. Example: opening
             ' 150,000 less current 60,000 leaves 90,000, which is below a residual of 100,000.
             If CDec(txtKisyuZan.Text) <> 0 And CDec(txtSyoukyaku.Text) <> 0 Then
-                If dblApplyRate > CDec(txtKisyuZan.Text) - CDec(txtSyoukyaku.Text) Then
+                If dblRestPrice > CDec(txtKisyuZan.Text) - CDec(txtSyoukyaku.Text) Then
                     If OperateYear < 2007 Then
                         MsgBox("当期償却価額の値が不正です。残存価額を超える設定です。", _
                          MsgBoxStyle.Critical, "資産登録")
