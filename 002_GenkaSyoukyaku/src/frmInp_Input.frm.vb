@@ -190,10 +190,10 @@ Partial Friend Class frmInp_Input
 
         '償却額の計算
 
-        Dim xYear As Date
+        Dim EndDate As Date
         Dim LifeHanben As Integer
         Dim JT As Integer
-        Dim yaso As Double
+        Dim RestPrice As Double
         Dim MonthlySyoukyakugaku As Double
         Dim HojoMonthlySyoukyakugaku As Double
         Dim SyoukyakugakuHan As Decimal
@@ -276,21 +276,21 @@ Partial Friend Class frmInp_Input
                             ' and 4 gives a fixed 1. For example, 1,000,000 gives 100,000 or
                             ' 50,000. Any other item leaves 0.
                             Case 1
-                                yaso = GetPrice * 0.1
+                                RestPrice = GetPrice * 0.1
                             Case 2
-                                yaso = GetPrice * 0.05
+                                RestPrice = GetPrice * 0.05
                             Case 3
-                                yaso = 0
+                                RestPrice = 0
                             Case 4
-                                yaso = 1
+                                RestPrice = 1
                         End Select
                         '残価の端数処理
                         If (Calc.Round = 0) Then
                             iUD = 0
-                            yaso = RoundDown(yaso, iUD)
+                            RestPrice = RoundDown(RestPrice, iUD)
                         ElseIf (Calc.Round = 1) Then
                             iUD = 0
-                            yaso = RoundUp(yaso, iUD)
+                            RestPrice = RoundUp(RestPrice, iUD)
                         End If
 
                         ' Calc.UseLifeYear keeps this value. JT is set again for methods 1 and 3
@@ -311,11 +311,11 @@ Partial Friend Class frmInp_Input
                     Else
                         Exit Sub
                     End If
-                    ' xYear is the end of the count. New records use one year after
+                    ' EndDate is the end of the count. New records use one year after
                     ' OperateYear/EndMonth/EndDay. Existing records use the disposal date from
                     ' M_増減履歴 and fall back to that same default when there is no row.
                     If OpenMode = enumOpenMode.AddNew Then
-                        xYear = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
+                        EndDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
                     Else
                         Dim rs As ADODB.Recordset
                         Dim SQL As New System.Text.StringBuilder
@@ -335,9 +335,9 @@ Partial Friend Class frmInp_Input
                         Try
                             ' Only the first row returned is read.
                             If rs.EOF = False Then
-                                xYear = rs.Fields("減少処理日").Value
+                                EndDate = rs.Fields("減少処理日").Value
                             Else
-                                xYear = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
+                                EndDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
                             End If
                         Finally
                             rs.Close()
@@ -367,8 +367,8 @@ Partial Friend Class frmInp_Input
                     End Try
 
                     ' GoteiHantei is true only when StartDate lies within the period head and
-                    ' xYear, both ends included. That is, use began in this period.
-                    If DateDiff(DateInterval.Day, CDate(OperateYear & "/" & HeadMonth & "/" & HeadDay), StartDate) >= 0 And DateDiff(DateInterval.Day, StartDate, xYear) >= 0 Then
+                    ' EndDate, both ends included. That is, use began in this period.
+                    If DateDiff(DateInterval.Day, CDate(OperateYear & "/" & HeadMonth & "/" & HeadDay), StartDate) >= 0 And DateDiff(DateInterval.Day, StartDate, EndDate) >= 0 Then
 
                         GoteiHantei = True
 
@@ -385,9 +385,9 @@ Partial Friend Class frmInp_Input
 
                     If IsDate(StartDate) = True Then
                         If OpenMode = enumOpenMode.AddNew Then
-                            LifeHanben = MonthDiff(StartDate, xYear)
+                            LifeHanben = MonthDiff(StartDate, EndDate)
                         Else
-                            LifeHanben = MonthDiff(StartDate, xYear)
+                            LifeHanben = MonthDiff(StartDate, EndDate)
                         End If
                     Else
                         Exit Sub
@@ -395,7 +395,7 @@ Partial Friend Class frmInp_Input
 
                     ' iUH counts months from the first of the acquisition month and ignores the
                     ' txtKyouyou date. It is passed only when txtKisyuZan is nonzero.
-                    iUH = MonthDiff(CDate(Microsoft.VisualBasic.Compatibility.VB6.Format(txtYear.Text & "/1/1", "yyyy") & "/" & txtMonth.Text & "/1"), xYear)
+                    iUH = MonthDiff(CDate(Microsoft.VisualBasic.Compatibility.VB6.Format(txtYear.Text & "/1/1", "yyyy") & "/" & txtMonth.Text & "/1"), EndDate)
 
                     SyoukyakugakuZennnou = CDec(0)
                     HojoSyoukyakugakuZennnou = CDec(0)
@@ -415,16 +415,16 @@ Partial Friend Class frmInp_Input
                                     ' In the start period, the annual figure is prorated by
                                     ' LifeHanben months. For example, 120,000 * 7 / 12 = 70,000.
                                     ' SyoukyakugakuZennnou always keeps the full annual figure.
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
+                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
                                 End If
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
+                                    MonthlySyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
                                 End If
 
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             End If
 
                         Case enumSyoukyakuHouhou.Kyu_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu200404
@@ -434,19 +434,19 @@ Partial Friend Class frmInp_Input
                             If kisuuZann = 0 Then
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
+                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
                                 End If
                                 If GoteiHantei = True Then
-                                    SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0)) '点検で全１円にしない
+                                    SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0)) '点検で全１円にしない
                                 Else
                                     SyoukyakugakuZennnou = CDec(0)
                                 End If
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
+                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
                                 End If
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH))
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH))
 
                             End If
 
@@ -464,7 +464,7 @@ Partial Friend Class frmInp_Input
                     If GoteiHantei = False Then
                         iZanzon = 1
 
-                        Syoukyakugaku = yaso
+                        Syoukyakugaku = RestPrice
                         If CheckSuryou(CType(Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), enumSyoukyakuHouhou), Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbRestRate, cmbRestRate.SelectedIndex), If(CheckBoxZanzon.Checked = False, 0, 1)) = True Then
                             iZanzon = If(IsNumeric(txtQty.Text), CInt(txtQty.Text), 1)
                             Syoukyakugaku = 1 * iZanzon
@@ -496,7 +496,7 @@ Partial Friend Class frmInp_Input
 
 
                     '期末金額が１円の場合の調整
-                    If kisuuZann - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
+                    If kisuuZann - MonthlySyoukyakugaku - (iZanzon * RestPrice) = 1 * iZanzon Then
                         MonthlySyoukyakugaku = MonthlySyoukyakugaku + 1 * iZanzon
                     End If
                     ' ToukiSyoukyakuError is set once when the box is not manual and is never
