@@ -194,8 +194,8 @@ Partial Friend Class frmInp_Input
         Dim LifeHanben As Integer
         Dim JT As Integer
         Dim RestPrice As Double
-        Dim MonthlySyoukyakugaku As Double
-        Dim HojoMonthlySyoukyakugaku As Double
+        Dim ToukiSyoukyakugaku As Double
+        Dim HojoToukiSyoukyakugaku As Double
         Dim SyoukyakugakuHan As Decimal
         Dim SyoukyakugakuZennnou As Decimal
         Dim HojoSyoukyakugakuZennnou As Decimal
@@ -415,13 +415,13 @@ Partial Friend Class frmInp_Input
                                     ' In the start period, the annual figure is prorated by
                                     ' LifeHanben months. For example, 120,000 * 7 / 12 = 70,000.
                                     ' SyoukyakugakuZennnou always keeps the full annual figure.
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
                                 End If
                                 SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
+                                    ToukiSyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
                                 End If
 
                                 SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
@@ -434,7 +434,7 @@ Partial Friend Class frmInp_Input
                             If kisuuZann = 0 Then
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
                                 End If
                                 If GoteiHantei = True Then
                                     SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0)) '点検で全１円にしない
@@ -444,19 +444,19 @@ Partial Friend Class frmInp_Input
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
                                 End If
                                 SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH))
 
                             End If
 
                             '1円残存のチェック
-                            iSyoukyakugaku = CInt(MonthlySyoukyakugaku)
-                            If MonthlySyoukyakugaku < 1 * iZanzon Or kisuuZann < SyoukyakugakuZennnou Then
+                            iSyoukyakugaku = CInt(ToukiSyoukyakugaku)
+                            If ToukiSyoukyakugaku < 1 * iZanzon Or kisuuZann < SyoukyakugakuZennnou Then
                                 iSyoukyakugaku = CInt(1 * iZanzon - kisuuZann)
                             End If
                             If iSyoukyakugaku <= 0 Then
-                                MonthlySyoukyakugaku = kisuuZann - 1 * iZanzon
+                                ToukiSyoukyakugaku = kisuuZann - 1 * iZanzon
                             End If
 
                     End Select
@@ -470,11 +470,11 @@ Partial Friend Class frmInp_Input
                             Syoukyakugaku = 1 * iZanzon
                         End If
 
-                        If kisuuZann - Syoukyakugaku < MonthlySyoukyakugaku Then
+                        If kisuuZann - Syoukyakugaku < ToukiSyoukyakugaku Then
 
-                            MonthlySyoukyakugaku = kisuuZann - Syoukyakugaku
-                            If MonthlySyoukyakugaku < 0 Then
-                                MonthlySyoukyakugaku = 0
+                            ToukiSyoukyakugaku = kisuuZann - Syoukyakugaku
+                            If ToukiSyoukyakugaku < 0 Then
+                                ToukiSyoukyakugaku = 0
                             End If
                         End If
                     End If
@@ -484,30 +484,30 @@ Partial Friend Class frmInp_Input
                     ' adjustment compares whole amounts.
                     If (Calc.Round = 0) Then
                         iUD = 0
-                        MonthlySyoukyakugaku = RoundDown(MonthlySyoukyakugaku, iUD)
+                        ToukiSyoukyakugaku = RoundDown(ToukiSyoukyakugaku, iUD)
                         iUD = 0
                         SyoukyakugakuZennnou = CDec(RoundDown(SyoukyakugakuZennnou, iUD))
                     ElseIf (Calc.Round = 1) Then
                         iUD = 0
-                        MonthlySyoukyakugaku = RoundUp(MonthlySyoukyakugaku, iUD)
+                        ToukiSyoukyakugaku = RoundUp(ToukiSyoukyakugaku, iUD)
                         iUD = 0
                         SyoukyakugakuZennnou = CDec(RoundUp(SyoukyakugakuZennnou, iUD))
                     End If
 
 
                     '期末金額が１円の場合の調整
-                    If kisuuZann - MonthlySyoukyakugaku - (iZanzon * RestPrice) = 1 * iZanzon Then
-                        MonthlySyoukyakugaku = MonthlySyoukyakugaku + 1 * iZanzon
+                    If kisuuZann - ToukiSyoukyakugaku - (iZanzon * RestPrice) = 1 * iZanzon Then
+                        ToukiSyoukyakugaku = ToukiSyoukyakugaku + 1 * iZanzon
                     End If
                     ' ToukiSyoukyakuError is set once when the box is not manual and is never
                     ' cleared here. The amount is then clamped to 0.
-                    If MonthlySyoukyakugaku < 0 Then
+                    If ToukiSyoukyakugaku < 0 Then
                         If chkManualSet.Checked = False And Me.ToukiSyoukyakuError = False Then
 
                             Me.ToukiSyoukyakuError = True
 
                         End If
-                        MonthlySyoukyakugaku = 0
+                        ToukiSyoukyakugaku = 0
                     End If
 
 
@@ -527,9 +527,9 @@ Partial Friend Class frmInp_Input
                     ' Period amounts are written only in automatic mode, while the annual and
                     ' monthly figures are always written.
                     If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                        txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(MonthlySyoukyakugaku, "#,##0")
-                        HojoMonthlySyoukyakugaku = SetHojokinSyoukyaku(GetPrice, MonthlySyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
-                        txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoMonthlySyoukyakugaku, "#,##0")
+                        txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(ToukiSyoukyakugaku, "#,##0")
+                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
+                        txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoToukiSyoukyakugaku, "#,##0")
                     End If
 
                     HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
@@ -550,7 +550,7 @@ Partial Friend Class frmInp_Input
 
                             If GoteiHantei = False Then
                                 If Me.CheckBoxZanzon.Checked = True Then
-                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(kisuuZann), iZanzon)
+                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(ToukiSyoukyakugaku), CInt(kisuuZann), iZanzon)
 
 
                                     If SyoukyakugakuHan < 0 Then
@@ -559,12 +559,12 @@ Partial Friend Class frmInp_Input
 
                                     If (Calc.Round = 0) Then
                                         iUD = 0
-                                        MonthlySyoukyakugaku = RoundDown(MonthlySyoukyakugaku, iUD)
+                                        ToukiSyoukyakugaku = RoundDown(ToukiSyoukyakugaku, iUD)
                                         iUD = 0
                                         SyoukyakugakuZennnou = CDec(RoundDown(SyoukyakugakuZennnou, iUD))
                                     ElseIf (Calc.Round = 1) Then
                                         iUD = 0
-                                        MonthlySyoukyakugaku = RoundUp(MonthlySyoukyakugaku, iUD)
+                                        ToukiSyoukyakugaku = RoundUp(ToukiSyoukyakugaku, iUD)
                                         iUD = 0
                                         SyoukyakugakuZennnou = CDec(RoundUp(SyoukyakugakuZennnou, iUD))
                                     End If
@@ -572,7 +572,7 @@ Partial Friend Class frmInp_Input
                                     txtSyoukyaku.Text = String.Format("{0:#,##0}", SyoukyakugakuHan)
 
 
-                                    Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoMonthlySyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
+                                    Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoToukiSyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
                                     If HojoSyoukyakugakuHan < 0 Then
                                         HojoSyoukyakugakuHan = 0
                                     End If
@@ -583,7 +583,7 @@ Partial Friend Class frmInp_Input
                             End If
                         Else
                             If GoteiHantei = False Then
-                                Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoMonthlySyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
+                                Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoToukiSyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
                                 If HojoSyoukyakugakuHan < 0 Then
                                     HojoSyoukyakugakuHan = 0
                                 End If
