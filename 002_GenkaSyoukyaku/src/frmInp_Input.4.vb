@@ -102,7 +102,6 @@ Partial Friend Class frmInp_Input
 	End Function
 	
 	Private Sub txtDay_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtDay.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = ""
         SetFocusColor(eventSender)
 	End Sub
@@ -134,7 +133,6 @@ Partial Friend Class frmInp_Input
     End Sub
 
 	Private Sub txtGetPrice_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtGetPrice.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
@@ -149,7 +147,6 @@ Partial Friend Class frmInp_Input
 	End Sub
 	
     Private Sub txtHojyoKisyuZan_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHojyoKisyuZan.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
     End Sub
@@ -158,7 +155,6 @@ Partial Friend Class frmInp_Input
         SetLostColor(eventSender)
     End Sub
 	Private Sub txtHojyoSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtHojyoSyoukyaku.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
@@ -209,7 +205,6 @@ Partial Friend Class frmInp_Input
     End Sub
 
 	Private Sub txtKisyuZan_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKisyuZan.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
@@ -221,7 +216,6 @@ Partial Friend Class frmInp_Input
 	End Sub
 	
     Private Sub txtLife_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtLife.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "耐用年数の上限は100年です"
         SetFocusColor(eventSender)
     End Sub
@@ -274,7 +268,6 @@ Partial Friend Class frmInp_Input
     End Sub
 
     Private Sub txtMonth_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtMonth.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = ""
         SetFocusColor(eventSender)
     End Sub
@@ -335,7 +328,6 @@ Partial Friend Class frmInp_Input
 	End Sub
 
     Private Sub txtQty_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtQty.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数4桁です。"
         SetFocusColor(eventSender)
     End Sub
@@ -356,7 +348,6 @@ Partial Friend Class frmInp_Input
     End Sub
 	
 	Private Sub txtSupport_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSupport.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
@@ -370,7 +361,6 @@ Partial Friend Class frmInp_Input
     End Sub
 	
 	Private Sub txtSyoukyaku_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSyoukyaku.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         StatusLabel1.Text = "有効桁数10桁です。"
         SetFocusColor(eventSender)
 	End Sub
@@ -383,7 +373,6 @@ Partial Friend Class frmInp_Input
 	End Sub
 	
 	Private Sub txtYear_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtYear.Enter
-        Dim txt As System.Windows.Forms.TextBox = eventSender
         ' YearInputMode 1 expects an era-prefixed year; any other mode expects four digits.
         If YearInputMode = enumYearInputMode.Gengou Then
             StatusLabel1.Text = "入力例(平成12年の場合):  H24"
