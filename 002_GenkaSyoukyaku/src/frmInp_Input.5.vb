@@ -333,8 +333,6 @@ Partial Friend Class frmInp_Input
         Try
             Dim _kyouyouDate As Date = CType(VB6.Format(txtKyouyouYear.Text & "/" & txtKyouyouMonth.Text & "/" & txtKyouyouDay.Text, "yyyy/MM/dd"), Date)
 
-            _kyouyouDate = CType(VB6.Format(txtKyouyouYear.Text & "/" & txtKyouyouMonth.Text & "/" & txtKyouyouDay.Text, "yyyy/MM/dd"), Date)
-
             If CheckKyouyouSyutokuDate(_kyouyouDate) Then
                 SetSyoukyakuPrice_N()
             End If
