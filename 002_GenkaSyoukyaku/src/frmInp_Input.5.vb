@@ -209,15 +209,13 @@ Partial Friend Class frmInp_Input
     End Sub
 
     Private Sub txtKyouyouYear_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouYear.Enter
-        With CType(eventSender, System.Windows.Forms.TextBox)
-            If YearInputMode = enumYearInputMode.Gengou Then
-                StatusLabel1.Text = "入力例(平成12年の場合):  H24"
-            Else
-                StatusLabel1.Text = "入力例(平成12年の場合):  2012"
-            End If
+        If YearInputMode = enumYearInputMode.Gengou Then
+            StatusLabel1.Text = "入力例(平成12年の場合):  H24"
+        Else
+            StatusLabel1.Text = "入力例(平成12年の場合):  2012"
+        End If
 
-            SetFocusColor(eventSender)
-        End With
+        SetFocusColor(eventSender)
     End Sub
 
     Private Sub txtKyouyouYear_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouYear.KeyPress
@@ -273,10 +271,8 @@ Partial Friend Class frmInp_Input
     End Sub
 
     Private Sub txtKyouyouMonth_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouMonth.Enter
-        With CType(eventSender, System.Windows.Forms.TextBox)
-            StatusLabel1.Text = ""
-            SetFocusColor(eventSender)
-        End With
+        StatusLabel1.Text = ""
+        SetFocusColor(eventSender)
     End Sub
 
     Private Sub txtKyouyouMonth_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouMonth.KeyPress
@@ -309,10 +305,8 @@ Partial Friend Class frmInp_Input
     End Sub
 
     Private Sub txtKyouyouDay_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtKyouyouDay.Enter
-        With CType(eventSender, System.Windows.Forms.TextBox)
-            StatusLabel1.Text = ""
-            SetFocusColor(eventSender)
-        End With
+        StatusLabel1.Text = ""
+        SetFocusColor(eventSender)
     End Sub
 
     Private Sub txtKyouyouDay_KeyPress(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtKyouyouDay.KeyPress
