@@ -205,7 +205,7 @@ Partial Friend Class frmInp_Input
 
         Dim GetPrice As Double
 
-        Dim HojoKisyuZaikayohi As Integer
+        Dim HojoKisyuZan As Integer
         Dim iZanzon As Integer = 1 '残存価額の初期化
         Dim Syoukyakugaku As Double
         Dim iSyoukyakugaku As Integer
@@ -519,20 +519,20 @@ Partial Friend Class frmInp_Input
                     End If
 
                     If IsNumeric(txtHojyoKisyuZan.Text) = True Then
-                        HojoKisyuZaikayohi = CInt(txtHojyoKisyuZan.Text)
+                        HojoKisyuZan = CInt(txtHojyoKisyuZan.Text)
                     Else
-                        HojoKisyuZaikayohi = 0
+                        HojoKisyuZan = 0
                     End If
 
                     ' Period amounts are written only in automatic mode, while the annual and
                     ' monthly figures are always written.
                     If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
                         txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(ToukiSyoukyakugaku, "#,##0")
-                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
+                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
                         txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoToukiSyoukyakugaku, "#,##0")
                     End If
 
-                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
+                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoSyoukyakugaku, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
 
                     TextBoxSyoukyakuYear.Text = String.Format("{0:#,##0}", SyoukyakugakuZennnou)
                     TextBoxHojoSyoukyakuYear.Text = String.Format("{0:#,##0}", HojoSyoukyakugakuZennnou)
