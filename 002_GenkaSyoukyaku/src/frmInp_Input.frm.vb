@@ -209,7 +209,7 @@ Partial Friend Class frmInp_Input
         Dim iZanzon As Integer = 1 '残存価額の初期化
         Dim Syoukyakugaku As Double
         Dim iSyoukyakugaku As Integer
-        Dim HojoSyoukyakugaku As Integer
+        Dim HojoGetPrice As Integer
 
         Dim iCheck As Integer
 
@@ -513,9 +513,9 @@ Partial Friend Class frmInp_Input
 
                     '''''補助金額
                     If IsNumeric(txtSupport.Text) = True Then
-                        HojoSyoukyakugaku = CInt(txtSupport.Text)
+                        HojoGetPrice = CInt(txtSupport.Text)
                     Else
-                        HojoSyoukyakugaku = 0
+                        HojoGetPrice = 0
                     End If
 
                     If IsNumeric(txtHojyoKisyuZan.Text) = True Then
@@ -528,11 +528,11 @@ Partial Friend Class frmInp_Input
                     ' monthly figures are always written.
                     If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
                         txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(ToukiSyoukyakugaku, "#,##0")
-                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
+                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoGetPrice, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
                         txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoToukiSyoukyakugaku, "#,##0")
                     End If
 
-                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoSyoukyakugaku, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
+                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoGetPrice, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
 
                     TextBoxSyoukyakuYear.Text = String.Format("{0:#,##0}", SyoukyakugakuZennnou)
                     TextBoxHojoSyoukyakuYear.Text = String.Format("{0:#,##0}", HojoSyoukyakugakuZennnou)
