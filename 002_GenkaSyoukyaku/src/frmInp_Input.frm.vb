@@ -207,7 +207,7 @@ Partial Friend Class frmInp_Input
 
         Dim HojoKisyuZan As Integer
         Dim iZanzon As Integer = 1 '残存価額の初期化
-        Dim Syoukyakugaku As Double
+        Dim ZanzonKagaku As Double
         Dim iSyoukyakugaku As Integer
         Dim HojoGetPrice As Integer
 
@@ -464,15 +464,15 @@ Partial Friend Class frmInp_Input
                     If GoteiHantei = False Then
                         iZanzon = 1
 
-                        Syoukyakugaku = RestPrice
+                        ZanzonKagaku = RestPrice
                         If CheckSuryou(CType(Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), enumSyoukyakuHouhou), Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbRestRate, cmbRestRate.SelectedIndex), If(CheckBoxZanzon.Checked = False, 0, 1)) = True Then
                             iZanzon = If(IsNumeric(txtQty.Text), CInt(txtQty.Text), 1)
-                            Syoukyakugaku = 1 * iZanzon
+                            ZanzonKagaku = 1 * iZanzon
                         End If
 
-                        If kisuuZann - Syoukyakugaku < ToukiSyoukyakugaku Then
+                        If kisuuZann - ZanzonKagaku < ToukiSyoukyakugaku Then
 
-                            ToukiSyoukyakugaku = kisuuZann - Syoukyakugaku
+                            ToukiSyoukyakugaku = kisuuZann - ZanzonKagaku
                             If ToukiSyoukyakugaku < 0 Then
                                 ToukiSyoukyakugaku = 0
                             End If
