@@ -8,7 +8,7 @@ Partial Friend Class frmInp_Input
         ' Setting KeyAscii to 0 rejects the key. It is written back as Chr(0) and marked Handled.
         Dim KeyAscii As Integer = Asc(eventArgs.KeyChar)
         '"数字の入力モードが"0:制限なし"の場合のみフォーマットチェック
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
 
             ' Only 0 to 9 (codes 48 to 57) and Backspace pass. Minus, comma, the decimal point and
             ' Enter are dropped.
@@ -190,12 +190,12 @@ Partial Friend Class frmInp_Input
 
         '償却額の計算
 
-        Dim xYear As Date
+        Dim EndDate As Date
         Dim LifeHanben As Integer
         Dim JT As Integer
-        Dim yaso As Double
-        Dim MonthlySyoukyakugaku As Double
-        Dim HojoMonthlySyoukyakugaku As Double
+        Dim RestPrice As Double
+        Dim ToukiSyoukyakugaku As Double
+        Dim HojoToukiSyoukyakugaku As Double
         Dim SyoukyakugakuHan As Decimal
         Dim SyoukyakugakuZennnou As Decimal
         Dim HojoSyoukyakugakuZennnou As Decimal
@@ -205,11 +205,11 @@ Partial Friend Class frmInp_Input
 
         Dim GetPrice As Double
 
-        Dim HojoKisyuZaikayohi As Integer
+        Dim HojoKisyuZan As Integer
         Dim iZanzon As Integer = 1 '残存価額の初期化
-        Dim Syoukyakugaku As Double
+        Dim ZanzonKagaku As Double
         Dim iSyoukyakugaku As Integer
-        Dim HojoSyoukyakugaku As Integer
+        Dim HojoGetPrice As Integer
 
         Dim iCheck As Integer
 
@@ -276,21 +276,21 @@ Partial Friend Class frmInp_Input
                             ' and 4 gives a fixed 1. For example, 1,000,000 gives 100,000 or
                             ' 50,000. Any other item leaves 0.
                             Case 1
-                                yaso = GetPrice * 0.1
+                                RestPrice = GetPrice * 0.1
                             Case 2
-                                yaso = GetPrice * 0.05
+                                RestPrice = GetPrice * 0.05
                             Case 3
-                                yaso = 0
+                                RestPrice = 0
                             Case 4
-                                yaso = 1
+                                RestPrice = 1
                         End Select
                         '残価の端数処理
                         If (Calc.Round = 0) Then
                             iUD = 0
-                            yaso = RoundDown(yaso, iUD)
+                            RestPrice = RoundDown(RestPrice, iUD)
                         ElseIf (Calc.Round = 1) Then
                             iUD = 0
-                            yaso = RoundUp(yaso, iUD)
+                            RestPrice = RoundUp(RestPrice, iUD)
                         End If
 
                         ' Calc.UseLifeYear keeps this value. JT is set again for methods 1 and 3
@@ -311,11 +311,11 @@ Partial Friend Class frmInp_Input
                     Else
                         Exit Sub
                     End If
-                    ' xYear is the end of the count. New records use one year after
+                    ' EndDate is the end of the count. New records use one year after
                     ' OperateYear/EndMonth/EndDay. Existing records use the disposal date from
                     ' M_増減履歴 and fall back to that same default when there is no row.
                     If OpenMode = enumOpenMode.AddNew Then
-                        xYear = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
+                        EndDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
                     Else
                         Dim rs As ADODB.Recordset
                         Dim SQL As New System.Text.StringBuilder
@@ -335,9 +335,9 @@ Partial Friend Class frmInp_Input
                         Try
                             ' Only the first row returned is read.
                             If rs.EOF = False Then
-                                xYear = rs.Fields("減少処理日").Value
+                                EndDate = rs.Fields("減少処理日").Value
                             Else
-                                xYear = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
+                                EndDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
                             End If
                         Finally
                             rs.Close()
@@ -367,8 +367,8 @@ Partial Friend Class frmInp_Input
                     End Try
 
                     ' GoteiHantei is true only when StartDate lies within the period head and
-                    ' xYear, both ends included. That is, use began in this period.
-                    If DateDiff(DateInterval.Day, CDate(OperateYear & "/" & HeadMonth & "/" & HeadDay), StartDate) >= 0 And DateDiff(DateInterval.Day, StartDate, xYear) >= 0 Then
+                    ' EndDate, both ends included. That is, use began in this period.
+                    If DateDiff(DateInterval.Day, CDate(OperateYear & "/" & HeadMonth & "/" & HeadDay), StartDate) >= 0 And DateDiff(DateInterval.Day, StartDate, EndDate) >= 0 Then
 
                         GoteiHantei = True
 
@@ -385,9 +385,9 @@ Partial Friend Class frmInp_Input
 
                     If IsDate(StartDate) = True Then
                         If OpenMode = enumOpenMode.AddNew Then
-                            LifeHanben = MonthDiff(StartDate, xYear)
+                            LifeHanben = MonthDiff(StartDate, EndDate)
                         Else
-                            LifeHanben = MonthDiff(StartDate, xYear)
+                            LifeHanben = MonthDiff(StartDate, EndDate)
                         End If
                     Else
                         Exit Sub
@@ -395,14 +395,14 @@ Partial Friend Class frmInp_Input
 
                     ' iUH counts months from the first of the acquisition month and ignores the
                     ' txtKyouyou date. It is passed only when txtKisyuZan is nonzero.
-                    iUH = MonthDiff(CDate(Microsoft.VisualBasic.Compatibility.VB6.Format(txtYear.Text & "/1/1", "yyyy") & "/" & txtMonth.Text & "/1"), xYear)
+                    iUH = MonthDiff(CDate(Microsoft.VisualBasic.Compatibility.VB6.Format(txtYear.Text & "/1/1", "yyyy") & "/" & txtMonth.Text & "/1"), EndDate)
 
                     SyoukyakugakuZennnou = CDec(0)
                     HojoSyoukyakugakuZennnou = CDec(0)
                     ' A blank or non-numeric 期首残高 counts as 0.
                     Dim kisuuZann As Decimal = If(IsNumeric(txtKisyuZan.Text), CDec(txtKisyuZan.Text), 0)
                     Select Case Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)
-                        Case 1, 3
+                        Case enumSyoukyakuHouhou.Kyu_Teigaku, enumSyoukyakuHouhou.Shin_Teigaku
 
                             If _optWay_0.Checked = True Then
                                 JT = 0
@@ -415,48 +415,48 @@ Partial Friend Class frmInp_Input
                                     ' In the start period, the annual figure is prorated by
                                     ' LifeHanben months. For example, 120,000 * 7 / 12 = 70,000.
                                     ' SyoukyakugakuZennnou always keeps the full annual figure.
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex)) * LifeHanben / 12)
                                 End If
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
+                                    ToukiSyoukyakugaku = GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))
                                 End If
 
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, yaso, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teigaku(GetPrice, RestPrice, LifeYear, LifeHanben, JT, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex))) '点検で全１円にしない
                             End If
 
-                        Case 2, 4, 5
+                        Case enumSyoukyakuHouhou.Kyu_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu, enumSyoukyakuHouhou.Shin_Teiritu200404
 
                             ' With a zero txtKisyuZan, the calculation starts from GetPrice with
                             ' iUH 0. The annual figure is kept only in the start period.
                             If kisuuZann = 0 Then
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0) * LifeHanben / 12)
                                 End If
                                 If GoteiHantei = True Then
-                                    SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0)) '点検で全１円にしない
+                                    SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(GetPrice, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), 0)) '点検で全１円にしない
                                 Else
                                     SyoukyakugakuZennnou = CDec(0)
                                 End If
                             Else
 
                                 If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                                    MonthlySyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
+                                    ToukiSyoukyakugaku = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH) * LifeHanben / 12)
                                 End If
-                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, yaso, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH))
+                                SyoukyakugakuZennnou = CDec(GetSyoukyakuPrice_Teiritu(kisuuZann, RestPrice, GetPrice, LifeYear, LifeHanben, 0, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), iUH))
 
                             End If
 
                             '1円残存のチェック
-                            iSyoukyakugaku = CInt(MonthlySyoukyakugaku)
-                            If MonthlySyoukyakugaku < 1 * iZanzon Or kisuuZann < SyoukyakugakuZennnou Then
+                            iSyoukyakugaku = CInt(ToukiSyoukyakugaku)
+                            If ToukiSyoukyakugaku < 1 * iZanzon Or kisuuZann < SyoukyakugakuZennnou Then
                                 iSyoukyakugaku = CInt(1 * iZanzon - kisuuZann)
                             End If
                             If iSyoukyakugaku <= 0 Then
-                                MonthlySyoukyakugaku = kisuuZann - 1 * iZanzon
+                                ToukiSyoukyakugaku = kisuuZann - 1 * iZanzon
                             End If
 
                     End Select
@@ -464,17 +464,17 @@ Partial Friend Class frmInp_Input
                     If GoteiHantei = False Then
                         iZanzon = 1
 
-                        Syoukyakugaku = yaso
+                        ZanzonKagaku = RestPrice
                         If CheckSuryou(CType(Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), enumSyoukyakuHouhou), Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbRestRate, cmbRestRate.SelectedIndex), If(CheckBoxZanzon.Checked = False, 0, 1)) = True Then
                             iZanzon = If(IsNumeric(txtQty.Text), CInt(txtQty.Text), 1)
-                            Syoukyakugaku = 1 * iZanzon
+                            ZanzonKagaku = 1 * iZanzon
                         End If
 
-                        If kisuuZann - Syoukyakugaku < MonthlySyoukyakugaku Then
+                        If kisuuZann - ZanzonKagaku < ToukiSyoukyakugaku Then
 
-                            MonthlySyoukyakugaku = kisuuZann - Syoukyakugaku
-                            If MonthlySyoukyakugaku < 0 Then
-                                MonthlySyoukyakugaku = 0
+                            ToukiSyoukyakugaku = kisuuZann - ZanzonKagaku
+                            If ToukiSyoukyakugaku < 0 Then
+                                ToukiSyoukyakugaku = 0
                             End If
                         End If
                     End If
@@ -484,55 +484,55 @@ Partial Friend Class frmInp_Input
                     ' adjustment compares whole amounts.
                     If (Calc.Round = 0) Then
                         iUD = 0
-                        MonthlySyoukyakugaku = RoundDown(MonthlySyoukyakugaku, iUD)
+                        ToukiSyoukyakugaku = RoundDown(ToukiSyoukyakugaku, iUD)
                         iUD = 0
                         SyoukyakugakuZennnou = CDec(RoundDown(SyoukyakugakuZennnou, iUD))
                     ElseIf (Calc.Round = 1) Then
                         iUD = 0
-                        MonthlySyoukyakugaku = RoundUp(MonthlySyoukyakugaku, iUD)
+                        ToukiSyoukyakugaku = RoundUp(ToukiSyoukyakugaku, iUD)
                         iUD = 0
                         SyoukyakugakuZennnou = CDec(RoundUp(SyoukyakugakuZennnou, iUD))
                     End If
 
 
                     '期末金額が１円の場合の調整
-                    If kisuuZann - MonthlySyoukyakugaku - (iZanzon * yaso) = 1 * iZanzon Then
-                        MonthlySyoukyakugaku = MonthlySyoukyakugaku + 1 * iZanzon
+                    If kisuuZann - ToukiSyoukyakugaku - (iZanzon * RestPrice) = 1 * iZanzon Then
+                        ToukiSyoukyakugaku = ToukiSyoukyakugaku + 1 * iZanzon
                     End If
                     ' ToukiSyoukyakuError is set once when the box is not manual and is never
                     ' cleared here. The amount is then clamped to 0.
-                    If MonthlySyoukyakugaku < 0 Then
+                    If ToukiSyoukyakugaku < 0 Then
                         If chkManualSet.Checked = False And Me.ToukiSyoukyakuError = False Then
 
                             Me.ToukiSyoukyakuError = True
 
                         End If
-                        MonthlySyoukyakugaku = 0
+                        ToukiSyoukyakugaku = 0
                     End If
 
 
                     '''''補助金額
                     If IsNumeric(txtSupport.Text) = True Then
-                        HojoSyoukyakugaku = CInt(txtSupport.Text)
+                        HojoGetPrice = CInt(txtSupport.Text)
                     Else
-                        HojoSyoukyakugaku = 0
+                        HojoGetPrice = 0
                     End If
 
                     If IsNumeric(txtHojyoKisyuZan.Text) = True Then
-                        HojoKisyuZaikayohi = CInt(txtHojyoKisyuZan.Text)
+                        HojoKisyuZan = CInt(txtHojyoKisyuZan.Text)
                     Else
-                        HojoKisyuZaikayohi = 0
+                        HojoKisyuZan = 0
                     End If
 
                     ' Period amounts are written only in automatic mode, while the annual and
                     ' monthly figures are always written.
                     If JobaiZumi = False And Me.chkManualSet.Checked = False And CheckBoxKyumin.Checked = False Then
-                        txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(MonthlySyoukyakugaku, "#,##0")
-                        HojoMonthlySyoukyakugaku = SetHojokinSyoukyaku(GetPrice, MonthlySyoukyakugaku, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
-                        txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoMonthlySyoukyakugaku, "#,##0")
+                        txtSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(ToukiSyoukyakugaku, "#,##0")
+                        HojoToukiSyoukyakugaku = SetHojokinSyoukyaku(GetPrice, ToukiSyoukyakugaku, HojoGetPrice, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), False)
+                        txtHojyoSyoukyaku.Text = Microsoft.VisualBasic.Compatibility.VB6.Format(HojoToukiSyoukyakugaku, "#,##0")
                     End If
 
-                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoSyoukyakugaku, HojoKisyuZaikayohi, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
+                    HojoSyoukyakugakuZennnou = SetHojokinSyoukyaku(GetPrice, SyoukyakugakuZennnou, HojoGetPrice, HojoKisyuZan, GoteiHantei, LifeYear, LifeHanben, Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex), True)
 
                     TextBoxSyoukyakuYear.Text = String.Format("{0:#,##0}", SyoukyakugakuZennnou)
                     TextBoxHojoSyoukyakuYear.Text = String.Format("{0:#,##0}", HojoSyoukyakugakuZennnou)
@@ -545,12 +545,12 @@ Partial Friend Class frmInp_Input
                         ' For methods 1 and 2 outside the start period with CheckBoxZanzon set,
                         ' ToukiSyoukyakuZanzon_1Yen replaces the shown amount. Other methods
                         ' outside the start period only recompute the subsidy.
-                        If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 1 Or Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = 2 Then
+                        If Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teigaku Or Microsoft.VisualBasic.Compatibility.VB6.GetItemData(cmbMethod, cmbMethod.SelectedIndex) = enumSyoukyakuHouhou.Kyu_Teiritu Then
 
 
                             If GoteiHantei = False Then
                                 If Me.CheckBoxZanzon.Checked = True Then
-                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(MonthlySyoukyakugaku), CInt(kisuuZann), iZanzon)
+                                    SyoukyakugakuHan = ToukiSyoukyakuZanzon_1Yen(CInt(SyoukyakugakuZennnou), CInt(ToukiSyoukyakugaku), CInt(kisuuZann), iZanzon)
 
 
                                     If SyoukyakugakuHan < 0 Then
@@ -559,12 +559,12 @@ Partial Friend Class frmInp_Input
 
                                     If (Calc.Round = 0) Then
                                         iUD = 0
-                                        MonthlySyoukyakugaku = RoundDown(MonthlySyoukyakugaku, iUD)
+                                        ToukiSyoukyakugaku = RoundDown(ToukiSyoukyakugaku, iUD)
                                         iUD = 0
                                         SyoukyakugakuZennnou = CDec(RoundDown(SyoukyakugakuZennnou, iUD))
                                     ElseIf (Calc.Round = 1) Then
                                         iUD = 0
-                                        MonthlySyoukyakugaku = RoundUp(MonthlySyoukyakugaku, iUD)
+                                        ToukiSyoukyakugaku = RoundUp(ToukiSyoukyakugaku, iUD)
                                         iUD = 0
                                         SyoukyakugakuZennnou = CDec(RoundUp(SyoukyakugakuZennnou, iUD))
                                     End If
@@ -572,7 +572,7 @@ Partial Friend Class frmInp_Input
                                     txtSyoukyaku.Text = String.Format("{0:#,##0}", SyoukyakugakuHan)
 
 
-                                    Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoMonthlySyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
+                                    Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoToukiSyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
                                     If HojoSyoukyakugakuHan < 0 Then
                                         HojoSyoukyakugakuHan = 0
                                     End If
@@ -583,7 +583,7 @@ Partial Friend Class frmInp_Input
                             End If
                         Else
                             If GoteiHantei = False Then
-                                Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoMonthlySyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
+                                Dim HojoSyoukyakugakuHan As Integer = ToukiSyoukyakuHojokinZanzon_0Yen(CInt(HojoSyoukyakugakuZennnou), CInt(HojoToukiSyoukyakugaku), CInt(txtHojyoKisyuZan.Text))
                                 If HojoSyoukyakugakuHan < 0 Then
                                     HojoSyoukyakugakuHan = 0
                                 End If
