@@ -38,7 +38,7 @@ Friend Class frmMas_Kamoku_Sub
 
         ' A name of only spaces counts as empty. The stored name is trimmed the same way.
         If Trim(Me.txtKamokuName.Text) = "" Then
-            MsgBox("補助科目名を入力してください。", CShort(MsgBoxStyle.Critical), Me.Text)
+            MsgBox("補助科目名を入力してください。", MsgBoxStyle.Critical, Me.Text)
 
             Me.txtKamokuName.Focus()
 
@@ -90,7 +90,7 @@ Friend Class frmMas_Kamoku_Sub
                     ' 0 means all 99 codes after it are taken, and nothing is stored.
                     Dim MyCode As Integer = GetMyCode(TotalCode)
                     If MyCode = 0 Then
-                        MsgBox("補助科目のコードに空きがありません。", CShort(MsgBoxStyle.Critical), Me.Text)
+                        MsgBox("補助科目のコードに空きがありません。", MsgBoxStyle.Critical, Me.Text)
                         Exit Sub
                     End If
 
