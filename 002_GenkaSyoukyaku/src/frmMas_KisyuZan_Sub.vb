@@ -185,7 +185,7 @@ Friend Class frmMas_KisyuZan_Sub
         End If
     End Sub
 
-    Private Sub txtZaimuCode_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtZaimuKoteiCode.Enter, txtZaimuKoteiCode.Enter
+    Private Sub txtZaimuCode_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtZaimuKoteiCode.Enter
         With txtZaimuKoteiCode
             .SelectionStart = 0
             .SelectionLength = Len(.Text)
