@@ -366,11 +366,11 @@ Friend Class frmMas_KisyuZan
         ' These hold the last asset code and parent name code printed, so each heading is written
         ' once per group. -1 means nothing has been printed yet.
         Dim BlankMemory As Integer
-        Dim BlankMemory_koteiCode As Integer
+        Dim BlankMemory_NameCode As Integer
 
         ''''''帳票開始情報空白
         BlankMemory = -1
-        BlankMemory_koteiCode = -1
+        BlankMemory_NameCode = -1
 
         ''''''*********************帳票ヘッダーデータセット
         Dim sb As New StringBuilder
@@ -415,13 +415,13 @@ Friend Class frmMas_KisyuZan
 
                     ''資産名
                     If BlankMemory <> Rs1.Fields("資産コード").Value Then
-                        Dim Siroku As ModuleShisan.stShisan = GetShisan(Rs1.Fields("資産コード").Value)
-                        xlsReport.Cell("**資産科目名", 0, Line).Value = Siroku.Name
+                        Dim Shisan As ModuleShisan.stShisan = GetShisan(Rs1.Fields("資産コード").Value)
+                        xlsReport.Cell("**資産科目名", 0, Line).Value = Shisan.Name
 
                         BlankMemory = Rs1.Fields("資産コード").Value
                         ' Resetting the parent marker makes the first parent under a new asset
                         ' always print, even if its name code equals the previous one.
-                        BlankMemory_koteiCode = -1
+                        BlankMemory_NameCode = -1
 
                         Line += 1
                     End If
@@ -432,7 +432,7 @@ Friend Class frmMas_KisyuZan
                         Line = 0
                     End If
 
-                    If BlankMemory_koteiCode <> Rs1.Fields("名称コード_1").Value Then
+                    If BlankMemory_NameCode <> Rs1.Fields("名称コード_1").Value Then
 
                         ''科目説明を検索
                         ''帳票1
@@ -455,7 +455,7 @@ Friend Class frmMas_KisyuZan
                             xlsReport.Cell("**財務科目コード", 0, Line).Value = ZaimuKamokuCode
                         End If
 
-                        BlankMemory_koteiCode = Rs1.Fields("名称コード_1").Value
+                        BlankMemory_NameCode = Rs1.Fields("名称コード_1").Value
                         Line += 1
                     End If
 
