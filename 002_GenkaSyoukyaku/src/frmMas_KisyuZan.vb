@@ -633,9 +633,9 @@ Friend Class frmMas_KisyuZan
                                     Else
                                         .set_TextMatrix(idx, 4, "")
                                     End If
-                                    Dim ZaimuSubCode As Integer = IIf(IsDBNull(Rs.Fields("財務科目コード").Value), 0, Rs.Fields("財務科目コード").Value)
-                                    If ZaimuSubCode <> 0 Then
-                                        .set_TextMatrix(idx, 5, ZaimuSubCode.ToString)
+                                    Dim ZaimuKamokuCode As Integer = IIf(IsDBNull(Rs.Fields("財務科目コード").Value), 0, Rs.Fields("財務科目コード").Value)
+                                    If ZaimuKamokuCode <> 0 Then
+                                        .set_TextMatrix(idx, 5, ZaimuKamokuCode.ToString)
                                     Else
                                         .set_TextMatrix(idx, 5, "")
                                     End If
