@@ -482,7 +482,7 @@ Friend Class frmMas_Kamoku
     End Sub
     Private Sub Kamoku_XLSPrint()
         Dim BK_Shisan As Integer = -1
-        Dim BK_Syokyaku1 As Integer = -1
+        Dim BK_NameCode1 As Integer = -1
         Dim XLSReport As AdvanceSoftware.VBReport7.Xls.XlsReport
         Dim RS_Report As Recordset
         Dim Kamoku As Integer
@@ -519,21 +519,21 @@ Friend Class frmMas_Kamoku
                         BK_Shisan = RS_Report.Fields("資産コード").Value
                         ' This reset makes the first account under a new asset type print even if
                         ' its 名称コード_1 equals the last one seen.
-                        BK_Syokyaku1 = -1
+                        BK_NameCode1 = -1
                         I += 1
                     End If
                     If I > 51 Then
                         Call Kamoku_NextPage(XLSReport)
                         I = 0
                     End If
-                    If BK_Syokyaku1 <> CInt(RS_Report.Fields("名称コード_1").Value) Then
+                    If BK_NameCode1 <> CInt(RS_Report.Fields("名称コード_1").Value) Then
                         XLSReport.Cell("**資産科目名", 0, I).Value = "　" & RS_Report.Fields("種類名称_1").Value.ToString
                         Kamoku = If(IsDBNull(RS_Report.Fields("科目コード_1").Value), 0, CInt(RS_Report.Fields("科目コード_1").Value))
                         ' A Null code is read as 0 and leaves the cell blank. Codes are
                         ' right-aligned to 5 characters, e.g. 12 prints as "   12".
                         If Kamoku <> 0 Then XLSReport.Cell("**科目コード", 0, I).Value = Kamoku.ToString.PadLeft(5)
                         XLSReport.Cell("**償却種類", 0, I).Value = RS_Report.Fields("名称").Value.ToString
-                        BK_Syokyaku1 = RS_Report.Fields("名称コード_1").Value
+                        BK_NameCode1 = RS_Report.Fields("名称コード_1").Value
                         I += 1
                     End If
                     If I > 51 Then
