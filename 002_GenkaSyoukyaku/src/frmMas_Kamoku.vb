@@ -597,7 +597,7 @@ Friend Class frmMas_Kamoku
                 End With
                 Try
                     If RS.EOF = False Then
-                        Dim MaxNo As Integer, MaxNo2 As Integer
+                        Dim CurrentNo As Integer, NeighbourNo As Integer
                         ' The selected account is swapped with its neighbour in the order 資産コード,
                         ' 区分, 名称コード by exchanging their 名称コード values. For example, moving 名称コード 3
                         ' down gives it 4 and gives the next record 3.
@@ -608,25 +608,25 @@ Friend Class frmMas_Kamoku
                                 ' and 区分 only if 名称コード starts at 1 and has no gaps within each
                                 ' group.
                                 If RS.Fields("名称コード").Value = 1 Then MSFlexGrid1.Focus() : Exit Sub
-                                MaxNo = RS.Fields("名称コード").Value
+                                CurrentNo = RS.Fields("名称コード").Value
                                 RS.MovePrevious()
-                                MaxNo2 = RS.Fields("名称コード").Value
-                                RS.Fields("名称コード").Value = MaxNo
+                                NeighbourNo = RS.Fields("名称コード").Value
+                                RS.Fields("名称コード").Value = CurrentNo
                                 RS.Update()
                                 RS.MoveNext()
-                                RS.Fields("名称コード").Value = MaxNo2
+                                RS.Fields("名称コード").Value = NeighbourNo
                                 RS.Update()
                             ElseIf Index = 1 Then 'Down
                                 ' LastCode gives the highest 名称コード in this record's 資産コード and 区分,
                                 ' so the last account in a group cannot move down.
                                 If LastCode(RS) = RS.Fields("名称コード").Value Then MSFlexGrid1.Focus() : Exit Sub
-                                MaxNo = RS.Fields("名称コード").Value
+                                CurrentNo = RS.Fields("名称コード").Value
                                 RS.MoveNext()
-                                MaxNo2 = RS.Fields("名称コード").Value
-                                RS.Fields("名称コード").Value = MaxNo
+                                NeighbourNo = RS.Fields("名称コード").Value
+                                RS.Fields("名称コード").Value = CurrentNo
                                 RS.Update()
                                 RS.MovePrevious()
-                                RS.Fields("名称コード").Value = MaxNo2
+                                RS.Fields("名称コード").Value = NeighbourNo
                                 RS.Update()
                             End If
                         End If
