@@ -657,7 +657,7 @@ Friend Class frmMas_Kamoku
     ''' Returns 0 when the MAX query yields no row.
     ''' </summary>
     Private Function LastCode(ByRef Com_RS As Recordset) As Integer
-        Dim NewCode As Integer = 0
+        Dim MaxCode As Integer = 0
         Dim RS_Max As Recordset
         With New System.Text.StringBuilder
             .AppendLine("SELECT")
@@ -672,13 +672,13 @@ Friend Class frmMas_Kamoku
         End With
         Try
             If RS_Max.EOF = False Then
-                NewCode = RS_Max.Fields("名称コードの最大").Value
+                MaxCode = RS_Max.Fields("名称コードの最大").Value
             End If
         Finally
             RS_Max.Close()
             RS_Max = Nothing
         End Try
-        Return NewCode
+        Return MaxCode
     End Function
 
     Private Sub frmMas_Kamoku_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
