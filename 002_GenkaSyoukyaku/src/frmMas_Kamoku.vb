@@ -144,7 +144,6 @@ Friend Class frmMas_Kamoku
         End With
     End Function
     Private Sub comDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comDelete.Click
-        Dim Row As Integer = MSFlexGrid1.Row
         Dim KamokuCode As Integer = CShort(txtCode.Text)
         ' Accounts still used by assets get an extra confirmation before the normal one.
         If CheckShisan(KamokuCode) Then

@@ -719,7 +719,6 @@ Friend Class frmMas_KisyuZan
             Exit Sub
         End If
 
-        Dim LineID As Integer = Me.MSFlexGrid1.Row
         Dim KoteiCode As Integer = If(IsNumeric(MSFlexGrid1.get_TextMatrix(MSFlexGrid1.Row, 4)), CInt(MSFlexGrid1.get_TextMatrix(MSFlexGrid1.Row, 4).Trim), 0)
         Dim KamokuCode As Integer = If(IsNumeric(MSFlexGrid1.get_TextMatrix(MSFlexGrid1.Row, 5)), CInt(MSFlexGrid1.get_TextMatrix(MSFlexGrid1.Row, 5).Trim), 0)
         Dim Code As Integer = CInt(MSFlexGrid1.get_TextMatrix(MSFlexGrid1.Row, 0).Trim)
