@@ -144,7 +144,6 @@ Friend Class frmMas_Kamoku
         End With
     End Function
     Private Sub comDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comDelete.Click
-        Dim Row As Integer = MSFlexGrid1.Row
         Dim KamokuCode As Integer = CShort(txtCode.Text)
         ' Accounts still used by assets get an extra confirmation before the normal one.
         If CheckShisan(KamokuCode) Then
@@ -482,7 +481,7 @@ Friend Class frmMas_Kamoku
     End Sub
     Private Sub Kamoku_XLSPrint()
         Dim BK_Shisan As Integer = -1
-        Dim BK_Syokyaku1 As Integer = -1
+        Dim BK_NameCode1 As Integer = -1
         Dim XLSReport As AdvanceSoftware.VBReport7.Xls.XlsReport
         Dim RS_Report As Recordset
         Dim Kamoku As Integer
@@ -519,21 +518,21 @@ Friend Class frmMas_Kamoku
                         BK_Shisan = RS_Report.Fields("資産コード").Value
                         ' This reset makes the first account under a new asset type print even if
                         ' its 名称コード_1 equals the last one seen.
-                        BK_Syokyaku1 = -1
+                        BK_NameCode1 = -1
                         I += 1
                     End If
                     If I > 51 Then
                         Call Kamoku_NextPage(XLSReport)
                         I = 0
                     End If
-                    If BK_Syokyaku1 <> CInt(RS_Report.Fields("名称コード_1").Value) Then
+                    If BK_NameCode1 <> CInt(RS_Report.Fields("名称コード_1").Value) Then
                         XLSReport.Cell("**資産科目名", 0, I).Value = "　" & RS_Report.Fields("種類名称_1").Value.ToString
                         Kamoku = If(IsDBNull(RS_Report.Fields("科目コード_1").Value), 0, CInt(RS_Report.Fields("科目コード_1").Value))
                         ' A Null code is read as 0 and leaves the cell blank. Codes are
                         ' right-aligned to 5 characters, e.g. 12 prints as "   12".
                         If Kamoku <> 0 Then XLSReport.Cell("**科目コード", 0, I).Value = Kamoku.ToString.PadLeft(5)
                         XLSReport.Cell("**償却種類", 0, I).Value = RS_Report.Fields("名称").Value.ToString
-                        BK_Syokyaku1 = RS_Report.Fields("名称コード_1").Value
+                        BK_NameCode1 = RS_Report.Fields("名称コード_1").Value
                         I += 1
                     End If
                     If I > 51 Then
@@ -597,7 +596,7 @@ Friend Class frmMas_Kamoku
                 End With
                 Try
                     If RS.EOF = False Then
-                        Dim MaxNo As Integer, MaxNo2 As Integer
+                        Dim CurrentNo As Integer, NeighbourNo As Integer
                         ' The selected account is swapped with its neighbour in the order 資産コード,
                         ' 区分, 名称コード by exchanging their 名称コード values. For example, moving 名称コード 3
                         ' down gives it 4 and gives the next record 3.
@@ -608,25 +607,25 @@ Friend Class frmMas_Kamoku
                                 ' and 区分 only if 名称コード starts at 1 and has no gaps within each
                                 ' group.
                                 If RS.Fields("名称コード").Value = 1 Then MSFlexGrid1.Focus() : Exit Sub
-                                MaxNo = RS.Fields("名称コード").Value
+                                CurrentNo = RS.Fields("名称コード").Value
                                 RS.MovePrevious()
-                                MaxNo2 = RS.Fields("名称コード").Value
-                                RS.Fields("名称コード").Value = MaxNo
+                                NeighbourNo = RS.Fields("名称コード").Value
+                                RS.Fields("名称コード").Value = CurrentNo
                                 RS.Update()
                                 RS.MoveNext()
-                                RS.Fields("名称コード").Value = MaxNo2
+                                RS.Fields("名称コード").Value = NeighbourNo
                                 RS.Update()
                             ElseIf Index = 1 Then 'Down
                                 ' LastCode gives the highest 名称コード in this record's 資産コード and 区分,
                                 ' so the last account in a group cannot move down.
                                 If LastCode(RS) = RS.Fields("名称コード").Value Then MSFlexGrid1.Focus() : Exit Sub
-                                MaxNo = RS.Fields("名称コード").Value
+                                CurrentNo = RS.Fields("名称コード").Value
                                 RS.MoveNext()
-                                MaxNo2 = RS.Fields("名称コード").Value
-                                RS.Fields("名称コード").Value = MaxNo
+                                NeighbourNo = RS.Fields("名称コード").Value
+                                RS.Fields("名称コード").Value = CurrentNo
                                 RS.Update()
                                 RS.MovePrevious()
-                                RS.Fields("名称コード").Value = MaxNo2
+                                RS.Fields("名称コード").Value = NeighbourNo
                                 RS.Update()
                             End If
                         End If
@@ -657,7 +656,7 @@ Friend Class frmMas_Kamoku
     ''' Returns 0 when the MAX query yields no row.
     ''' </summary>
     Private Function LastCode(ByRef Com_RS As Recordset) As Integer
-        Dim NewCode As Integer = 0
+        Dim MaxCode As Integer = 0
         Dim RS_Max As Recordset
         With New System.Text.StringBuilder
             .AppendLine("SELECT")
@@ -672,13 +671,13 @@ Friend Class frmMas_Kamoku
         End With
         Try
             If RS_Max.EOF = False Then
-                NewCode = RS_Max.Fields("名称コードの最大").Value
+                MaxCode = RS_Max.Fields("名称コードの最大").Value
             End If
         Finally
             RS_Max.Close()
             RS_Max = Nothing
         End Try
-        Return NewCode
+        Return MaxCode
     End Function
 
     Private Sub frmMas_Kamoku_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
