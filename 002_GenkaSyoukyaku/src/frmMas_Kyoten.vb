@@ -129,14 +129,14 @@ Public Class frmMas_Kyoten
     ''' 拠点に属さないサービス区分一覧を取得
     ''' </summary>
     Private Sub SetNoneKyotenService()
-        Dim _result As Integer
+        Dim _kyotenID As Integer
         Dim _sql As New StringBuilder
         Dim _rec As Recordset
 
         '既存の一覧をクリア
         Me.MSFlexGridNoneKyotenService.Rows = 1
 
-        _result = -1
+        _kyotenID = -1
 
         _sql.AppendLine("SELECT")
         _sql.AppendLine("  M_区分.Code,")
@@ -149,7 +149,7 @@ Public Class frmMas_Kyoten
         _sql.AppendLine("    FROM")
         _sql.AppendLine("      M_拠点区分明細")
         _sql.AppendLine("    WHERE")
-        _sql.AppendLine("      拠点ID = " & _result.ToString)
+        _sql.AppendLine("      拠点ID = " & _kyotenID.ToString)
         _sql.AppendLine("    ) AS MEISAI ON M_区分.Code = MEISAI.区分ID")
         _sql.AppendLine("WHERE")
         _sql.AppendLine("  MEISAI.区分ID IS NULL")
