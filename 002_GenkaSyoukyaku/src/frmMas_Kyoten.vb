@@ -540,10 +540,9 @@ Public Class frmMas_Kyoten
 
             _kyotenID = GetItemData(Me.ComboBoxKyoten, Me.ComboBoxKyoten.SelectedIndex)
             _kubunID = CInt(Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 0))
-            _kubunName = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1).ToString
+            _kubunName = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1)
 
             Dim _sql As New StringBuilder
-            Dim _insertSQL As String
 
             '選択された拠点にサービス区分を追加
             _sql.AppendLine("INSERT INTO M_拠点区分明細 (")
@@ -554,11 +553,9 @@ Public Class frmMas_Kyoten
             _sql.AppendLine(_kubunID.ToString)
             _sql.AppendLine(")")
 
-            _insertSQL = _sql.ToString()
-
             ' The insert runs before the grid changes, so an insert that throws leaves the grid
             ' unchanged.
-            DB.Execute(_insertSQL)
+            DB.Execute(_sql.ToString())
 
             Dim _insertRow As Integer
 
@@ -602,7 +599,6 @@ Public Class frmMas_Kyoten
                 End If
 
                 Dim _sql As New StringBuilder
-                Dim _deleteSQL As String
 
                 ' The matching detail row is deleted at once, as ButtonIns inserts at once.
                 _sql.AppendLine("DELETE")
@@ -612,9 +608,7 @@ Public Class frmMas_Kyoten
                 _sql.AppendLine("  拠点ID = " & _kyotenID.ToString)
                 _sql.AppendLine("  AND 区分ID = " & _kubunID.ToString)
 
-                _deleteSQL = _sql.ToString
-
-                DB.Execute(_deleteSQL)
+                DB.Execute(_sql.ToString)
                 Me.MSFlexGridKyotenService.Focus()
                 IsModified = True
 
