@@ -476,7 +476,7 @@ Public Class frmMas_Kyoten
         ' the site is saved.
         If Me.MSFlexGridNoneKyotenService.RowSel >= 1 Then
 
-            Dim _kyotenID, _row, _insertRow As Integer
+            Dim _row, _insertRow As Integer
 
             For i As Integer = 1 To Me.MSFlexGridNoneKyotenService.Rows - 1
                 _row = Me.MSFlexGridNoneKyotenService.RowSel
@@ -862,9 +862,6 @@ Public Class frmMas_Kyoten
     End Sub
 
     Private Sub ComboBoxKyoten_TextUpdate(sender As Object, e As EventArgs) Handles ComboBoxKyoten.TextUpdate
-        Dim _control As ComboBox
-
-        _control = DirectCast(sender, ComboBox)
     End Sub
 
     Private Sub ComboBoxKyoten_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ComboBoxKyoten.KeyPress
