@@ -123,7 +123,7 @@ Friend Class frmMas_Basic
   End Sub
 
   Private Sub frmMas_Basic_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-    SubMenuMode = 1
+    SubMenuMode = enumSubMenuMode.MasterWork
     frmSubMenu.MdiParent = MDIForm
     frmSubMenu.Show()
   End Sub

@@ -304,7 +304,7 @@ Friend Class frmMas_Denpyo
   Private Sub frmMas_Denpyo_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     Dim Cancel As Boolean = eventArgs.Cancel
     Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-    SubMenuMode = 1
+    SubMenuMode = enumSubMenuMode.MasterWork
     frmSubMenu.MdiParent = MDIForm
     frmSubMenu.Show()
     eventArgs.Cancel = Cancel

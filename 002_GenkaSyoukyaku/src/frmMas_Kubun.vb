@@ -167,7 +167,7 @@ Friend Class frmMas_Kubun
   End Sub
 
   Private Sub frmMas_Kubun_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-    SubMenuMode = 1
+    SubMenuMode = enumSubMenuMode.MasterWork
     frmSubMenu.MdiParent = MDIForm
     frmSubMenu.Show()
   End Sub

@@ -115,7 +115,7 @@ Friend Class frmMas_Rate
   End Sub
 
   Private Sub frmMas_Rate_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-    SubMenuMode = 1
+    SubMenuMode = enumSubMenuMode.MasterWork
     frmSubMenu.MdiParent = MDIForm
     frmSubMenu.Show()
   End Sub
