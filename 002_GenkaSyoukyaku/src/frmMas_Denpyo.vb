@@ -29,7 +29,7 @@ Friend Class frmMas_Denpyo
           ' bad fixed code selects the box and stops before anything is written.
           If Not IsNumeric(Trim(txtZaimuKoteiCode(Index).Text)) Then
             With txtZaimuKoteiCode(Index)
-              MsgBox("財務固定コードの値が不正です。", 0 + 16, Me.Text)
+              MsgBox("財務固定コードの値が不正です。", MsgBoxStyle.Critical, Me.Text)
               .SelectionStart = 0
               .SelectionLength = Len(.Text)
               .Focus()
@@ -72,25 +72,25 @@ Friend Class frmMas_Denpyo
         ' The table has rows, so each Code 1 to 4 is updated in place. A Code with no row is
         ' skipped, not inserted.
         If Not R.EOF Then
-          R.Filter = "Code = " & CStr(1)
+          R.Filter = "Code = " & CStr(enumGenkaZaimu.GENKA_SYOUKYAKU)
           If Not R.EOF Then
             R.Fields("財務固定コード").Value = ZaimuKamoku_1.KoteiCode
             R.Fields("財務科目コード").Value = ZaimuKamoku_1.KamokuCode
             R.Update()
           End If
-          R.Filter = "Code = " & CStr(2)
+          R.Filter = "Code = " & CStr(enumGenkaZaimu.KOKKO_HOJOKIN_TOKUBETU_TUMITATE)
           If Not R.EOF Then
             R.Fields("財務固定コード").Value = ZaimuKamoku_2.KoteiCode
             R.Fields("財務科目コード").Value = ZaimuKamoku_2.KamokuCode
             R.Update()
           End If
-          R.Filter = "Code = " & CStr(3)
+          R.Filter = "Code = " & CStr(enumGenkaZaimu.TOKUBETU_TUMITATE)
           If Not R.EOF Then
             R.Fields("財務固定コード").Value = ZaimuKamoku_3.KoteiCode
             R.Fields("財務科目コード").Value = ZaimuKamoku_3.KamokuCode
             R.Update()
           End If
-          R.Filter = "Code = " & CStr(4)
+          R.Filter = "Code = " & CStr(enumGenkaZaimu.KOKKO_HOJOKIN_TOKUBETU_TORIKUZUSI)
           If Not R.EOF Then
             R.Fields("財務固定コード").Value = ZaimuKamoku_4.KoteiCode
             R.Fields("財務科目コード").Value = ZaimuKamoku_4.KamokuCode
