@@ -129,14 +129,14 @@ Public Class frmMas_Kyoten
     ''' 拠点に属さないサービス区分一覧を取得
     ''' </summary>
     Private Sub SetNoneKyotenService()
-        Dim _result As Integer
+        Dim _kyotenID As Integer
         Dim _sql As New StringBuilder
         Dim _rec As Recordset
 
         '既存の一覧をクリア
         Me.MSFlexGridNoneKyotenService.Rows = 1
 
-        _result = -1
+        _kyotenID = -1
 
         _sql.AppendLine("SELECT")
         _sql.AppendLine("  M_区分.Code,")
@@ -149,7 +149,7 @@ Public Class frmMas_Kyoten
         _sql.AppendLine("    FROM")
         _sql.AppendLine("      M_拠点区分明細")
         _sql.AppendLine("    WHERE")
-        _sql.AppendLine("      拠点ID = " & _result.ToString)
+        _sql.AppendLine("      拠点ID = " & _kyotenID.ToString)
         _sql.AppendLine("    ) AS MEISAI ON M_区分.Code = MEISAI.区分ID")
         _sql.AppendLine("WHERE")
         _sql.AppendLine("  MEISAI.区分ID IS NULL")
@@ -476,7 +476,7 @@ Public Class frmMas_Kyoten
         ' the site is saved.
         If Me.MSFlexGridNoneKyotenService.RowSel >= 1 Then
 
-            Dim _kyotenID, _row, _insertRow As Integer
+            Dim _row, _insertRow As Integer
 
             For i As Integer = 1 To Me.MSFlexGridNoneKyotenService.Rows - 1
                 _row = Me.MSFlexGridNoneKyotenService.RowSel
@@ -540,10 +540,9 @@ Public Class frmMas_Kyoten
 
             _kyotenID = GetItemData(Me.ComboBoxKyoten, Me.ComboBoxKyoten.SelectedIndex)
             _kubunID = CInt(Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 0))
-            _kubunName = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1).ToString
+            _kubunName = Me.MSFlexGridNoneKyotenService.TextMatrix(_row, 1)
 
             Dim _sql As New StringBuilder
-            Dim _insertSQL As String
 
             '選択された拠点にサービス区分を追加
             _sql.AppendLine("INSERT INTO M_拠点区分明細 (")
@@ -554,11 +553,9 @@ Public Class frmMas_Kyoten
             _sql.AppendLine(_kubunID.ToString)
             _sql.AppendLine(")")
 
-            _insertSQL = _sql.ToString()
-
             ' The insert runs before the grid changes, so an insert that throws leaves the grid
             ' unchanged.
-            DB.Execute(_insertSQL)
+            DB.Execute(_sql.ToString())
 
             Dim _insertRow As Integer
 
@@ -602,7 +599,6 @@ Public Class frmMas_Kyoten
                 End If
 
                 Dim _sql As New StringBuilder
-                Dim _deleteSQL As String
 
                 ' The matching detail row is deleted at once, as ButtonIns inserts at once.
                 _sql.AppendLine("DELETE")
@@ -612,9 +608,7 @@ Public Class frmMas_Kyoten
                 _sql.AppendLine("  拠点ID = " & _kyotenID.ToString)
                 _sql.AppendLine("  AND 区分ID = " & _kubunID.ToString)
 
-                _deleteSQL = _sql.ToString
-
-                DB.Execute(_deleteSQL)
+                DB.Execute(_sql.ToString)
                 Me.MSFlexGridKyotenService.Focus()
                 IsModified = True
 
@@ -868,9 +862,6 @@ Public Class frmMas_Kyoten
     End Sub
 
     Private Sub ComboBoxKyoten_TextUpdate(sender As Object, e As EventArgs) Handles ComboBoxKyoten.TextUpdate
-        Dim _control As ComboBox
-
-        _control = DirectCast(sender, ComboBox)
     End Sub
 
     Private Sub ComboBoxKyoten_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ComboBoxKyoten.KeyPress
