@@ -290,7 +290,7 @@ Friend Class frmRpt_Master
 
                     ChuKubunTotal = New stKingaku
 
-                    ' Saved for the account total label built at 1113.
+                    ' Saved for the account total label built below.
                     strChuClass = rd.Fields("M_科目.表示名称").Value.ToString
                     XLSReport.Cell("**資産名称", 0, Row).Value = "　" & rd.Fields("M_科目.表示名称").Value.ToString
                     Row = Row + 1
@@ -338,13 +338,13 @@ Friend Class frmRpt_Master
 
                 ' These keys must be saved after the header checks above and before MoveNext,
                 ' because both the next header test and the subtotal flags compare against them. A
-                ' null sub-account code is stored as 0 to match the comparisons at 672 and 1022.
+                ' null sub-account code is stored as 0 to match the comparisons with the next record.
                 Daiclassr = rd.Fields("資産コード").Value
 
                 SyuClassr = SyuClassCode
                 ChuClassr = IIf(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, rd.Fields("M_科目_1.名称コード").Value)
 
-                ' ShokyakuFlg decides the code 3 total label at 1193.
+                ' ShokyakuFlg decides the code 3 total label below.
                 If rd.Fields("資産コード").Value = 2 Then
                     ShokyakuFlg = True
                 ElseIf rd.Fields("資産コード").Value = 3 Then
@@ -436,7 +436,7 @@ Friend Class frmRpt_Master
                 XLSReport.Cell("**取得価額", 0, Row).Attr.Format = "#,##0"
                 XLSReport.Cell("**取得価額", 0, Row).Value = syutoukingaku
                 ' Every amount goes into all four levels at once. The levels differ only in where
-                ' they are reset: 679, 684, 712, and once per print at 653.
+                ' they are reset: at a new sub-account, account or asset code, and once per print.
                 SyouKubunTotal.SyutokuKingaku = SyouKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
                 ChuKubunTotal.SyutokuKingaku = ChuKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
                 DaiKubunTotal.SyutokuKingaku = DaiKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
@@ -589,7 +589,7 @@ Friend Class frmRpt_Master
                     XLSReport.Cell("**期末帳簿価額_補助金", 0, Row).Value = kimatuhojokingaku
                 End If
 
-                ' The opening totals add the balance read at 864, not the cost that 966 may write
+                ' The opening totals add the balance read from 期首残高, not the cost that 分類 2 may write
                 ' into the cell.
                 SyouKubunTotal.KisyuKingaku = SyouKubunTotal.KisyuKingaku + New Decimal(kisyukingaku)
                 ChuKubunTotal.KisyuKingaku = ChuKubunTotal.KisyuKingaku + New Decimal(kisyukingaku)
@@ -628,7 +628,7 @@ Friend Class frmRpt_Master
                     ChuKubunCountFlg = True
                     DaiKubunCountFlg = True
                 Else
-                    ' A null sub-account code on the next record is compared as 0, matching 759.
+                    ' A null sub-account code on the next record is compared as 0, matching the keys saved above.
                     If Daiclassr <> rd.Fields("資産コード").Value Or _
                          SyuClassr <> If(IsDBNull(rd.Fields("M_科目.名称コード").Value), 0, CInt(rd.Fields("M_科目.名称コード").Value)) Or _
                          ChuClassr <> If(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, CInt(rd.Fields("M_科目_1.名称コード").Value)) Then
@@ -655,7 +655,7 @@ Friend Class frmRpt_Master
                     End If
 
                     ' Overwriting strKubunName here means the next record always counts as a new
-                    ' name at 664.
+                    ' name at the top of the loop.
                     strKubunName = "【　計　】"
 
                     '小区分の合計
