@@ -361,16 +361,14 @@ Friend Class frmRpt_Master
                     If YearInputMode = 0 Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
                     ElseIf YearInputMode = 1 Then
-                        Dim eraText As String = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
-                        XLSReport.Cell("**取得年月日", 0, Row).Value = eraText
+                        XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
                     End If
 
                 Else
                     If YearInputMode = 0 Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("供用開始日").Value)
                     ElseIf YearInputMode = 1 Then
-                        Dim eraText As String = VB6.Format(rd.Fields("供用開始日").Value, "gee.MM.dd")
-                        XLSReport.Cell("**取得年月日", 0, Row).Value = eraText
+                        XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("供用開始日").Value, "gee.MM.dd")
                     End If
                 End If
 
@@ -422,8 +420,7 @@ Friend Class frmRpt_Master
                         If YearInputMode = 0 Then
                             XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
                         Else
-                            Dim eraText As String = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
-                            XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & eraText
+                            XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
                         End If
                     End If
                 End If
