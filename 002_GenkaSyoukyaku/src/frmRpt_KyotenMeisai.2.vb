@@ -40,8 +40,8 @@ Partial Public Class frmRpt_KyotenMeisai
 
     Private Sub frmRpt_KyotenMeisai_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim ChildForm As New frmSubMenu
-        ' Set before Show so the sub-menu opens in mode 2 when this form closes.
-        SubMenuMode = 2
+        ' Set before Show so the sub-menu opens in report mode when this form closes.
+        SubMenuMode = enumSubMenuMode.Report
 
         ChildForm.MdiParent = MDIForm
         ChildForm.Show()
@@ -55,11 +55,11 @@ Partial Public Class frmRpt_KyotenMeisai
         PanelDate_0.BackColor = Drawing.SystemColors.Control
         PanelDate_1.BackColor = Drawing.SystemColors.Control
 
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             _lblYear_0.Text = OperateYear
             ' The period ends in the following year, for example OperateYear 2023 shows 2024 here.
             _lblYear_1.Text = VB.Year(VB.DateAdd(VB.DateInterval.Year, 1, CDate(OperateYear & "/1/1")))
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
 
             ' Mode 1 shows the year in Japanese era form through the "ge" format.
             _lblYear_0.Text = VB6.Format(OperateYear & "/1/1", "ge", VB.FirstDayOfWeek.Sunday, VB.FirstWeekOfYear.Jan1)

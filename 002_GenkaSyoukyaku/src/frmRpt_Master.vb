@@ -358,16 +358,16 @@ Friend Class frmRpt_Master
                 If IsDate(rd.Fields("取得年月日").Value) = True _
                  AndAlso IsDate(rd.Fields("供用開始日").Value) = False Then
 
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
-                    ElseIf YearInputMode = 1 Then
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
                     End If
 
                 Else
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("供用開始日").Value)
-                    ElseIf YearInputMode = 1 Then
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("供用開始日").Value, "gee.MM.dd")
                     End If
                 End If
@@ -405,10 +405,10 @@ Friend Class frmRpt_Master
                 ' acquisition date when it differs from the service start date. Each disposed row
                 ' runs a further query through GetTakeOffDay.
                 If rd.Fields("除売済み").Value = True Then
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         '除売済みを摘要欄に書き込む
                         XLSReport.Cell("**摘要", 0, Row).Value = GetTakeOffDay(rd.Fields("M_資産.Code").Value) & " 除売済み"
-                    ElseIf YearInputMode = 1 Then
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
                         XLSReport.Cell("**摘要", 0, Row).Value = VB6.Format(GetTakeOffDay(rd.Fields("M_資産.Code").Value), "ge.M.d") & " 除売済み"
                     End If
                 ElseIf rd.Fields("Memo").Value.ToString.Trim <> "" Then
@@ -417,7 +417,7 @@ Friend Class frmRpt_Master
                 Else
                     If IsDate(rd.Fields("供用開始日").Value) = True AndAlso IsDate(rd.Fields("取得年月日").Value) AndAlso CDate(rd.Fields("供用開始日").Value) <> CDate(rd.Fields("取得年月日").Value) Then
                         '取得年月と供用開始が異なる場合は取得年月を印刷する。
-                        If YearInputMode = 0 Then
+                        If YearInputMode = enumYearInputMode.Seireki Then
                             XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
                         Else
                             XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
@@ -1025,10 +1025,10 @@ Friend Class frmRpt_Master
 
         ' Mode 0 shows OperateYear and the next year, e.g. 2012 and 2013. Mode 1 shows both years
         ' in era form. The end year is always one after the start.
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             lblYear(0).Text = OperateYear
             lblYear(1).Text = VB.Year(DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/1/1")))
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
             lblYear(0).Text = VB6.Format(OperateYear & "/1/1", "ge")
             lblYear(1).Text = VB6.Format(DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/1/1")), "ge")
         End If
@@ -1052,7 +1052,7 @@ Friend Class frmRpt_Master
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         Dim objSelectForm As New frmSubMenu
 
-        SubMenuMode = 2
+        SubMenuMode = enumSubMenuMode.Report
 
         objSelectForm.MdiParent = MDIForm
         objSelectForm.Show()

@@ -31,7 +31,7 @@ Friend Class frmRpt_Shisan
     Private Sub frmRpt_Shisan_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim objSelectForm As New frmSubMenu
 
-        SubMenuMode = 2
+        SubMenuMode = enumSubMenuMode.Report
         objSelectForm.MdiParent = MDIForm
         objSelectForm.Show()
     End Sub
