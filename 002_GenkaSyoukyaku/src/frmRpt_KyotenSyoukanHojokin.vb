@@ -171,14 +171,14 @@ Public Class frmRpt_KyotenSyoukanHojokin
         ' The closing amount is opening plus increase minus decrease. A blank or non-numeric cell
         ' counts as 0. For example, 1,000 + 200 − 50 gives 1,150. The row is taken from
         ' CurrentCell, so the caller must make sure CurrentCell is not Nothing.
-        Dim lngKimatsuKingaku As Decimal = 0D
+        Dim decKimatsuKingaku As Decimal = 0D
 
         '現在のカレントセルがあった場合
-        lngKimatsuKingaku = If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), 0)
-        lngKimatsuKingaku = lngKimatsuKingaku + If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), 0)
-        lngKimatsuKingaku = lngKimatsuKingaku - If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = decKimatsuKingaku + If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = decKimatsuKingaku - If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), 0)
 
-        Return lngKimatsuKingaku
+        Return decKimatsuKingaku
     End Function
 
     ''' <summary>
