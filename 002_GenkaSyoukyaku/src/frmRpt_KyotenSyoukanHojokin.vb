@@ -148,12 +148,12 @@ Public Class frmRpt_KyotenSyoukanHojokin
         '現在のカレントセルがあった場合
         If Not dg.CurrentCell Is Nothing Then
             If dg(dg.CurrentCell.ColumnIndex, dg.CurrentCell.RowIndex).ReadOnly Then
-                If dg.CurrentCell.ColumnIndex < 2 Then
+                If dg.CurrentCell.ColumnIndex < enumGrid.Kisyu Then
                     '拠点ID、拠点名カラムのときは期首金額に移動する
-                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(2)
+                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(enumGrid.Kisyu)
                 Else
                     '他は当期減少に移動する
-                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(4)
+                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(enumGrid.Gensyou)
                 End If
             End If
         End If
