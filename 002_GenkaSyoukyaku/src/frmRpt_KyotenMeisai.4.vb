@@ -6,8 +6,8 @@ Partial Public Class frmRpt_KyotenMeisai
 
 	Private Sub comPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comPrint.Click
 
-		Dim i_old As Integer = -1
-		Dim j_old As Integer = -1
+		Dim intShisanCode_old As Integer = -1
+		Dim intNameCode_old As Integer = -1
 		Dim intKyotenID_old As Integer = -1
 		Dim intZumen As Integer
 
@@ -188,20 +188,20 @@ Partial Public Class frmRpt_KyotenMeisai
 
 		stSyukeiKeiri = KyotenKeiri.Item(ComboBoxKyotenKubun.SelectedIndex)
 
-		Dim st As stKingaku
-		Dim st2 As stKingaku
-		Dim st3 As stKingaku
+		Dim ShisanSyoukei1 As stKingaku
+		Dim ShisanSyoukei2 As stKingaku
+		Dim ShisanSyoukei3 As stKingaku
 
 		ShisanKingaku = New stKingaku
-		st = New stKingaku
-		st2 = New stKingaku
-		st3 = New stKingaku
+		ShisanSyoukei1 = New stKingaku
+		ShisanSyoukei2 = New stKingaku
+		ShisanSyoukei3 = New stKingaku
 
 		Do While Not RS.EOF
 			If stSyukeiKeiri.KeiriKubun.Count > 0 Then
 				' A row repeating the previous site, 資産コード and 名称コード is skipped. intKyotenID_old
 				' differs only on the first pass, because a single site is processed.
-				If intKyotenID_old <> stSyukeiKeiri.KyotenID OrElse i_old <> RS.Fields("資産コード").Value OrElse j_old <> RS.Fields("名称コード").Value Then
+				If intKyotenID_old <> stSyukeiKeiri.KyotenID OrElse intShisanCode_old <> RS.Fields("資産コード").Value OrElse intNameCode_old <> RS.Fields("名称コード").Value Then
 
 					' ※会計区分ごと
 					ShisanGokei = New stKingaku
@@ -211,7 +211,7 @@ Partial Public Class frmRpt_KyotenMeisai
 
 					' A heading row is written once per 資産コード group. It holds only the type name,
 					' and its amounts are left null.
-					If i_old <> RS.Fields("資産コード").Value Then
+					If intShisanCode_old <> RS.Fields("資産コード").Value Then
 						ShisanSyoukei = New stKingaku
 
 						RS2.AddNew()
@@ -410,8 +410,8 @@ Partial Public Class frmRpt_KyotenMeisai
 					End If
 				End If
 
-				i_old = RS.Fields("資産コード").Value
-				j_old = RS.Fields("名称コード").Value
+				intShisanCode_old = RS.Fields("資産コード").Value
+				intNameCode_old = RS.Fields("名称コード").Value
 				intKyotenID_old = stSyukeiKeiri.KyotenID
 
 				If ProgressBar1.Value < ProgressBar1.Maximum Then
@@ -428,7 +428,7 @@ Partial Public Class frmRpt_KyotenMeisai
 			If RS.EOF Then
 				GetNewRec = True
 			Else
-				If i_old <> RS.Fields("資産コード").Value Then
+				If intShisanCode_old <> RS.Fields("資産コード").Value Then
 					GetNewRec = True
 				End If
 			End If
@@ -440,23 +440,23 @@ Partial Public Class frmRpt_KyotenMeisai
 
 				' Codes within ShisanGokeiType get a named subtotal (code 1 takes 合計, the others
 				' 計). Any other code is labelled as the overall total.
-				If LBound(ShisanGokeiType) <= i_old And UBound(ShisanGokeiType) >= i_old Then
-					If i_old = 1 Then
-						sumText = ShisanGokeiType(i_old) & "合計"
+				If LBound(ShisanGokeiType) <= intShisanCode_old And UBound(ShisanGokeiType) >= intShisanCode_old Then
+					If intShisanCode_old = 1 Then
+						sumText = ShisanGokeiType(intShisanCode_old) & "合計"
 					Else
-						sumText = ShisanGokeiType(i_old) & "計"
+						sumText = ShisanGokeiType(intShisanCode_old) & "計"
 					End If
 
 					' The subtotals of groups 1 to 3 are kept for the combined rows written after
 					' group 3. ShisanSyoukei is replaced with a New instance at the next heading,
 					' so the saved value stays intact.
-					Select Case i_old
+					Select Case intShisanCode_old
 						Case 1
-							st = ShisanSyoukei
+							ShisanSyoukei1 = ShisanSyoukei
 						Case 2
-							st2 = ShisanSyoukei
+							ShisanSyoukei2 = ShisanSyoukei
 						Case 3
-							st3 = ShisanSyoukei
+							ShisanSyoukei3 = ShisanSyoukei
 					End Select
 
 				Else
@@ -499,8 +499,8 @@ Partial Public Class frmRpt_KyotenMeisai
 
 				' The combined totals are written only right after group 3, which the ordering
 				' places after groups 1 and 2. A group that had no rows contributes zeros, because
-				' st, st2 and st3 start as New instances.
-				If i_old = 3 Then
+				' ShisanSyoukei1, ShisanSyoukei2 and ShisanSyoukei3 start as New instances.
+				If intShisanCode_old = 3 Then
 					Dim i As Integer
 
 					For i = 4 To UBound(ShisanGokeiType)
@@ -510,9 +510,9 @@ Partial Public Class frmRpt_KyotenMeisai
 
 						' Index 4 sums groups 2 and 3. Every later index sums groups 1 to 3.
 						If i = 4 Then
-							ShisanKingaku = SumShisanVariable(st2, st3)
+							ShisanKingaku = SumShisanVariable(ShisanSyoukei2, ShisanSyoukei3)
 						Else
-							ShisanKingaku = SumShisanVariable(st, st2, st3)
+							ShisanKingaku = SumShisanVariable(ShisanSyoukei1, ShisanSyoukei2, ShisanSyoukei3)
 						End If
 
 						sumText = ShisanGokeiType(i) & "計"
