@@ -9,7 +9,6 @@ Partial Public Class frmRpt_KyotenMeisai
 		Dim intShisanCode_old As Integer = -1
 		Dim intNameCode_old As Integer = -1
 		Dim intKyotenID_old As Integer = -1
-		Dim intZumen As Integer
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
@@ -137,7 +136,6 @@ Partial Public Class frmRpt_KyotenMeisai
 
 		Dim RS As New ADODB.Recordset
 		Dim RS2 As ADODB.Recordset
-		Dim RS_Tmp As ADODB.Recordset
 
 		' A keyset cursor is used so that RecordCount is available for the progress bar once
 		' MoveLast has been called.
@@ -652,7 +650,6 @@ Partial Public Class frmRpt_KyotenMeisai
 
 		RS.Close()
 		RS = Nothing
-		RS_Tmp = Nothing
 
 		RS_3.Close()
 
