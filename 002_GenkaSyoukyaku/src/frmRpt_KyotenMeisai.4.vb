@@ -576,7 +576,7 @@ Partial Public Class frmRpt_KyotenMeisai
 			' The site total sums this site's category subtotal rows. With no such rows, nothing
 			' from this block is written.
 			SQL.AppendLine("  拠点ID = " & stSyukeiKeiri.KyotenID.ToString)
-			SQL.AppendLine("  AND 名称コード = " & 99.ToString)
+			SQL.AppendLine("  AND 名称コード = 99")
 			SQL.AppendLine("GROUP BY")
 			SQL.AppendLine("  RPT_集計表.拠点ID,")
 			SQL.AppendLine("  RPT_集計表.拠点名")
