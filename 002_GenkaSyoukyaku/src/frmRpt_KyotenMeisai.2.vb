@@ -221,7 +221,7 @@ Partial Public Class frmRpt_KyotenMeisai
     ''' <summary>
     ''' Neither argument is changed here despite ByRef.
     ''' </summary>
-    Private Function CheckShisan(ByRef ShisanCode As Integer, ByRef kyoten As stKyotenKeiriKubun) As Boolean
+    Private Function CheckShisan(ByRef KamokuCode As Integer, ByRef kyoten As stKyotenKeiriKubun) As Boolean
         Dim rtn As Boolean = False
         Dim KeyField As String
         Dim rs As ADODB.Recordset
@@ -234,12 +234,12 @@ Partial Public Class frmRpt_KyotenMeisai
         strSQL.AppendLine("FROM")
         strSQL.AppendLine("  M_科目")
         strSQL.AppendLine("WHERE")
-        strSQL.AppendLine("  集計先コード = " & ShisanCode.ToString)
+        strSQL.AppendLine("  集計先コード = " & KamokuCode.ToString)
 
         rs = New ADODB.Recordset
         rs.Open(strSQL.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
         Try
-            ' If any account names ShisanCode as its summary target, it is a summary account, so
+            ' If any account names KamokuCode as its summary target, it is a summary account, so
             ' assets are matched on every account summed into it; otherwise only on the account
             ' itself.
             If Not rs.EOF Then
@@ -260,7 +260,7 @@ Partial Public Class frmRpt_KyotenMeisai
         strSQL.AppendLine("  INNER JOIN M_資産 ON M_科目.Code = M_資産.科目コード)")
         strSQL.AppendLine("  LEFT JOIN " & ZOUGEN_RIREKI_BY_ASSET & " ON M_資産.Code = M_増減履歴.資産コード")
         strSQL.AppendLine("WHERE")
-        strSQL.AppendLine(KeyField & " = " & ShisanCode.ToString)
+        strSQL.AppendLine(KeyField & " = " & KamokuCode.ToString)
         strSQL.AppendLine("  AND (")
         ' Assets still held, plus assets disposed between HeadDate and LastDate, so HeadDate and
         ' LastDate must be set before this is called.
