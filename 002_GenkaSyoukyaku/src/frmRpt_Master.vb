@@ -94,12 +94,10 @@ Friend Class frmRpt_Master
     ''' </summary>
     Private Sub comPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comPrint.Click
         Dim rd As Recordset
-        Dim i As Integer
         Dim Daiclassr As Integer
         Dim SyuClassr As Integer
         Dim ChuClassr As Integer
         Dim strChuClass As String
-        Dim FirstDataFlg As Boolean
         Dim SyouKubunCountFlg As Boolean
         Dim ChuKubunCountFlg As Boolean
         Dim DaiKubunCountFlg As Boolean
