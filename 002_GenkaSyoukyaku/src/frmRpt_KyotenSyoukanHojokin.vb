@@ -203,11 +203,10 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
                     ' Writing this cell raises CellValueChanged again for the Kimatsu column,
                     ' which saves the value. Opening, increase and decrease edits must therefore
                     ' not save 期末金額 themselves.
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 Case enumGrid.Zouka
                     Dim FieldName As String = "当期増加額"
@@ -217,8 +216,7 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 Case enumGrid.Gensyou
                     Dim FieldName As String = "当期減少額"
@@ -228,8 +226,7 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 ' This case also runs when the recalculated closing amount is written into the
                 ' grid by the cases above. That re-entry is what saves the new 期末金額.
