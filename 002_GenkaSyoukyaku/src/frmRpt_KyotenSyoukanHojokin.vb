@@ -148,12 +148,12 @@ Public Class frmRpt_KyotenSyoukanHojokin
         '現在のカレントセルがあった場合
         If Not dg.CurrentCell Is Nothing Then
             If dg(dg.CurrentCell.ColumnIndex, dg.CurrentCell.RowIndex).ReadOnly Then
-                If dg.CurrentCell.ColumnIndex < 2 Then
+                If dg.CurrentCell.ColumnIndex < enumGrid.Kisyu Then
                     '拠点ID、拠点名カラムのときは期首金額に移動する
-                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(2)
+                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(enumGrid.Kisyu)
                 Else
                     '他は当期減少に移動する
-                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(4)
+                    dg.CurrentCell = dg.Rows(dg.CurrentCell.RowIndex).Cells(enumGrid.Gensyou)
                 End If
             End If
         End If
@@ -171,14 +171,14 @@ Public Class frmRpt_KyotenSyoukanHojokin
         ' The closing amount is opening plus increase minus decrease. A blank or non-numeric cell
         ' counts as 0. For example, 1,000 + 200 − 50 gives 1,150. The row is taken from
         ' CurrentCell, so the caller must make sure CurrentCell is not Nothing.
-        Dim lngKimatsuKingaku As Decimal = 0D
+        Dim decKimatsuKingaku As Decimal = 0D
 
         '現在のカレントセルがあった場合
-        lngKimatsuKingaku = If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), 0)
-        lngKimatsuKingaku = lngKimatsuKingaku + If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), 0)
-        lngKimatsuKingaku = lngKimatsuKingaku - If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Kisyu, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = decKimatsuKingaku + If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Zouka, dg.CurrentCell.RowIndex).Value), 0)
+        decKimatsuKingaku = decKimatsuKingaku - If(IsNumeric(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), CDec(dg(frmRpt_KyotenSyoukanHojokin.enumGrid.Gensyou, dg.CurrentCell.RowIndex).Value), 0)
 
-        Return lngKimatsuKingaku
+        Return decKimatsuKingaku
     End Function
 
     ''' <summary>
@@ -203,11 +203,10 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
                     ' Writing this cell raises CellValueChanged again for the Kimatsu column,
                     ' which saves the value. Opening, increase and decrease edits must therefore
                     ' not save 期末金額 themselves.
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 Case enumGrid.Zouka
                     Dim FieldName As String = "当期増加額"
@@ -217,8 +216,7 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 Case enumGrid.Gensyou
                     Dim FieldName As String = "当期減少額"
@@ -228,8 +226,7 @@ Public Class frmRpt_KyotenSyoukanHojokin
                     End If
                     SaveSyoukanHojokin(KyotenID, FieldName, Value)
 
-                    Dim Kimatsu As Decimal = SyoukanHojokinKimatsu(dg)
-                    dg(enumGrid.Kimatsu, e.RowIndex).Value = Kimatsu
+                    dg(enumGrid.Kimatsu, e.RowIndex).Value = SyoukanHojokinKimatsu(dg)
 
                 ' This case also runs when the recalculated closing amount is written into the
                 ' grid by the cases above. That re-entry is what saves the new 期末金額.

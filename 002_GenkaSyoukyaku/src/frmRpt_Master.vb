@@ -94,12 +94,10 @@ Friend Class frmRpt_Master
     ''' </summary>
     Private Sub comPrint_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comPrint.Click
         Dim rd As Recordset
-        Dim i As Integer
         Dim Daiclassr As Integer
         Dim SyuClassr As Integer
         Dim ChuClassr As Integer
         Dim strChuClass As String
-        Dim FirstDataFlg As Boolean
         Dim SyouKubunCountFlg As Boolean
         Dim ChuKubunCountFlg As Boolean
         Dim DaiKubunCountFlg As Boolean
@@ -290,7 +288,7 @@ Friend Class frmRpt_Master
 
                     ChuKubunTotal = New stKingaku
 
-                    ' Saved for the account total label built at 1113.
+                    ' Saved for the account total label built below.
                     strChuClass = rd.Fields("M_科目.表示名称").Value.ToString
                     XLSReport.Cell("**資産名称", 0, Row).Value = "　" & rd.Fields("M_科目.表示名称").Value.ToString
                     Row = Row + 1
@@ -338,13 +336,13 @@ Friend Class frmRpt_Master
 
                 ' These keys must be saved after the header checks above and before MoveNext,
                 ' because both the next header test and the subtotal flags compare against them. A
-                ' null sub-account code is stored as 0 to match the comparisons at 672 and 1022.
+                ' null sub-account code is stored as 0 to match the comparisons with the next record.
                 Daiclassr = rd.Fields("資産コード").Value
 
                 SyuClassr = SyuClassCode
                 ChuClassr = IIf(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, rd.Fields("M_科目_1.名称コード").Value)
 
-                ' ShokyakuFlg decides the code 3 total label at 1193.
+                ' ShokyakuFlg decides the code 3 total label below.
                 If rd.Fields("資産コード").Value = 2 Then
                     ShokyakuFlg = True
                 ElseIf rd.Fields("資産コード").Value = 3 Then
@@ -358,19 +356,17 @@ Friend Class frmRpt_Master
                 If IsDate(rd.Fields("取得年月日").Value) = True _
                  AndAlso IsDate(rd.Fields("供用開始日").Value) = False Then
 
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
-                    ElseIf YearInputMode = 1 Then
-                        Dim eraText As String = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
-                        XLSReport.Cell("**取得年月日", 0, Row).Value = eraText
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
+                        XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
                     End If
 
                 Else
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         XLSReport.Cell("**取得年月日", 0, Row).Value = String.Format("{0:yyyy.MM.dd}", rd.Fields("供用開始日").Value)
-                    ElseIf YearInputMode = 1 Then
-                        Dim eraText As String = VB6.Format(rd.Fields("供用開始日").Value, "gee.MM.dd")
-                        XLSReport.Cell("**取得年月日", 0, Row).Value = eraText
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
+                        XLSReport.Cell("**取得年月日", 0, Row).Value = VB6.Format(rd.Fields("供用開始日").Value, "gee.MM.dd")
                     End If
                 End If
 
@@ -407,10 +403,10 @@ Friend Class frmRpt_Master
                 ' acquisition date when it differs from the service start date. Each disposed row
                 ' runs a further query through GetTakeOffDay.
                 If rd.Fields("除売済み").Value = True Then
-                    If YearInputMode = 0 Then
+                    If YearInputMode = enumYearInputMode.Seireki Then
                         '除売済みを摘要欄に書き込む
                         XLSReport.Cell("**摘要", 0, Row).Value = GetTakeOffDay(rd.Fields("M_資産.Code").Value) & " 除売済み"
-                    ElseIf YearInputMode = 1 Then
+                    ElseIf YearInputMode = enumYearInputMode.Gengou Then
                         XLSReport.Cell("**摘要", 0, Row).Value = VB6.Format(GetTakeOffDay(rd.Fields("M_資産.Code").Value), "ge.M.d") & " 除売済み"
                     End If
                 ElseIf rd.Fields("Memo").Value.ToString.Trim <> "" Then
@@ -419,11 +415,10 @@ Friend Class frmRpt_Master
                 Else
                     If IsDate(rd.Fields("供用開始日").Value) = True AndAlso IsDate(rd.Fields("取得年月日").Value) AndAlso CDate(rd.Fields("供用開始日").Value) <> CDate(rd.Fields("取得年月日").Value) Then
                         '取得年月と供用開始が異なる場合は取得年月を印刷する。
-                        If YearInputMode = 0 Then
+                        If YearInputMode = enumYearInputMode.Seireki Then
                             XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & String.Format("{0:yyyy.MM.dd}", rd.Fields("取得年月日").Value)
                         Else
-                            Dim eraText As String = VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
-                            XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & eraText
+                            XLSReport.Cell("**摘要", 0, Row).Value = "取得日：" & VB6.Format(rd.Fields("取得年月日").Value, "gee.MM.dd")
                         End If
                     End If
                 End If
@@ -436,7 +431,7 @@ Friend Class frmRpt_Master
                 XLSReport.Cell("**取得価額", 0, Row).Attr.Format = "#,##0"
                 XLSReport.Cell("**取得価額", 0, Row).Value = syutoukingaku
                 ' Every amount goes into all four levels at once. The levels differ only in where
-                ' they are reset: 679, 684, 712, and once per print at 653.
+                ' they are reset: at a new sub-account, account or asset code, and once per print.
                 SyouKubunTotal.SyutokuKingaku = SyouKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
                 ChuKubunTotal.SyutokuKingaku = ChuKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
                 DaiKubunTotal.SyutokuKingaku = DaiKubunTotal.SyutokuKingaku + New Decimal(syutoukingaku)
@@ -589,7 +584,7 @@ Friend Class frmRpt_Master
                     XLSReport.Cell("**期末帳簿価額_補助金", 0, Row).Value = kimatuhojokingaku
                 End If
 
-                ' The opening totals add the balance read at 864, not the cost that 966 may write
+                ' The opening totals add the balance read from 期首残高, not the cost that 分類 2 may write
                 ' into the cell.
                 SyouKubunTotal.KisyuKingaku = SyouKubunTotal.KisyuKingaku + New Decimal(kisyukingaku)
                 ChuKubunTotal.KisyuKingaku = ChuKubunTotal.KisyuKingaku + New Decimal(kisyukingaku)
@@ -628,7 +623,7 @@ Friend Class frmRpt_Master
                     ChuKubunCountFlg = True
                     DaiKubunCountFlg = True
                 Else
-                    ' A null sub-account code on the next record is compared as 0, matching 759.
+                    ' A null sub-account code on the next record is compared as 0, matching the keys saved above.
                     If Daiclassr <> rd.Fields("資産コード").Value Or _
                          SyuClassr <> If(IsDBNull(rd.Fields("M_科目.名称コード").Value), 0, CInt(rd.Fields("M_科目.名称コード").Value)) Or _
                          ChuClassr <> If(IsDBNull(rd.Fields("M_科目_1.名称コード").Value), 0, CInt(rd.Fields("M_科目_1.名称コード").Value)) Then
@@ -655,7 +650,7 @@ Friend Class frmRpt_Master
                     End If
 
                     ' Overwriting strKubunName here means the next record always counts as a new
-                    ' name at 664.
+                    ' name at the top of the loop.
                     strKubunName = "【　計　】"
 
                     '小区分の合計
@@ -1028,10 +1023,10 @@ Friend Class frmRpt_Master
 
         ' Mode 0 shows OperateYear and the next year, e.g. 2012 and 2013. Mode 1 shows both years
         ' in era form. The end year is always one after the start.
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
             lblYear(0).Text = OperateYear
             lblYear(1).Text = VB.Year(DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/1/1")))
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
             lblYear(0).Text = VB6.Format(OperateYear & "/1/1", "ge")
             lblYear(1).Text = VB6.Format(DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/1/1")), "ge")
         End If
@@ -1055,7 +1050,7 @@ Friend Class frmRpt_Master
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         Dim objSelectForm As New frmSubMenu
 
-        SubMenuMode = 2
+        SubMenuMode = enumSubMenuMode.Report
 
         objSelectForm.MdiParent = MDIForm
         objSelectForm.Show()
