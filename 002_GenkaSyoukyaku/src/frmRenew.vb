@@ -53,7 +53,7 @@ Friend Class frmRenew
 		
         Dim nendo_path As String
 		
-        ' OperateYear is still the closing year here because this runs before 378 advances it;
+        ' OperateYear is still the closing year here because this runs before comStart_Click advances it;
         ' with year N the copy lands in a folder named N beside the database, and File.Copy
         ' overwrites a copy already there.
         nendo_path = System.IO.Path.GetDirectoryName(mdbName) & "\" & OperateYear.ToString
@@ -141,7 +141,7 @@ Friend Class frmRenew
                     If KihonRS.EOF = False Then
                         KihonRS("処理年度").Value = VB.DateAndTime.Year(VB.DateAndTime.DateAdd(VB.DateInterval.Year, 1, CDate(OperateYear & "/1/1")))
                         ' OperateYear takes the new year before the assets are processed, so
-                        ' BaseDate and the date window at 480 use it.
+                        ' BaseDate and the 供用開始 date check below use it.
                         OperateYear = KihonRS("処理年度").Value
                         If YearInputMode = 0 Then
                             MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & OperateYear & "年"
@@ -152,7 +152,7 @@ Friend Class frmRenew
                         KihonRS.Update()
                     Else
                         ' Without the basic-information row nothing has been changed in the
-                        ' transaction yet; the Finally at 392 still closes KihonRS.
+                        ' transaction yet; the Finally below still closes KihonRS.
                         DB.RollbackTrans()
                         MsgBox("基本情報レコードがみつかりませんした。処理を中止します。", MsgBoxStyle.Critical)
                         Exit Sub
@@ -177,7 +177,7 @@ Friend Class frmRenew
                 stw.AppendLine("  M_科目")
 
                 Dim KamokuRS As New ADODB.Recordset
-                ' Read once and repositioned per asset through Filter at 427.
+                ' Read once and repositioned per asset through Filter in the asset loop.
                 KamokuRS.Open(stw.ToString, DB, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 
 
@@ -231,7 +231,7 @@ Friend Class frmRenew
 
                                             W_SyoukyakukaisuNow = IIf(IsDBNull(RS("耐用年数").Value), 0, RS("耐用年数").Value)
                                             ' Months are counted from the first day of the
-                                            ' acquisition month; a service start date at 451
+                                            ' acquisition month; a service start date (供用開始日)
                                             ' replaces this count.
                                             W_SiyoTuki = MonthDiff(CDate(VB6.Format(RS("取得年月日").Value, "yyyy") & "/" & VB6.Format(RS("取得年月日").Value, "M") & "/1"), BaseDate)
 
@@ -257,7 +257,7 @@ Friend Class frmRenew
 
                                             ' Round 0 rounds down, 1 rounds up, any other value
                                             ' leaves amounts unrounded; the stored 当期償却費 is
-                                            ' rounded before it is accumulated at 518.
+                                            ' rounded before it is added to 減価償却費 below.
                                             If (Calc.Round = 0) Then
                                                 W_ZanzonKingaku = RoundDown(W_ZanzonKingaku, 0)
                                                 RS("当期償却費").Value = RoundDown(RS("当期償却費").Value, 0)
@@ -320,8 +320,8 @@ Friend Class frmRenew
                                             CheckSakujyo = False
 
                                             ' Last year's 当期償却費 is added to the running totals
-                                            ' here, before 612 overwrites it with this year's
-                                            ' amount; moving this below 612 would add the new
+                                            ' here, before it is overwritten with this year's
+                                            ' amount below; moving this below that write would add the new
                                             ' year's figure instead.
                                             RS("減価償却費").Value = RS("減価償却費").Value + RS("当期償却費").Value
                                             RS("補助金償却費").Value = RS("補助金償却費").Value + RS("補助金当期償却費").Value
@@ -397,7 +397,7 @@ Friend Class frmRenew
                                                     If RS("残存割合").Value = 1 Then
                                                         W_ZenkiKizanUriageSugaku = RS("期首残高").Value
 
-                                                        ' CheckSakujyo was cleared at 516, so
+                                                        ' CheckSakujyo was cleared above, so
                                                         ' W_ToukiSyoukyakuGaku is replaced only when
                                                         ' H19GenkaSyori sets it.
                                                         W_H19SyoukyakuGaku = H19GenkaSyori(W_ZenkiKizanUriageSugaku, W_ZanzonKingaku, W_Shutokukakaku, W_SyoukyakukaisuNow, W_SiyoTuki, SyoukyakuHouhou, RS("償却方法").Value, CheckSakujyo)
@@ -521,8 +521,8 @@ Friend Class frmRenew
                             RS.MoveNext()
                         Loop Until RS.EOF = True
                     Else
-                        ' Rolling back here also undoes the processing year already written at
-                        ' 386, and OperateYear and the title go back with it.
+                        ' Rolling back here also undoes the processing year already written to
+                        ' M_基本情報, and OperateYear and the title go back with it.
                         MsgBox("資産レコードがみつかりませんした。処理を中止します。", MsgBoxStyle.Critical, Me.Text)
                         DB.RollbackTrans()
                         OperateYear = W_OldYear
@@ -530,7 +530,7 @@ Friend Class frmRenew
                         Exit Sub
                     End If
                     ' All asset updates are committed together; a failure in any asset or outside
-                    ' the loop goes to 717 and rolls back everything, including the new year.
+                    ' the loop goes to the outer Catch and rolls back everything, including the new year.
                     DB.CommitTrans()
                     MDIForm.SetTitle()
                     MsgBox("年次更新を完了しました。", MsgBoxStyle.Information, Me.Text)
