@@ -81,7 +81,6 @@ Friend Class frmRenew
         Dim bError As Boolean
         Dim W_ZanzonKingaku As Double
         Dim W_PaseSyori As Integer
-        Dim s As Integer
         Dim BaseDate As Date
         Dim W_SyoukyakukaisuNow As Integer
         Dim CheckSakujyo As Boolean
@@ -162,12 +161,11 @@ Friend Class frmRenew
                     KihonRS = Nothing
                 End Try
 
-                s = 0
-                ' Interval 0 is DateInterval.Year, so BaseDate is EndMonth/EndDay of the already
-                ' advanced OperateYear plus one year; with a new year N, EndMonth 3 and EndDay 31
-                ' it is 3/31 of N+1. An EndMonth/EndDay that does not exist in that year makes
-                ' CDate throw, which the outer Catch turns into a rollback.
-                BaseDate = DateAdd(CType(s, DateInterval), 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
+                ' BaseDate is EndMonth/EndDay of the already advanced OperateYear plus one year;
+                ' with a new year N, EndMonth 3 and EndDay 31 it is 3/31 of N+1. An EndMonth/EndDay
+                ' that does not exist in that year makes CDate throw, which the outer Catch turns
+                ' into a rollback.
+                BaseDate = DateAdd(DateInterval.Year, 1, CDate(OperateYear & "/" & EndMonth & "/" & EndDay))
 
                 stw = New System.Text.StringBuilder
                 stw.AppendLine("SELECT")
