@@ -15,13 +15,11 @@ Friend Class frmRenew
 	
 	Private Sub comBackU_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles comBackU.Click
 		
-        Dim s As String = ""
-        Dim bkupFileName As String
+        Dim bkupFileName As String = ""
         Dim dlg As System.Windows.Forms.SaveFileDialog
 		
         ' The last backup file name from the ini file only supplies the dialog's starting folder.
-        GetiniFile("Backup", "BackupFileName", s)
-        bkupFileName = s
+        GetiniFile("Backup", "BackupFileName", bkupFileName)
 
         dlg = New System.Windows.Forms.SaveFileDialog()
         Try
@@ -97,15 +95,13 @@ Friend Class frmRenew
         Dim W_HojoZan As Integer
         Dim kaisu As Integer
         Dim btnrtn As MsgBoxResult
-        Dim s1 As String
         Dim W_OldYear As Integer = OperateYear
 
         ' Without a backup in this session the dialog defaults to No.
         If (ActBackUp = False) Then
             btnrtn = MsgBox("バックアップを行っていません。年次更新をおこないます。よろしいですか？", MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, Me.Text)
         Else
-            s1 = "年次更新をおこないます。よろしいですか？"
-            btnrtn = MsgBox(s1, MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, Me.Text)
+            btnrtn = MsgBox("年次更新をおこないます。よろしいですか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, Me.Text)
         End If
 
         If btnrtn = MsgBoxResult.Yes Then
@@ -540,13 +536,10 @@ Friend Class frmRenew
                     KamokuRS = Nothing
                 End Try
             Catch ex As Exception
-                Dim s2 As String
-
                 DB.RollbackTrans()
                 OperateYear = W_OldYear
                 MDIForm.SetTitle()
-                s2 = "年次更新に失敗しました。" & vbCrLf & ex.Message
-                MsgBox(s2, MsgBoxStyle.Critical, Me.Text)
+                MsgBox("年次更新に失敗しました。" & vbCrLf & ex.Message, MsgBoxStyle.Critical, Me.Text)
 
             End Try
         End If
