@@ -59,8 +59,7 @@ Public Class frmMent_Backup
             End If
             ' The empty check above guarantees at least one character, so Length - 1 is never
             ' negative.
-            Dim tmp As String = ファイル名.Substring(ファイル名.Length - 1)
-            If tmp <> "\" Then
+            If ファイル名.Substring(ファイル名.Length - 1) <> "\" Then
                 ファイル名 += "\"
             End If
             ファイル名 += Me.TextBoxBackupFile.Text
@@ -130,8 +129,7 @@ Public Class frmMent_Backup
                                 MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 Exit Sub
             End If
-            Dim tmp As String = ファイル名.Substring(ファイル名.Length - 1)
-            If tmp <> "\" Then
+            If ファイル名.Substring(ファイル名.Length - 1) <> "\" Then
                 ファイル名 += "\"
             End If
             ファイル名 += Me.TextBoxRestoreFileName.Text
