@@ -53,7 +53,7 @@ Partial Class MDIFormMain
             Case 1 '帳票出力
 
                 ' SubMenuMode is set before frmSubMenu is created and shown.
-                SubMenuMode = 2 '帳票出力
+                SubMenuMode = enumSubMenuMode.Report '帳票出力
 
                 MDIChildShow(New frmSubMenu, Me)
             Case 2 '伝票作成
@@ -62,11 +62,11 @@ Partial Class MDIFormMain
                 MDIChildShow(New frmRenew, Me)
             Case 4 '基本マスター登録
 
-                SubMenuMode = 1 '基本マスター登録
+                SubMenuMode = enumSubMenuMode.MasterWork '基本マスター登録
                 MDIChildShow(New frmSubMenu, Me)
 
             Case 5 '保　守
-                SubMenuMode = 3 '保　守
+                SubMenuMode = enumSubMenuMode.Maintenance '保　守
                 MDIChildShow(New frmSubMenu, Me)
 
         End Select

@@ -245,7 +245,7 @@ Friend Class frmMent_Initializes
 			Loop Until i >= .Rows
 		End With
 		
-        SubMenuMode = 3
+        SubMenuMode = enumSubMenuMode.Maintenance
 		frmSubMenu.MdiParent = MDIForm
 		frmSubMenu.Show()
 		eventArgs.Cancel = Cancel
