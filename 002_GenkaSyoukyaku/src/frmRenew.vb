@@ -338,7 +338,7 @@ Friend Class frmRenew
                                             End If
 
                                             '残存額を求める
-                                            '供用period24以下で期中異動売却の場合（if文は必須です）
+                                            '供用月数24以下で期中異動売却の場合（if文は必須です）
                                             If W_SiyoTuki <= 24 Then
                                                 If W_Kyumin <> 0 And W_ZenkiKizanUriageSugaku = 0 Then
                                                     RS("期首残高").Value = W_Shutokukakaku
