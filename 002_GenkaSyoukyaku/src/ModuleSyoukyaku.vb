@@ -14,7 +14,7 @@ Module ModuleSyoukyaku
         Teiritu = Kyu_Teiritu
         H19_teigaku = Shin_Teigaku
         H19_teiritu = Shin_Teiritu
-        KyuTeiritu = Shin_Teiritu200404
+        H24_teiritu = Shin_Teiritu200404
     End Enum
 
     ''' <summary>

@@ -288,7 +288,7 @@ Friend Class frmRenew
                                                     End If
 
                                                     '旧定率法、定率法
-                                                Case enumSyoukyakuHouhou.Teiritu, enumSyoukyakuHouhou.KyuTeiritu, enumSyoukyakuHouhou.H19_teiritu
+                                                Case enumSyoukyakuHouhou.Teiritu, enumSyoukyakuHouhou.H24_teiritu, enumSyoukyakuHouhou.H19_teiritu
                                                     ' Declining-balance base is last opening balance
                                                     ' minus last year's depreciation, or cost minus it
                                                     ' when the opening balance is 0 or less, floored at
