@@ -85,11 +85,11 @@ Partial Class MDIFormMain
 
     Public Sub SetTitle()
         ' Any YearInputMode other than 0 or 1 leaves the title unchanged.
-        If YearInputMode = 0 Then
+        If YearInputMode = enumYearInputMode.Seireki Then
 
             Me.lblTitle.Text = "減価償却管理システム　処理年度 " & OperateYear & "年"
 
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
 
             ' "ggge" prints the era name and era year of 1 January of OperateYear.
             Me.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(OperateYear & "/1/1", "ggge") & "年"

@@ -517,7 +517,7 @@ Module ModuleApplication
                     .Round = 0
                 End With
                 '年度の表示設定
-                YearInputMode = 1
+                YearInputMode = enumYearInputMode.Gengou
 
                 '-->1.5.50 UPDATE START 2012/01/23
                 '決算月日設定

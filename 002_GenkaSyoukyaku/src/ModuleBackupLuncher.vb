@@ -124,12 +124,12 @@ Module ModuleBackupLuncher
 
             ' Mode 1 formats January 1 of OperateYear with "ggge" (era name and era year). Any
             ' other mode leaves the title as it was.
-            If YearInputMode = 0 Then '和暦
+            If YearInputMode = enumYearInputMode.Seireki Then '西暦
 
                 ''Get OperateYear
                 MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & CStr(OperateYear) & "年"
 
-            ElseIf YearInputMode = 1 Then '西暦
+            ElseIf YearInputMode = enumYearInputMode.Gengou Then '和暦
 
                 ''Get OperateYear
                 MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(CStr(OperateYear) & "/1/1", "ggge") & "年"

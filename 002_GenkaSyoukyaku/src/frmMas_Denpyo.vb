@@ -298,7 +298,7 @@ Friend Class frmMas_Denpyo
 
   ''' <summary>
   ''' Runs on every close, after a save or via the close button. It always brings the submenu back
-  ''' under MDIForm with SubMenuMode = 1. Cancel is written back unchanged, so closing is never
+  ''' under MDIForm with SubMenuMode = MasterWork. Cancel is written back unchanged, so closing is never
   ''' blocked.
   ''' </summary>
   Private Sub frmMas_Denpyo_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

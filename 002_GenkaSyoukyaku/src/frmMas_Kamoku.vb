@@ -878,7 +878,7 @@ Friend Class frmMas_Kamoku
 
         Cursor.Current = Cursors.Default
 
-        SubMenuMode = 1
+        SubMenuMode = enumSubMenuMode.MasterWork
         frmSubMenu.MdiParent = MDIForm
         frmSubMenu.Show()
         ' Cancel is written back unchanged, so this handler never stops the close. The submenu is

@@ -702,7 +702,7 @@ Friend Class frmMas_KisyuZan
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
         ' Closing this form shows the submenu again in mode 1.
-        SubMenuMode = 1
+        SubMenuMode = enumSubMenuMode.MasterWork
         frmSubMenu.MdiParent = MDIForm
         frmSubMenu.Show()
 

@@ -138,9 +138,9 @@ Friend Class frmRenew
                         ' OperateYear takes the new year before the assets are processed, so
                         ' BaseDate and the 供用開始 date check below use it.
                         OperateYear = KihonRS("処理年度").Value
-                        If YearInputMode = 0 Then
+                        If YearInputMode = enumYearInputMode.Seireki Then
                             MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & OperateYear & "年"
-                        ElseIf YearInputMode = 1 Then
+                        ElseIf YearInputMode = enumYearInputMode.Gengou Then
                             MDIForm.lblTitle.Text = "減価償却管理システム　処理年度 " & VB6.Format(OperateYear & "/1/1", "ggge") & "年"
                         End If
 
@@ -549,12 +549,12 @@ Friend Class frmRenew
 	Private Sub frmRenew_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		
 		ActBackUp = False
-		If YearInputMode = 0 Then
+		If YearInputMode = enumYearInputMode.Seireki Then
 
             lblYear_1.Text = OperateYear & "年"
             lblYear_2.Text = VB.DateAndTime.Year(VB.DateAndTime.DateAdd(VB.DateInterval.Year, 1, CDate(OperateYear & "/1/1"))) & "年"
 
-        ElseIf YearInputMode = 1 Then
+        ElseIf YearInputMode = enumYearInputMode.Gengou Then
             ' Mode 1 shows the year in Japanese era form through the "ggge" format; other modes
             ' keep the designer text.
             lblYear_1.Text = VB6.Format(OperateYear & "/1/1", "ggge") & "年"
